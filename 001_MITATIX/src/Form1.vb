@@ -319,7 +319,8 @@ Public Class Form1
 
     Private Function ProcessAlreadyRunning(ByVal pName As String) As Boolean
 
-        Dim pCurrentList() As Process = Process.GetProcessesByName(pName)
+        ' Not the starter itself (MITATIX.exe bears the same name); under Mono a program's process is named "mono", so its command line tells.
+        Dim pCurrentList() As Process = Process.GetProcesses().Where(Function(p) p.Id <> Process.GetCurrentProcess().Id AndAlso IsProgram(p, pName)).ToArray()
 
         If Not pCurrentList Is Nothing AndAlso pCurrentList.Length > 0 Then
 
@@ -336,6 +337,16 @@ Public Class Form1
 
         Return False
 
+    End Function
+
+    Private Function IsProgram(ByVal p As Process, ByVal pName As String) As Boolean
+        Try
+            If String.Equals(p.ProcessName, pName, StringComparison.OrdinalIgnoreCase) Then Return True
+            Dim a() As String = File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0))
+            Return a.Length > 1 AndAlso Path.GetFileName(a(0)).StartsWith("mono") AndAlso Path.GetFileName(a(1)) = pName & ".exe"
+        Catch ex As Exception
+            Return False ' ended meanwhile, or no /proc (Windows)
+        End Try
     End Function
 
     Private Sub btnFolder_Click(sender As System.Object, e As System.EventArgs) Handles btnFolder.Click

@@ -34,7 +34,7 @@ Public Class FormAddSchedule
             If FormStart.DataGridViewDarstellung.Rows.Count > 0 Then
                 For i = 0 To FormStart.DataGridViewDarstellung.Rows.Count - 1
                     Try
-                        Me.ComboBoxLinks.Items.Add(FormStart.DataGridViewDarstellung.Item(3, i).Value)
+                        Me.ComboBoxLinks.Items.Add(FormStart.DataGridViewDarstellung.Item(0, i).Value)
                     Catch ex As Exception
 
                     End Try

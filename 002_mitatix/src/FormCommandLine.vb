@@ -535,7 +535,7 @@ NextStep:
                     'if error occured: check for continueOnError parameter, if parameter was set, continue with next row. if parameter was not set --> break (return false)
                     If stepResult = False And continueOnError = False Then
                         AddText(translate("Error on step ") & jobStep.ToString() & translate(" out of ") & totalNoOfSteps & translate(" in chain ") & chainName & translate(", step parameter continueOnError is false, chain was canceled."), True, True)
-                        LogEntry("Chain " & chainName & " was cancelled, " & jobStepSuccess.ToString() & " out of " & totalNoOfSteps.ToString() & " steps finished successfully.")
+                        LogEntry("Chain " & chainName & " was cancelled, " & jobStepSuccess.ToString() & " out of " & totalNoOfSteps.ToString() & " steps finished successfully.", LogTypes.LogTypeError)
                         Return False
                     End If
 

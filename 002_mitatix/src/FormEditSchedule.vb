@@ -50,7 +50,7 @@ Public Class FormEditSchedule
                 For a = 0 To FormStart.DataGridViewDarstellung.Rows.Count - 1
                     Try
                         ' A row whose cell is empty throws on ToString and is skipped.
-                        ComboBoxLinks.Items.Add(FormStart.DataGridViewDarstellung(3, a).Value.ToString)
+                        ComboBoxLinks.Items.Add(FormStart.DataGridViewDarstellung(0, a).Value.ToString)
                     Catch ex As Exception
 
                     End Try

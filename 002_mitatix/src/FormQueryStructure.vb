@@ -221,7 +221,7 @@ Public Class FormQueryStructure
             ' Setting the ODBC text before the table text matters: each assignment fires its
             ' TextChanged handler, which reopens DestConn from the ODBC box and refreshes the
             ' table buttons. TextChanged fires only when the text really changes.
-            ButtonCreateTable.BackColor = checkTableExist(TextBoxDestinationTable.Text, Nothing)
+            ButtonCreateTable.BackColor = checkTableExist(TextBoxDestinationTable.Text, CType(Nothing, ADODB.Connection))
             RefreshFilter()
         Catch ex As Exception
             ReportException(ex, False)

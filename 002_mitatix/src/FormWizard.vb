@@ -32,14 +32,14 @@ Public Class FormWizard
                 CurrentStep = Steps.GetTableStructure
                 ButtonGetTableStructure.Enabled = True
             Else
-                BMsgBox(LanguageMsgBox.Item(CurrentLanguagePack).Item("FormWizardLogonFailed"))
+                BMsgBox(LanguageMsgBox(CurrentLanguagePack).Item("FormWizardLogonFailed"))
             End If
         Else
             If FormStart.SAPlogin() = True Then
                 CurrentStep = Steps.GetTableStructure
                 ButtonGetTableStructure.Enabled = True
             Else
-                BMsgBox(LanguageMsgBox.Item(CurrentLanguagePack).Item("FormWizardLogonFailed"))
+                BMsgBox(LanguageMsgBox(CurrentLanguagePack).Item("FormWizardLogonFailed"))
             End If
         End If
     End Sub
@@ -132,7 +132,7 @@ Public Class FormWizard
                 frmData.Show()
                 frmData.Focus()
             Else
-                BMsgBox(LanguageMsgBox.Item(CurrentLanguagePack).Item("FormStartSelectLink"))
+                BMsgBox(LanguageMsgBox(CurrentLanguagePack).Item("FormStartSelectLink"))
             End If
         Catch ex As Exception
             ReportException(ex, False)

@@ -1992,7 +1992,7 @@ Module Language
         ' Types other than alarm, error and warning all get the plain "MITATIX" title.
         If Mtype = MainModule.LogTypes.LogTypAlarm Then
             strDialogtitle = "MITATIX Alarm"
-        ElseIf Mtype = LogTypes.LogTypError Then
+        ElseIf Mtype = LogTypes.LogTypeError Then
             strDialogtitle = "MITATIX Error"
         ElseIf Mtype = LogTypes.LogTypWarning Then
             strDialogtitle = "MITATIX Warning"

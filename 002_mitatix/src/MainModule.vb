@@ -1751,7 +1751,7 @@ Partial Module MainModule
                             resulttable.Add(tempIndexname, fieldtable)
                         End If
                         createIndexHashtable = New Hashtable
-                        For Each r As Field In indexReco.Fields
+                        For Each r As ADODB.Field In indexReco.Fields
                             Try
                                 createIndexHashtable.Add(r.Name, r.Value.ToString)
                             Catch ex As Exception
@@ -1787,7 +1787,7 @@ Partial Module MainModule
                 While Not schemaReco.EOF
                     If schemaReco.Fields("TABLE_NAME").Value = tableName Then
                         createIndexHashtable = New Hashtable
-                        For Each r As Field In schemaReco.Fields
+                        For Each r As ADODB.Field In schemaReco.Fields
                             Try
                                 createIndexHashtable.Add(r.Name, r.Value)
                             Catch ex As Exception

@@ -591,9 +591,9 @@ Public Module NCoModule
     Public Function NcoRFC(ByRef dest As RfcDestination, functionName As String, strQUERY_TABLE As String, strNO_DATA As String, ByRef rec As Recordset, strOptionsOrig As String, ByRef returnRec As Recordset) As Boolean
         Try
             Dim func As IRfcFunction = dest.Repository.CreateFunction(functionName)
-            Dim tFields As SAP.Middleware.Connector.IRfcTable = func.GetTable("FIELDS")
-            Dim tOptions As SAP.Middleware.Connector.IRfcTable = func.GetTable("OPTIONS")
-            Dim tData As SAP.Middleware.Connector.IRfcTable = func.GetTable("DATA")
+            Dim tFields As Global.SAP.Middleware.Connector.IRfcTable = func.GetTable("FIELDS")
+            Dim tOptions As Global.SAP.Middleware.Connector.IRfcTable = func.GetTable("OPTIONS")
+            Dim tData As Global.SAP.Middleware.Connector.IRfcTable = func.GetTable("DATA")
             func.SetValue("NO_DATA", strNO_DATA) '"X"
             func.SetValue("QUERY_TABLE", strQUERY_TABLE)
             'Daten von RS-Objekt in SAP Tabelle

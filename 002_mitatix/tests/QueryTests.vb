@@ -1,0 +1,193 @@
+Imports SAP.Middleware.Connector
+
+''' <summary>
+''' The SAP query jobs through the forms, in NCo mode with the stand-in's sample queries
+''' (stubs/SAPSystem/data/queries/standard.txt) and a destination SQLite database.
+''' </summary>
+Public Class QueryTests
+    Implements IDisposable
+
+    Private ReadOnly forms As Global.mitatix.My.MyProject.MyForms = Global.mitatix.My.MyProject.Forms
+    Private ReadOnly destFile As String = TestDatabase.NewDatabaseFile()
+    Private ReadOnly dest As String = TestDatabase.ConnectionFor(destFile)
+    Private WithEvents AnswerTimer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        TestDatabase.OpenNew()
+        DbVersionCheck()
+        ' The test runner loads SAPSystem.dll from a shadow copy, away from its data folder.
+        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
+        LocalSettings.UseNco = True
+        Dim p As New RfcConfigParameters
+        p("NAME") = "QueryTests" : p("ASHOST") = "sapserver" : p("SYSNR") = "00"
+        p("CLIENT") = "100" : p("USER") = "RFCUSER" : p("PASSWD") = "Secret1"
+        NCoDest = RfcDestinationManager.GetDestination(p)
+        NcoConnID = 1
+        DBexecute("INSERT INTO connsap (client, applicationserver, sysnum, suser) VALUES (?, ?, ?, ?)", "100", "sapserver", "00", "RFCUSER")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AnswerTimer.Dispose()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Close()
+        Next
+        forms.FormQueryFilterAssistant = Nothing
+        forms.FormQueryStructure = Nothing
+        forms.FormCreate = Nothing
+        forms.FormStart = Nothing
+        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Nothing)
+        LocalSettings.UseNco = False
+        NCoDest = Nothing
+    End Sub
+
+    ''' <summary>Runs FormCreate's SQL as soon as its dialog is up.</summary>
+    Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick
+        Dim f = Application.OpenForms.OfType(Of Global.mitatix.FormCreate).FirstOrDefault(Function(x) x.Visible)
+        If f Is Nothing Then Return
+        AnswerTimer.Stop()
+        f.ButtonRunSQL.PerformClick()
+    End Sub
+
+    ''' <summary>FormGetQuery's hand-over to FormGetQueryInformation, then its Save.</summary>
+    Private Function GetStructure(query As String, queryVariant As String, Optional name As String = Nothing, Optional skip As String = Nothing) As Global.mitatix.FormGetQueryInformation
+        Dim f As New Global.mitatix.FormGetQueryInformation With {.QueryName = query, .UserGroup = "ZSALES", .QueryVariant = queryVariant, .flagWORKSPACE = " "}
+        f.Show()
+        If name IsNot Nothing Then f.TextBoxQueryName.Text = name
+        For Each r As DataGridViewRow In f.DataGridViewFields.Rows
+            If CStr(r.Cells(1).Value) = skip Then r.Cells(0).Value = False
+        Next
+        f.ButtonNext.PerformClick()
+        Return f
+    End Function
+
+    Private Function Rows(sql As String, ParamArray args() As Object) As List(Of String)
+        Dim result As New List(Of String), rs = DBexecute(sql, args)
+        Do Until rs.EOF
+            result.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) rs.Fields(i).Value.ToString)))
+            rs.MoveNext()
+        Loop
+        Return result
+    End Function
+
+    Private Function DestRows(sql As String) As List(Of String)
+        Dim conn As New ADODB.Connection
+        conn.Open(dest)
+        Dim result As New List(Of String), rs = conn.Execute(sql)
+        Do Until rs.EOF
+            result.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) rs.Fields(i).Value.ToString.Trim)))
+            rs.MoveNext()
+        Loop
+        conn.Close()
+        Return result
+    End Function
+
+    ''' <summary>FormQueryStructure as FormStart opens it for its selected row.</summary>
+    Private Function EditStructure(name As String) As Global.mitatix.FormQueryStructure
+        forms.FormStart.queryRow = 0
+        Dim qs = forms.FormQueryStructure
+        qs.Show(name)
+        Return qs
+    End Function
+
+    ''' <summary>Destination ODBC and table set in FormQueryStructure, the table made through FormCreate.</summary>
+    Private Function EditAndCreateTable(name As String, table As String) As Global.mitatix.FormQueryStructure
+        Dim qs = EditStructure(name)
+        qs.TextBoxDestinationODBC.Text = dest
+        qs.TextBoxDestinationTable.Text = table
+        AnswerTimer.Start()
+        qs.TabControlOverview.SelectedTab = qs.TabPageSQLOptions
+        qs.ButtonCreateTable.PerformClick()
+        Return qs
+    End Function
+
+    ''' <summary>FormStart's Run for a query: FormData loads the result; Update writes it.</summary>
+    Private Function Run(name As String, Optional update As Boolean = True) As Global.mitatix.FormData
+        Dim q = DBexecute("SELECT * FROM query WHERE queryname = ?", name)
+        Dim frm As New Global.mitatix.FormData With {
+            .Tag = New Global.mitatix.FormData.CallSpecification With {.callType = Global.mitatix.FormData.CallType.Query, .QueryName = name,
+                .Query = q("query").Value.ToString, .UserGroup = q("groupname").Value.ToString, .QueryVariant = q("variant").Value.ToString,
+                .DbAcc = q("dbacc").Value.ToString, .ODBC = q("odbc").Value.ToString},
+            .iName = name}
+        frm.Show()
+        If update Then frm.ButtonUpdate.PerformClick()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub GetStructureWritesQueryFieldsAndSelectionFields()
+        GetStructure("ZORDERS", "Y2023", skip:="MENGE")
+
+        Assert.Equal({"ZORDERS|ZORDERS|ZSALES|Y2023| |0|RSAQ_REMOTE_QUERY_CALL|True|1"},
+                     Rows("SELECT queryname, query, groupname, variant, xWORKSPACE, dbacc, functionmodule, active, connsap_id FROM query"))
+        Assert.Equal({"VBELN|VBELN|10|1|0", "KUNNR|KUNNR|10|2|0", "AUDAT|AUDAT|10|3|0", "NETWR|NETWR|15|4|0", "MENGE||10|5|0", "WAERK|WAERK|5|6|0"},
+                     Rows("SELECT sourcefield, destinationfield, fieldlength, position, iskey FROM queryfields WHERE queryname = ? ORDER BY position", "ZORDERS"))
+        Assert.Equal({"AUDAT|10|S|SP$00001", "KUNNR|10|S|SP$00002"},
+                     Rows("SELECT fieldname, fieldlength, fieldkind, fieldinternname FROM queryselectionfields WHERE queryname = ? ORDER BY fieldinternname", "ZORDERS"))
+        Assert.Equal("ZORDERS", forms.FormStart.DataGridViewQueries.Rows(0).Cells(0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub FilterSavedInTheAssistantSelectsTheRowsOfARun()
+        GetStructure("ZCUSTLIST", "")
+        Dim qs = EditStructure("ZCUSTLIST")
+        qs.TabControlOverview.SelectedTab = qs.TagPageSAPOptions
+        qs.Button4.PerformClick()
+        Dim fa = forms.FormQueryFilterAssistant
+        Assert.Equal({"KUNNR", "ORT01", "ERDAT"}, fa.ColumnField.Items.Cast(Of String))
+        fa.DataGridView1.Rows.Add("ORT01", "I", "EQ", "Berlin", "")
+        fa.DataGridView1.Rows.Add("KUNNR", "E", "BT", "0000001002", "0000001003")
+        fa.ButtonSave.PerformClick()
+
+        Assert.Equal({"ORT01|S|I|EQ|Berlin|", "KUNNR|S|E|BT|0000001002|0000001003"}, Rows("SELECT selname, k, s, op, low, high FROM queryfilter WHERE query = ? ORDER BY ID", "ZCUSTLIST"))
+        Assert.Equal(2, qs.DataGridView2.RowCount)
+        Dim grid = Run("ZCUSTLIST", False).DataGridView
+        Assert.Equal(1, grid.RowCount)
+        Assert.Equal("0000001000", grid.Rows(0).Cells("KUNNR").Value)
+        Assert.Equal("Berlin", grid.Rows(0).Cells("ORT01").Value)
+    End Sub
+
+    <Fact>
+    Public Sub RunWithVariantWritesTheDecodedListIntoTheDestination()
+        GetStructure("ZORDERS", "Y2023", skip:="MENGE")
+        EditAndCreateTable("ZORDERS", "ORDERS")
+
+        Run("ZORDERS")
+
+        Assert.Equal({"0000500002|0000001001|10.01.2023|350.50|EUR", "0000500003|0000001000|01.06.2023|8900.00|EUR", "0000500004|0000001002|30.11.2023|75.25|EUR"},
+                     DestRows("SELECT * FROM ORDERS ORDER BY VBELN"))
+    End Sub
+
+    <Fact>
+    Public Sub KeyUpdateRewritesExistingRowsInsteadOfAddingThem()
+        GetStructure("ZORDERS", "Y2023", skip:="MENGE")
+        Dim qs = EditAndCreateTable("ZORDERS", "ORDERS")
+        qs.DataGridView1.Item(3, 0).Value = True
+        qs.CheckBoxCheckUpdate.Checked = True
+        qs.ButtonApply.PerformClick()
+        Dim conn As New ADODB.Connection
+        conn.Open(dest)
+        conn.Execute("INSERT INTO ORDERS (VBELN, KUNNR, AUDAT, NETWR, WAERK) VALUES ('0000500003', '0000001000', '01.06.2023', '1.00', 'USD')")
+        conn.Close()
+
+        Run("ZORDERS")
+        Run("ZORDERS")
+
+        Assert.Equal({"0000500002|0000001001|10.01.2023|350.50|EUR", "0000500003|0000001000|01.06.2023|8900.00|EUR", "0000500004|0000001002|30.11.2023|75.25|EUR"},
+                     DestRows("SELECT * FROM ORDERS ORDER BY VBELN"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesOnlyTheNamedQuery()
+        GetStructure("ZORDERS", "")
+        GetStructure("ZORDERS", "Y2023", name:="ORDERS2023")
+        DBexecute("INSERT INTO queryfilter (query, selname, k, s, op, low) VALUES (?, ?, ?, ?, ?, ?)", "ZORDERS", "AUDAT", "S", "I", "GE", "01.01.2024")
+
+        Assert.True(deleteQuery("ZORDERS"))
+
+        For Each table As String In {"query", "queryfields", "queryselectionfields"}
+            Assert.Empty(Rows("SELECT * FROM " & table & " WHERE queryname = ?", "ZORDERS"))
+        Next
+        Assert.Empty(Rows("SELECT * FROM queryfilter WHERE query = ?", "ZORDERS"))
+        Assert.Equal({"ORDERS2023|ZORDERS|Y2023"}, Rows("SELECT queryname, query, variant FROM query"))
+    End Sub
+End Class
