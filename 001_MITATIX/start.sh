@@ -34,7 +34,7 @@ if [ -n "${MITATIX_DIR:-}" ] || [ ! -f "$reg" ]; then
     printf '<values>\n<value name="Location"\ntype="string">%s</value>\n</values>\n' "${MITATIX_DIR:-$HOME/mitatix}" > "$reg"
 fi
 # The SAP stand-in's data is not among the update files.
-export SAPSYSTEM_DATA="${SAPSYSTEM_DATA:-$root/stubs/SAPSystem/data}" MONO_IOMAP=all
+export SAPSYSTEM_DATA="${SAPSYSTEM_DATA:-$root/stubs/SAPSystem/data}" MONO_IOMAP=all ODBCINI="$HOME/.odbc.ini"
 
 if [ -n "${DISPLAY:-}" ]; then
     exec bash "$0" --run-starter "$@"

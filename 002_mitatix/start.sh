@@ -10,7 +10,7 @@ dotnet build "$root/002_mitatix/src/mitatix.vbproj" -nologo -v q -o "$out" >&2
 
 bash "$root/002_mitatix/setup.sh"
 bash "$root/stubs/webhost/serve.sh" "$out" >&2
-export MONO_IOMAP=all
+export MONO_IOMAP=all ODBCINI="$HOME/.odbc.ini"
 run=(mono "$out/mitatix.exe" "$@")
 if [ -z "${DISPLAY:-}" ]; then run=(xvfb-run -a "${run[@]}"); fi
 exec "${run[@]}"

@@ -212,7 +212,9 @@ Public Class frmSupport
     Private Sub FormStart_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview is set on the form, so F11 and F12 reach this handler even while the
         ' read-only text box has focus.
-        If e.KeyCode = Keys.F11 Then
+        If e.KeyCode = Keys.F1 Then
+            OpenHelp(Me.Name)
+        ElseIf e.KeyCode = Keys.F11 Then
             MsgBox("SQL Export")
             exportsql_text()
         ElseIf e.KeyCode = Keys.F12 Then

@@ -8,7 +8,11 @@ Public Class FormAbout
             FormHelp.Show()
             FormHelp.LoadHelp("http://www.telmedor.de/")
         ElseIf LocalSettings.helpoption_open = 1 Then
-            System.Diagnostics.Process.Start("http://www.telmedor.de/")
+            Try
+                System.Diagnostics.Process.Start("http://www.telmedor.de/")
+            Catch ex As Exception
+                BMsgBox("http://www.telmedor.de/ / " & ex.Message)
+            End Try
         End If
     End Sub
 
@@ -70,7 +74,11 @@ Public Class FormAbout
     End Sub
 
     Private Sub btnDisclaimer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDisclaimer.Click
-        System.Diagnostics.Process.Start(My.Settings.disclaimerURL)
+        Try
+            System.Diagnostics.Process.Start(My.Settings.disclaimerURL)
+        Catch ex As Exception
+            BMsgBox(My.Settings.disclaimerURL & " / " & ex.Message)
+        End Try
     End Sub
 
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click

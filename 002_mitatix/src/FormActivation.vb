@@ -236,7 +236,11 @@ Public Class FormActivation
     End Sub
 
     Private Sub btnOrder_Click(sender As Object, e As EventArgs) Handles btnOrder.Click
-        Process.Start(My.Settings.mitatix_order)
+        Try
+            Process.Start(My.Settings.mitatix_order)
+        Catch ex As Exception
+            BMsgBox(My.Settings.mitatix_order & " / " & ex.Message)
+        End Try
     End Sub
 
     Private Sub btn_Import_Click(sender As Object, e As EventArgs) Handles btn_Import.Click

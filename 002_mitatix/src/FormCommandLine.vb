@@ -69,8 +69,6 @@ Public Class FormCommandLine
 
             If Not DisplayForm Then
                 'command line
-                Me.WindowState = FormWindowState.Minimized
-                Me.ShowInTaskbar = False
                 Me.Visible = False
                 Me.Hide()
             End If

@@ -701,7 +701,7 @@ Partial Public Class FormData
                     End If
 
                     If LocalSettings.UseNco Then
-                        NcoRFCList(NCoDest, functionName, SourceTableName, " ", rs, Filter, DataTable, MaxRecords, MaxRecords * StepNumber)
+                        res = NcoRFCList(NCoDest, functionName, SourceTableName, " ", rs, Filter, DataTable, MaxRecords, MaxRecords * StepNumber)
                     Else
                         DataTable = dataRFC.SetParamsList(SourceTableName, " ", rs, Filter, MaxRecords, MaxRecords * StepNumber)
 
@@ -714,7 +714,7 @@ Partial Public Class FormData
 
                     End If
 
-                    isOk = True
+                    isOk = res
 
                 Else
                     isOk = False
@@ -731,6 +731,7 @@ Partial Public Class FormData
 
         Catch ex As Exception
 
+            isOk = False
             ReportException(ex, False)
 
         End Try

@@ -35,6 +35,7 @@ Public Class FormDisclaimer
 
     Private Sub btnAccept_Click(sender As Object, e As EventArgs) Handles btnAccept.Click
         My.MySettings.Default.terms = "accept"
+        My.MySettings.Default.Save()
         Me.Close()
     End Sub
 

@@ -57,6 +57,7 @@ Partial Class FormImport
         Me.Controls.Add(Me.textImport)
         Me.Controls.Add(Me.btnImportExec)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.Name = "FormImport"
         Me.Text = "Import"
         Me.ResumeLayout(False)

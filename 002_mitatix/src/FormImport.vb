@@ -13,6 +13,10 @@ Public Class FormImport
         textImport.Text = frmSupport.exportsqlsettings()
     End Sub
 
+    Private Sub FormImport_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F1 Then OpenHelp(Me.Name)
+    End Sub
+
     Private Sub btnImportExec_Click(sender As Object, e As EventArgs) Handles btnImportExec.Click
         execAction(textImport.Text)
     End Sub
@@ -51,17 +55,17 @@ Public Class FormImport
                         Dim f As New FormAbout
                         f.ShowDialog()
                     Else
-                        LogEntry("Activation failed: " & sql(1), LogTypes.LogTypeError, False, "", "")
+                        LMsgBox("Activation failed: " & sql(1), LogTypes.LogTypeError)
                     End If
 
                 ElseIf sql(0).Trim = "SQL" Then
                     ' Confirmation is asked once, at the first SQL line. Declining ends the
                     ' import, but earlier lines have already run.
                     If execsql = False Then
-                        If MsgBox("Script will execute SQL commands. Do you trust the sender and want to continue?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                        If MessageBoxYesNo.ShowDialog("Script will execute SQL commands. Do you trust the sender and want to continue?", "Import", True) = DialogResult.Yes Then
                             execsql = True
                         Else
-                            MsgBox("Execution cancelled.")
+                            BMsgBox("Execution cancelled.")
                             LogEntry("Execution cancelled: " & sql(1), LogTypes.LogTypWarning, True, "", "")
                             Exit Sub
                         End If
@@ -73,11 +77,11 @@ Public Class FormImport
 
                 ElseIf s <> vbLf Then
                     LogEntry("Not supported Action " & sql(0), LogTypes.LogTypeError, False, "", "")
-                    MsgBox("Not supported Action " & sql(0) & " - stopped")
+                    BMsgBox("Not supported Action " & sql(0) & " - stopped")
                 End If
             Next
             If execsql = True Then
-                MsgBox("SQL commend executed.")
+                BMsgBox("SQL commend executed.")
             End If
 
             Me.Close()

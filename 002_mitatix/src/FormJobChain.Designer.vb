@@ -133,7 +133,7 @@ Partial Class FormJobChain
         '
         Me.ContinueOnError.HeaderText = "Continue on error"
         Me.ContinueOnError.MinimumWidth = 8
-        Me.ContinueOnError.Name = "ContinueOnError"
+        Me.ContinueOnError.Name = "continueonerror"
         Me.ContinueOnError.Width = 60
         '
         'stepname

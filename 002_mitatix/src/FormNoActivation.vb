@@ -22,6 +22,10 @@ Public Class FormNoActivation
         ' open form's language. The value must be 0 (EN) or 1 (DE), matching the item order.
         ComboBoxSelectLanguage.SelectedIndex = LocalSettings.CurrentLanguagePack
         TextBoxKunde.Text = LocalSettings.Kunde
+        ' Online activation as in FormActivation: only with parameter WEBACTIVATE=YES.
+        ButtonActivate.Visible = mitatix_parameter("WEBACTIVATE", "NO") = "YES"
+        LabelPassword.Visible = ButtonActivate.Visible
+        TextBoxPassword.Visible = ButtonActivate.Visible
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonActivate.Click

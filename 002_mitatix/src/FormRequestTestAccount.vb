@@ -17,6 +17,9 @@ Public Class FormRequestTestAccount
         txCompany.Text = Kunde
 
         LK = Response
+        ' The online request, as the online activation, only with parameter WEBACTIVATE=YES.
+        ButtonSendRequest.Visible = mitatix_parameter("WEBACTIVATE", "NO") = "YES"
+        LabelOR.Visible = ButtonSendRequest.Visible
     End Sub
     ''' <summary>
     ''' Returns False if the company is blank or "?", the name is "?" or the e-mail is the

@@ -26,6 +26,7 @@ Public Class FormSavePassword
         Me.connsapId = If(connsapId > 0, connsapId, If(ownId > 0, ownId, GetSAPConnectionID()))
         wrongTries = 0
         TextBoxPasswort.Text = ""
+        CheckBoxPasswortAnzeigen.Checked = False
         Return ShowDialog()
     End Function
 

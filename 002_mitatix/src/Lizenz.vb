@@ -179,7 +179,7 @@ Module Lizenz
             newresponse = MD5StringHash(secretpwd)
             Dim lizresponseTmp As BigInteger = BigInteger.Abs(BigInteger.Parse(newresponse, Globalization.NumberStyles.HexNumber))
 
-            If LocalSettings.Response.Substring(0, 8) = newresponse.Substring(0, 8) Then
+            If LocalSettings.Response.Length >= 9 AndAlso LocalSettings.Response.Substring(0, 8) = newresponse.Substring(0, 8) Then
                 _isvalid = True
                 Dim lizresponse As BigInteger = BigInteger.Parse(LocalSettings.Response, Globalization.NumberStyles.HexNumber)
                 Dim lizresponsenew As BigInteger = BigInteger.Parse(newresponse, Globalization.NumberStyles.HexNumber)

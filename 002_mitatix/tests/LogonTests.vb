@@ -15,9 +15,12 @@ Public Class LogonTests
     Private ReadOnly answers As New Queue(Of Tuple(Of String, Action(Of Form)))
     Private WithEvents AnswerTimer As New Timer With {.Interval = 50}
     Private waited As Integer
+    Private ReadOnly settings() As Object = {LocalSettings.UseNco, LocalSettings.Log, LocalSettings.DebugLevel}
 
     Public Sub New()
         TestDatabase.OpenNew()
+        ' xunit runs a shadow copy of SAPSystem.dll, away from its data folder.
+        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         LocalSettings.Log = True
         LocalSettings.DebugLevel = 5
         NCoDestConnected = False
@@ -35,6 +38,10 @@ Public Class LogonTests
         forms.formConnections = Nothing
         forms.FormStart = Nothing
         Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Nothing)
+        LocalSettings.UseNco = settings(0)
+        LocalSettings.Log = settings(1)
+        LocalSettings.DebugLevel = settings(2)
+        server = New Sap
     End Sub
 
     ''' <summary>Runs act once on the next visible form of that name (or type name), in order.</summary>
@@ -252,7 +259,7 @@ Public Class LogonTests
     Public Sub PasswordListDeletesPasswordsAndConnectionsButKeepsConnectionOne()
         UseMode(True)
         For Each u As String In {User, "OTHERUSER"}
-            DBexecute("INSERT INTO connsap (client, applicationserver, sysnum, suser, lang, sappassword, pc) VALUES (?, ?, ?, ?, ?, ?, ?)", Client, Host, SysNr, u, "EN", AES_Encrypt("old", "<fallback-key>"), "0")
+            DBexecute("INSERT INTO connsap (client, applicationserver, sysnum, suser, lang, rout, sappassword, pc) VALUES (?, ?, ?, ?, ?, ?, ?, ?)", Client, Host, SysNr, u, "EN", "", AES_Encrypt("old", "<fallback-key>"), "0")
         Next
         Dim list = forms.formConnections
         list.Show()

@@ -1,10 +1,85 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub DbVersionCheckRuns()
+    Public Sub StartOpensTheDatabaseAndListsLinksAndQueries()
+        Dim file As String = TestDatabase.OpenNew()
+        DataBase.Execute("INSERT INTO links (linkname, destinationtable, destinationodbc) VALUES ('CUSTOMERS', 'ZCUST', 'DSN=dest;')")
+        DataBase.Execute("INSERT INTO query (queryname, query, destinationtable, odbc) VALUES ('ORDERS', 'ZORDERS', 'ZORD', 'DSN=dest;')")
+        DataBase.Close()
+        dbConnected = False
+        Global.mitatix.My.MySettings.Default.terms = "accept"
+
+        Dim start As New FormStart
+        start.Show()
+        Dim until As Date = Now.AddSeconds(20)
+        Do While start.DataGridViewQueries.Rows.Count = 0 AndAlso Now < until
+            Application.DoEvents()
+        Loop
+        start.Hide()
+        Global.mitatix.My.MyProject.Forms.FormNoActivation.Hide()
+
+        Assert.True(dbConnected)
+        Assert.Equal({"CUSTOMERS", "ZCUST", "DSN=dest;"}, start.DataGridViewDarstellung.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray())
+        Assert.Equal("ORDERS", start.DataGridViewQueries.Rows(0).Cells(0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub DbVersionCheckReportsAMissingColumn()
         TestDatabase.OpenNew()
         DbVersionCheck()
-        Funktionen.initialze()
-        Language.InitiateLanguage()
+        Assert.Empty(MissingColumnDictionary)
+        Assert.True(FieldOptionsEnabled)
+
+        DataBase.Execute("ALTER TABLE links DROP COLUMN checkupdate")
+        DataBase.Execute("DROP TABLE jobchains")
+        DbVersionCheck()
+        Assert.Equal({"checkupdate"}, MissingColumnDictionary("links").Keys.ToArray())
+        Assert.Contains("jobchains", MissingTableSet)
+        Assert.False(FieldOptionsEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub ParsenReplacesDateMacros()
+        LocalSettings.DateFormat = "yyyyMMdd"
+        LocalSettings.DateSFormat = "dd.MM.yyyy"
+        Assert.Equal("ERDAT >= '" & Today.ToString("yyyyMMdd") & "'", Parsen("ERDAT >= '#DATE'"))
+        Assert.Equal("D = '" & Today.ToString("dd.MM.yyyy") & "'", Parsen("D = '#SDATE'"))
+        Assert.Equal("ERDAT > '" & Today.AddDays(-7).ToString("yyyyMMdd") & "' AND X = 1", Parsen("ERDAT > '#(DATE-7)' AND X = 1"))
+        Assert.Equal("GJAHR = '" & (Today.Year + 1) & "'", Parsen("GJAHR = '#(YEAR+1)'"))
+        Assert.Equal("P = " & Today.AddMonths(-1).ToString("yyyyMM"), Parsen("P = #(SMYEAR-1)"))
+        Assert.Equal("Y = " & Today.Year, Parsen("Y = #YEAR"))
+        Assert.Equal("NAME = 'X'", Parsen("NAME = 'X'"))
+        Assert.Equal("", ReplaceDateParameter(Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub MitatixParameterReadsItsRowOrTheDefault()
+        TestDatabase.OpenNew()
+        Assert.Equal("CHAR", Funktionen.mitatix_parameter("SQL_CHAR", "CHAR"))
+        Assert.Null(Funktionen.mitatix_parameter("SQL_CHAR"))
+        DataBase.Execute("INSERT INTO mitatix_parameter (t3parameter, t3value) VALUES ('SQL_CHAR', 'VARCHAR')")
+        Assert.Equal("VARCHAR", Funktionen.mitatix_parameter("SQL_CHAR", "CHAR"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteLinkAndQueryRemoveTheirRows()
+        TestDatabase.OpenNew()
+        DataBase.Execute("INSERT INTO links (linkname) VALUES ('L1'), ('L2')")
+        DataBase.Execute("INSERT INTO fields (fieldname, sourcefield) VALUES ('L1', 'A'), ('L2', 'B')")
+        DataBase.Execute("INSERT INTO jobsteps (jobname, stepname) VALUES ('J', 'L1')")
+        DataBase.Execute("INSERT INTO query (query, queryname) VALUES ('Q1', 'Q1')")
+        DataBase.Execute("INSERT INTO queryfields (queryname, queryfield) VALUES ('Q1', 'F')")
+        DataBase.Execute("INSERT INTO queryfilter (query, selname) VALUES ('Q1', 'S')")
+        DataBase.Execute("INSERT INTO queryselectionfields (queryname, fieldname) VALUES ('Q1', 'S')")
+
+        deleteLink("L1")
+        deleteQuery("Q1")
+
+        Assert.Equal("L2", DataBase.Execute("SELECT linkname FROM links")("linkname").Value)
+        Assert.Equal(1, DataBase.Execute("SELECT * FROM fields").RecordCount)
+        Assert.Equal(0, DataBase.Execute("SELECT * FROM jobsteps").RecordCount)
+        For Each table As String In {"query", "queryfields", "queryfilter", "queryselectionfields"}
+            Assert.Equal(0, DataBase.Execute("SELECT * FROM " & table).RecordCount)
+        Next
     End Sub
 End Class
