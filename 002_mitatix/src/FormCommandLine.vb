@@ -42,7 +42,6 @@ Public Class FormCommandLine
                 AddText(translate("Chain Call Simulation Start."))
             Else
                 'Commandline - Start
-                FormStart.ShowInTaskbar = False
                 FormStart.TimerConnected.Enabled = False
                 FormStart.Opacity = 0
                 FormStart.Location = New Point(-1, -1)

@@ -313,7 +313,7 @@ Partial Module MainModule
             End If
         End If
         Try
-            DataBase.Execute("delete from query where query = '" & Replace(queryName, "'", "''") & "'")
+            DataBase.Execute("delete from query where queryname = '" & Replace(queryName, "'", "''") & "'")
             DataBase.Execute("delete from queryfields where queryname = '" & Replace(queryName, "'", "''") & "'")
             DataBase.Execute("delete from queryfilter where query = '" & Replace(queryName, "'", "''") & "'")
             DataBase.Execute("delete from queryselectionfields where queryname = '" & Replace(queryName, "'", "''") & "'")

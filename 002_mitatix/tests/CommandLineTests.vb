@@ -174,7 +174,7 @@ Public Class CommandLineTests
         Dim f = Run(link:="MISSING", display:=displaySwitch)
 
         Assert.Equal(staysOpen, f.Visible)
-        Assert.Equal(staysOpen, f.RichTextBox1.Text.EndsWith("Data transmission cancelled"))
+        Assert.Equal(Not staysOpen, f.IsDisposed)
         Assert.Contains("E|Update canceled, query is not defined.", Log())
     End Sub
 
@@ -198,7 +198,7 @@ Public Class CommandLineTests
         Assert.Equal({"10|T|True|COUNTRIES", "20|C|False|notepad"},
                      chains.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))))
         chains.btnRun.PerformClick()
-        Dim run = Application.OpenForms.OfType(Of Global.mitatix.FormCommandLine).Single()
+        Dim run = Application.OpenForms.OfType(Of Global.mitatix.FormCommandLine).Single(Function(x) Not x.IsDisposed)
         Assert.True(run.Visible)
         Assert.Contains("Chain Call Simulation Start." & vbCrLf & "Feature -c not supported for this license", run.RichTextBox1.Text)
         Assert.EndsWith("Chain Call Simulation finished.", run.RichTextBox1.Text)

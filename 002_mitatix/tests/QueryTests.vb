@@ -28,7 +28,8 @@ Public Class QueryTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         AnswerTimer.Dispose()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        ' Closing FormNoActivation without an activation ends the program.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is Global.mitatix.FormNoActivation).ToList
             f.Close()
         Next
         forms.FormQueryFilterAssistant = Nothing
