@@ -11,7 +11,7 @@ Public Class CommandLineTests
 
     Private ReadOnly forms As Global.mitatix.My.MyProject.MyForms = Global.mitatix.My.MyProject.Forms
     Private ReadOnly dest As String = TestDatabase.ConnectionFor(TestDatabase.NewDatabaseFile())
-    ''' <summary>Answers to the step dialog: the index of the step type to add, -1 for Cancel.</summary>
+    ''' <summary>Answers to the step dialog: the index of the step type to add, -1 for Cancel. A file dialog is accepted.</summary>
     Private ReadOnly stepAnswers As New Queue(Of Integer)
     Private WithEvents AnswerTimer As New Timer With {.Interval = 50}
 
@@ -27,7 +27,8 @@ Public Class CommandLineTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         AnswerTimer.Dispose()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        ' Closing FormNoActivation without an activation ends the program.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is Global.mitatix.FormNoActivation).ToList
             f.Close()
         Next
         forms.FormStart = Nothing
@@ -39,6 +40,8 @@ Public Class CommandLineTests
     End Sub
 
     Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick
+        Dim save = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "DialogForm")
+        If save IsNot Nothing Then save.AcceptButton.PerformClick()
         Dim f = Application.OpenForms.OfType(Of Global.mitatix.formJobStepAdd).FirstOrDefault(Function(x) x.Visible)
         If f Is Nothing OrElse stepAnswers.Count = 0 Then Return
         Dim answer As Integer = stepAnswers.Dequeue()
@@ -179,7 +182,7 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
-    Public Sub JobChainFormSavesStepsAndRunsTheChainInteractively()
+    Public Sub JobChainFormSavesStepsMakesItsLinkAndRunsItInteractively()
         AddCountryLink()
         stepAnswers.Enqueue(0) : stepAnswers.Enqueue(2)
         AnswerTimer.Start()
@@ -197,6 +200,11 @@ Public Class CommandLineTests
         chains.ComboBox1.SelectedIndex = 0
         Assert.Equal({"10|T|True|COUNTRIES", "20|C|False|notepad"},
                      chains.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))))
+        Dim link As String = Path.Combine(Path.GetTempPath(), "mitatix-test-" & Guid.NewGuid().ToString("N"))
+        chains.SaveShortCut.FileName = link
+        chains.btnLink.PerformClick()
+        Assert.Contains("Arguments=-C JOB1", File.ReadAllLines(link & ".lnk"))
+        File.Delete(link & ".lnk")
         chains.btnRun.PerformClick()
         Dim run = Application.OpenForms.OfType(Of Global.mitatix.FormCommandLine).Single(Function(x) Not x.IsDisposed)
         Assert.True(run.Visible)

@@ -164,9 +164,7 @@ Namespace ADODB
                 Case -5, -25 : ct = -25         ' bigint -> SQL_C_SBIGINT
                 Case -7 : ct = -7               ' bit
                 Case 6, 7, 8 : ct = 8           ' float, real, double -> SQL_C_DOUBLE
-                Case 9, 91 : ct = 91            ' date
                 Case 10, 92 : ct = 92           ' time
-                Case 11, 93 : ct = 93           ' timestamp
                 Case -2, -3, -4 : ct = -2       ' binary
                 Case Else : ct = -8             ' text, decimal and the rest as SQL_C_WCHAR
             End Select
@@ -182,10 +180,7 @@ Namespace ADODB
                 Case -25 : Return BitConverter.ToInt64(buf, 0)
                 Case -7 : Return buf(0) <> 0
                 Case 8 : Return If(sqlType = 7, CObj(CSng(BitConverter.ToDouble(buf, 0))), BitConverter.ToDouble(buf, 0))
-                Case 91 : Return New DateTime(BitConverter.ToInt16(buf, 0), BitConverter.ToUInt16(buf, 2), BitConverter.ToUInt16(buf, 4))
                 Case 92 : Return New DateTime(1899, 12, 30, BitConverter.ToUInt16(buf, 0), BitConverter.ToUInt16(buf, 2), BitConverter.ToUInt16(buf, 4))
-                Case 93 : Return New DateTime(BitConverter.ToInt16(buf, 0), BitConverter.ToUInt16(buf, 2), BitConverter.ToUInt16(buf, 4),
-                                              BitConverter.ToUInt16(buf, 6), BitConverter.ToUInt16(buf, 8), BitConverter.ToUInt16(buf, 10)).AddTicks(BitConverter.ToUInt32(buf, 12) \ 100)
             End Select
             ' Text and binary come in pieces of at most one buffer.
             Dim bytes As New IO.MemoryStream, room = buf.Length - If(ct = -8, 2, 0)
@@ -201,6 +196,12 @@ Namespace ADODB
             If sqlType = 2 OrElse sqlType = 3 Then
                 Dim d As Decimal
                 If Decimal.TryParse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then Return d
+            End If
+            ' Dates and timestamps come as text: a value the database holds in another form (such
+            ' as 20210315 in a SQLite DATE column) reads as it stands instead of as NULL.
+            If sqlType = 9 OrElse sqlType = 91 OrElse sqlType = 11 OrElse sqlType = 93 Then
+                Dim dt As DateTime
+                If DateTime.TryParse(s, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then Return dt
             End If
             Return s
         End Function
