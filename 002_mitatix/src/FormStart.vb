@@ -33,13 +33,14 @@ Public Class FormStart
         started = True
         Language.InitiateLanguage()
 
-        If My.Settings.terms <> "accept" Then
-            FormDisclaimer.ShowDialog()
-        End If
-
         ReadCommandLine(My.Application.CommandLineArgs)
         Dim commandLineRun As Boolean = Commandlinelinkname <> "" Or Commandlinequery <> "" Or CommandlineCHAINname <> ""
         Background = commandLineRun
+
+        ' A command-line run needs no user, so only a user's start asks for the terms.
+        If My.Settings.terms <> "accept" And Not commandLineRun Then
+            FormDisclaimer.ShowDialog()
+        End If
 
         Try
             DataBase.Open(LocalSettings.ConnectionString)
