@@ -331,7 +331,7 @@ Partial Class FormStart
         '
         Me.ComboLanguage.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboLanguage.Items.AddRange(New Object() {"EN", "DE"})
-        Me.ComboLanguage.Location = New System.Drawing.Point(505, 355)
+        Me.ComboLanguage.Location = New System.Drawing.Point(380, 352)
         Me.ComboLanguage.Name = "ComboLanguage"
         Me.ComboLanguage.Size = New System.Drawing.Size(50, 21)
         Me.ComboLanguage.TabIndex = 12
