@@ -16,7 +16,6 @@ Public Class CommandLineTests
     Private WithEvents AnswerTimer As New Timer With {.Interval = 50}
 
     Public Sub New()
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         TestDatabase.OpenNew()
         DbVersionCheck()
         LocalSettings.Display = "-display"
@@ -36,7 +35,6 @@ Public Class CommandLineTests
         If Not LocalSettings.UseNco Then server.Disconnect()
         LocalSettings.UseNco = False
         NCoDestConnected = False
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Nothing)
     End Sub
 
     Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick

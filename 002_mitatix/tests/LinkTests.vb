@@ -18,7 +18,6 @@ Public Class LinkTests
 
     ''' <summary>Fresh configuration database, logged on to the stand-in's client 100 with the saved logon data.</summary>
     Private Sub Logon(useNco As Boolean)
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         TestDatabase.OpenNew()
         DbVersionCheck()
         LocalSettings.UseNco = useNco

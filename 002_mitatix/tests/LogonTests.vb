@@ -19,8 +19,6 @@ Public Class LogonTests
 
     Public Sub New()
         TestDatabase.OpenNew()
-        ' xunit runs a shadow copy of SAPSystem.dll, away from its data folder.
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         LocalSettings.Log = True
         LocalSettings.DebugLevel = 5
         NCoDestConnected = False

@@ -15,8 +15,6 @@ Public Class QueryTests
     Public Sub New()
         TestDatabase.OpenNew()
         DbVersionCheck()
-        ' The test runner loads SAPSystem.dll from a shadow copy, away from its data folder.
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         LocalSettings.UseNco = True
         Dim p As New RfcConfigParameters
         p("NAME") = "QueryTests" : p("ASHOST") = "sapserver" : p("SYSNR") = "00"
@@ -36,7 +34,6 @@ Public Class QueryTests
         forms.FormQueryStructure = Nothing
         forms.FormCreate = Nothing
         forms.FormStart = Nothing
-        Environment.SetEnvironmentVariable("SAPSYSTEM_DATA", Nothing)
         LocalSettings.UseNco = False
         NCoDest = Nothing
     End Sub
