@@ -1,8 +1,8 @@
 #!/usr/bin/env bash
 # Sets up what mitatix finds on a prepared PC: the configuration database (from src/mitatix.sql,
 # at $MITATIX_DB or ~/.config/mitatix/mitatix.db) with the ODBC data source "mitatix" when
-# missing, Mono's registry entries for the data source list and the SAP connector stand-in, and a
-# desktop folder for desktop links.
+# missing, Mono's registry entries for the data source list and the SAP connector stand-in, a
+# desktop folder for desktop links, and the dialog font (Microsoft Sans Serif as Liberation Sans).
 set -euo pipefail
 root="$(cd "$(dirname "$0")/.." && pwd)"
 db="${MITATIX_DB:-$HOME/.config/mitatix/mitatix.db}"
@@ -20,3 +20,7 @@ mkdir -p "$nco"
 printf '<values>\n<value name="DisplayName" type="string">SAP .NET Connector 3.1 for x64 (stand-in)</value>\n</values>\n' > "$nco/values.xml"
 
 mkdir -p "$HOME/Desktop"
+# Windows' dialog font: the forms are laid out for Microsoft Sans Serif, whose metrics Liberation Sans has.
+fc="${XDG_CONFIG_HOME:-$HOME/.config}/fontconfig/conf.d"
+mkdir -p "$fc"
+printf '<?xml version="1.0"?>\n<!DOCTYPE fontconfig SYSTEM "fonts.dtd">\n<fontconfig>\n<alias binding="same">\n<family>Microsoft Sans Serif</family>\n<prefer><family>Liberation Sans</family></prefer>\n</alias>\n</fontconfig>\n' > "$fc/60-mitatix-dialog-font.conf"

@@ -357,6 +357,8 @@ Public Class Form1
                 Directory.CreateDirectory(currnetDirectory)
             End If
             lblPath.Text = currnetDirectory
+            currentDependenciesPath = Path.Combine(currnetDirectory, "mitatixDependencies.xml")
+            currentFilesStatus = ReadDependenciesFromFile(currentDependenciesPath)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currnetDirectory)
         End If
 

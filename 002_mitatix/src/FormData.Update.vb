@@ -40,6 +40,7 @@ Partial Public Class FormData
                 If .Visible AndAlso .CurrentStep = FormWizard.Steps.Run Then
                     .CurrentStep = FormWizard.Steps.Finished
                     .ButtonFinished.Enabled = True
+                    .TextBoxTableCall.Text = """" & Application.ExecutablePath & """ -link " & iName.ToUpper & " -display true"
                 End If
             End With
         Finally

@@ -148,7 +148,7 @@ Public Class FormEditTrigger
                     Next
                     tr.DaysOfWeek = CType(days, DaysOfTheWeek)
                 Case "Monthly"
-                    tr.DaysOfMonth = C("TextBox" & p & "Days").Text.Split({" "c, ","c, ";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) CInt(s)).ToArray()
+                    tr.DaysOfMonth = CStr(C("TextBox" & p & "Days").Text).Split({" "c, ","c, ";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) CInt(s)).ToArray()
                 Case "Daily"
                     tr.DaysInterval = CShort(C("NumericUpDown" & p & "DayInterval").Value)
             End Select

@@ -69,10 +69,10 @@ Public Class FormStart
                 LMsgBox("Please register mitatix to enable background processing!", LogTypes.LogTypeError)
                 End
             End If
-            ' Out of sight until FormNoActivation starts the program or activates it; Hide runs once
-            ' the window is shown, where the window system ignores Opacity.
+            ' Unregistered until an activation, and out of sight until FormNoActivation starts the
+            ' program or activates it: Shown hides it, where the window system ignores Opacity.
+            isUnregistered = True
             Me.Opacity = 0
-            Me.BeginInvoke(New MethodInvoker(AddressOf Hide))
             StartOverview()
             FormNoActivation.Show()
             Return
@@ -88,6 +88,10 @@ Public Class FormStart
         End If
 
         StartOverview()
+    End Sub
+
+    Private Sub FormStart_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        If isUnregistered Then Hide()
     End Sub
 
     Private Sub StartOverview()

@@ -160,6 +160,7 @@ Public Class LinkTests
         Assert.Equal({"0000001000", "0000001001", "0000001002", "0000001003", "0000001004"}, Column("SELECT KUNNR FROM ZCUST ORDER BY KUNNR"))
         Assert.Equal({"Berlin", "Berlin", "Dublin", "Hamburg", "Wien"}, Column("SELECT ORT01 FROM ZCUST ORDER BY ORT01"))
         Assert.True(Forms.FormStart.DefaultWizard.ButtonFinished.Enabled)
+        Assert.Equal("""" & Application.ExecutablePath & """ -link CUSTOMERS -display true", Forms.FormStart.DefaultWizard.TextBoxTableCall.Text)
     End Sub
 
     <Fact>

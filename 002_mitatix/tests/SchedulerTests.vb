@@ -32,15 +32,16 @@ Public Class SchedulerTests
         Return New TaskService().GetTask("MITATIX UPDATE SAMPLE")
     End Function
 
-    ''' <summary>Create one in FormAddSchedule: the link offered from FormStart's grid, one new trigger, Save.</summary>
-    Private Sub AddScheduleForSample()
+    ''' <summary>Create one in FormAddSchedule: the link offered from FormStart's grid, one new trigger (as set in
+    ''' FormEditTrigger by edit, if given), Save.</summary>
+    Private Sub AddScheduleForSample(Optional edit As Action(Of Global.mitatix.FormEditTrigger) = Nothing)
         forms.FormStart.RefreshData(Global.mitatix.FormStart.RefreshDataType.Links)
         Dim add = forms.FormAddSchedule
         add.Show()
         add.ComboBoxLinks.SelectedItem = "Sample"
         add.TabControl1.SelectedTab = add.TabPageTriggers
         add.ButtonAddTrigger.PerformClick()
-        forms.FormEditTrigger.Close()
+        If edit Is Nothing Then forms.FormEditTrigger.Close() Else edit(forms.FormEditTrigger)
         add.ButtonSave.PerformClick()
     End Sub
 
@@ -119,6 +120,19 @@ Public Class SchedulerTests
         Assert.Equal(DaysOfTheWeek.Monday Or DaysOfTheWeek.Friday, w.DaysOfWeek)
         Assert.Equal(Today.AddHours(6.5), w.StartBoundary)
         Assert.Contains("Monday, Friday", ov.ListView1.Items(0).SubItems(2).Text)
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyTriggerIsSavedWithItsDaysAndListed()
+        AddScheduleForSample(Sub(et)
+                                 et.TabControl1.SelectedTab = et.TabPageMonthly
+                                 et.TabPageMonthly.Controls("TextBoxTabPageMonthlyDays").Text = "1, 15"
+                                 CType(et.TabPageMonthly.Controls("ButtonTabPageMonthlySave"), Button).PerformClick()
+                             End Sub)
+
+        Assert.Equal({1, 15}, Assert.IsType(Of MonthlyTrigger)(StoredTask().Definition.Triggers.Single()).DaysOfMonth)
+        forms.FormSchedulerOverview.ReadTasks()
+        Assert.Contains("on day(s) 1, 15", forms.FormSchedulerOverview.ListView1.Items(0).SubItems(2).Text)
     End Sub
 
     <Fact>

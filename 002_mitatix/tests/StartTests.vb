@@ -24,6 +24,45 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub UnlicensedStartKeepsTheWindowHiddenAndUnregisteredPastAStartMessage()
+        TestDatabase.OpenNew()
+        DataBase.Close()
+        Global.mitatix.My.MySettings.Default.terms = "accept"
+        LocalSettings.AutoLogin = True
+        LocalSettings.UseNco = False
+        Dim messages As Integer = 0
+        Dim answer As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible And x.GetType.Name = "MessageBoxForm").ToList
+                                        messages += 1
+                                        m.Close()
+                                    Next
+                                End Sub
+        Dim noActivation As Form = Global.mitatix.My.MyProject.Forms.FormNoActivation
+        Dim start As New FormStart
+        Try
+            start.Show()
+            Dim until As Date = Now.AddSeconds(20)
+            Do Until noActivation.Visible OrElse Now > until
+                Application.DoEvents()
+            Loop
+            until = Now.AddSeconds(1)
+            Do While Now < until
+                Application.DoEvents()
+            Loop
+            Assert.Equal(1, messages)
+            Assert.True(noActivation.Visible)
+            Assert.False(start.Visible)
+            Assert.True(start.isUnregistered)
+        Finally
+            answer.Dispose()
+            LocalSettings.AutoLogin = False
+            noActivation.Hide()
+            start.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DbVersionCheckReportsAMissingColumn()
         TestDatabase.OpenNew()
         DbVersionCheck()
