@@ -506,17 +506,17 @@ Partial Public Class FormData
 
                     Next
 
-                    If Not String.IsNullOrEmpty(PostSQLStatement) Then
-                        Try
-                            DestinationConn.Execute(Parsen(PostSQLStatement)) ''Exec Post SQL statement
-                        Catch ex As Exception
-                            ExceptionTableEntry(exTable, ex, True)
-                        End Try
-                    End If
-
-                    If inTransaction Then DestinationConn.CommitTrans()
-
                 End If
+
+                If Not String.IsNullOrEmpty(PostSQLStatement) Then
+                    Try
+                        DestinationConn.Execute(Parsen(PostSQLStatement)) ''Exec Post SQL statement
+                    Catch ex As Exception
+                        ExceptionTableEntry(exTable, ex, True)
+                    End Try
+                End If
+
+                If inTransaction Then DestinationConn.CommitTrans()
 
                 DestinationConn.Close()
 

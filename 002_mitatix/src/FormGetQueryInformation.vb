@@ -63,7 +63,7 @@ Public Class FormGetQueryInformation
                 a.Add(name)
                 DBexecute(sql, a.ToArray)
                 DBexecute("DELETE FROM queryfields WHERE queryname = ?", name)
-                DBexecute("DELETE FROM queryselectionfields WHERE queryname = ?", name)
+                If selectionFields.Count > 0 Then DBexecute("DELETE FROM queryselectionfields WHERE queryname = ?", name) ' kept when none were read (SAP GUI)
             Else
                 a.AddRange(New Object() {name, QueryName, UserGroup})
                 Dim sql As String = "INSERT INTO query (queryname, query, groupname, variant, xWORKSPACE, dbacc, functionmodule, active, connsap_id) VALUES (?, ?, ?, " & SqlArg(QueryVariant, a) & ", " & SqlArg(flagWORKSPACE, a) & ", ?, ?, ?, ?)"

@@ -46,7 +46,10 @@ Public Class FormQueryFilterAssistant
                 Dim a As New List(Of Object) From {queryName, selname, If(kinds.ContainsKey(selname), kinds(selname), "S")}
                 Dim sql As String = "INSERT INTO queryfilter (query, selname, k, s, op, low, high) VALUES (?, ?, ?"
                 For c As Integer = 1 To 4
-                    sql &= ", " & FormGetQueryInformation.SqlArg(Convert.ToString(r.Cells(c).Value), a)
+                    ' A sign or option left empty gets the defaults of DefaultValuesNeeded, which Mono does not raise.
+                    Dim v As String = Convert.ToString(r.Cells(c).Value)
+                    If v = "" AndAlso c < 3 Then v = If(c = 1, "I", "EQ")
+                    sql &= ", " & FormGetQueryInformation.SqlArg(v, a)
                 Next
                 sql &= ")"
                 DBexecute(sql, a.ToArray)

@@ -236,7 +236,7 @@ Public Class FormQueryStructure
         DataGridView2.Rows.Clear()
         Dim temp As ADODB.Recordset = DataBase.Execute("SELECT * FROM queryfilter WHERE query = '" & SqlText(TextBoxLinkName.Text) & "';")
         If temp.RecordCount > 0 Then
-            DataGridView2.RowCount = temp.RecordCount
+            DataGridView2.Rows.Add(temp.RecordCount)
             temp.MoveFirst()
             For i = 0 To temp.RecordCount - 1
                 DataGridView2.Rows(i).Cells(0).Value = temp.Fields("selname").Value
@@ -367,7 +367,7 @@ Public Class FormQueryStructure
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateLink.Click
         SaveShortCut.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        SaveShortCut.Filter = "(*.lnk)|Link File"
+        SaveShortCut.Filter = "Link File (*.lnk)|*.lnk"
         If SaveShortCut.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim filepath As String = SaveShortCut.FileName
             If Not filepath.ToLower.EndsWith(".lnk") Then

@@ -36,10 +36,15 @@ Public Class QueryTests
         forms.FormStart = Nothing
         LocalSettings.UseNco = False
         NCoDest = Nothing
+        Background = True
+        server.Disconnect()
     End Sub
 
-    ''' <summary>Runs FormCreate's SQL as soon as its dialog is up.</summary>
+    ''' <summary>Answers a message box Yes; runs FormCreate's SQL as soon as its dialog is up.</summary>
     Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick
+        For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList
+            m.DialogResult = DialogResult.Yes
+        Next
         Dim f = Application.OpenForms.OfType(Of Global.mitatix.FormCreate).FirstOrDefault(Function(x) x.Visible)
         If f Is Nothing Then Return
         AnswerTimer.Stop()
@@ -132,16 +137,34 @@ Public Class QueryTests
         qs.Button4.PerformClick()
         Dim fa = forms.FormQueryFilterAssistant
         Assert.Equal({"KUNNR", "ORT01", "ERDAT"}, fa.ColumnField.Items.Cast(Of String))
-        fa.DataGridView1.Rows.Add("ORT01", "I", "EQ", "Berlin", "")
+        fa.DataGridView1.Rows.Add("ORT01", Nothing, Nothing, "Berlin", "")
         fa.DataGridView1.Rows.Add("KUNNR", "E", "BT", "0000001002", "0000001003")
         fa.ButtonSave.PerformClick()
 
         Assert.Equal({"ORT01|S|I|EQ|Berlin|", "KUNNR|S|E|BT|0000001002|0000001003"}, Rows("SELECT selname, k, s, op, low, high FROM queryfilter WHERE query = ? ORDER BY ID", "ZCUSTLIST"))
-        Assert.Equal(2, qs.DataGridView2.RowCount)
+        Assert.Equal({"ORT01", "KUNNR"}, qs.DataGridView2.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Dim grid = Run("ZCUSTLIST", False).DataGridView
         Assert.Equal(1, grid.RowCount)
         Assert.Equal("0000001000", grid.Rows(0).Cells("KUNNR").Value)
         Assert.Equal("Berlin", grid.Rows(0).Cells("ORT01").Value)
+    End Sub
+
+    <Fact>
+    Public Sub StructureFetchedAgainInSapGuiModeKeepsTheQueryRunnableWithItsFilter()
+        GetStructure("ZCUSTLIST", "")
+        DBexecute("INSERT INTO queryfilter (query, selname, k, s, op, low, high) VALUES (?, ?, ?, ?, ?, ?, '')", "ZCUSTLIST", "ORT01", "S", "I", "EQ", "Berlin")
+        DBexecute("UPDATE connsap SET sappassword = ?, lang = ?, pc = ? WHERE id = ?", AES_Encrypt("Secret1", "test123"), "EN", "0", 1)
+        LocalSettings.UseNco = False
+        Assert.True(server.Connect(True, True, 1))
+        Background = False
+        AnswerTimer.Start()
+        GetStructure("ZCUSTLIST", "")
+        Background = True
+
+        Assert.Equal({"ERDAT", "KUNNR", "ORT01"}, Rows("SELECT fieldname FROM queryselectionfields WHERE queryname = ? ORDER BY fieldname", "ZCUSTLIST"))
+        Dim grid = Run("ZCUSTLIST", False).DataGridView
+        Assert.Equal(2, grid.RowCount)
+        Assert.All(grid.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal("Berlin", r.Cells("ORT01").Value))
     End Sub
 
     <Fact>
@@ -156,14 +179,17 @@ Public Class QueryTests
     End Sub
 
     <Fact>
-    Public Sub KeyUpdateRewritesExistingRowsInsteadOfAddingThem()
+    Public Sub KeyUpdateInATransactionRewritesExistingRowsAndRunsTheSqlAfter()
         GetStructure("ZORDERS", "Y2023", skip:="MENGE")
         Dim qs = EditAndCreateTable("ZORDERS", "ORDERS")
         qs.DataGridView1.Item(3, 0).Value = True
         qs.CheckBoxCheckUpdate.Checked = True
+        qs.CheckBoxTransactional.Checked = True
+        qs.TextBoxSQLafter.Text = "INSERT INTO RUNLOG SELECT COUNT(*) FROM ORDERS"
         qs.ButtonApply.PerformClick()
         Dim conn As New ADODB.Connection
         conn.Open(dest)
+        conn.Execute("CREATE TABLE RUNLOG (N INTEGER)")
         conn.Execute("INSERT INTO ORDERS (VBELN, KUNNR, AUDAT, NETWR, WAERK) VALUES ('0000500003', '0000001000', '01.06.2023', '1.00', 'USD')")
         conn.Close()
 
@@ -172,6 +198,7 @@ Public Class QueryTests
 
         Assert.Equal({"0000500002|0000001001|10.01.2023|350.50|EUR", "0000500003|0000001000|01.06.2023|8900.00|EUR", "0000500004|0000001002|30.11.2023|75.25|EUR"},
                      DestRows("SELECT * FROM ORDERS ORDER BY VBELN"))
+        Assert.Equal({"3", "3"}, DestRows("SELECT N FROM RUNLOG"))
     End Sub
 
     <Fact>
