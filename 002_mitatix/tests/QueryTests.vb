@@ -42,7 +42,7 @@ Public Class QueryTests
 
     ''' <summary>Answers a message box Yes; runs FormCreate's SQL as soon as its dialog is up.</summary>
     Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick
-        For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList
+        For Each m As Form In TestDatabase.VisibleMessageBoxes()
             m.DialogResult = DialogResult.Yes
         Next
         Dim f = Application.OpenForms.OfType(Of Global.mitatix.FormCreate).FirstOrDefault(Function(x) x.Visible)

@@ -1,5 +1,13 @@
 Public Class StartTests
 
+    ''' <summary>Runs the message loop until done answers True, or for the given seconds at the most.</summary>
+    Private Shared Sub DoEventsUntil(done As Func(Of Boolean), seconds As Double)
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+        Loop
+    End Sub
+
     <Fact>
     Public Sub StartOpensTheDatabaseAndListsLinksAndQueries()
         Dim file As String = TestDatabase.OpenNew()
@@ -11,10 +19,7 @@ Public Class StartTests
 
         Dim start As New FormStart
         start.Show()
-        Dim until As Date = Now.AddSeconds(20)
-        Do While start.DataGridViewQueries.Rows.Count = 0 AndAlso Now < until
-            Application.DoEvents()
-        Loop
+        DoEventsUntil(Function() start.DataGridViewQueries.Rows.Count > 0, 20)
         start.Hide()
         Global.mitatix.My.MyProject.Forms.FormNoActivation.Hide()
 
@@ -33,7 +38,7 @@ Public Class StartTests
         Dim messages As Integer = 0
         Dim answer As New Timer With {.Interval = 50, .Enabled = True}
         AddHandler answer.Tick, Sub()
-                                    For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible And x.GetType.Name = "MessageBoxForm").ToList
+                                    For Each m As Form In TestDatabase.VisibleMessageBoxes()
                                         messages += 1
                                         m.Close()
                                     Next
@@ -42,14 +47,8 @@ Public Class StartTests
         Dim start As New FormStart
         Try
             start.Show()
-            Dim until As Date = Now.AddSeconds(20)
-            Do Until noActivation.Visible OrElse Now > until
-                Application.DoEvents()
-            Loop
-            until = Now.AddSeconds(1)
-            Do While Now < until
-                Application.DoEvents()
-            Loop
+            DoEventsUntil(Function() noActivation.Visible, 20)
+            DoEventsUntil(Function() False, 1)
             Assert.Equal(1, messages)
             Assert.True(noActivation.Visible)
             Assert.False(start.Visible)

@@ -33,4 +33,9 @@ Public Module TestDatabase
         Language.InitiateLanguage()
         Return file
     End Function
+
+    ''' <summary>The message boxes (MsgBox, MessageBox.Show) open on screen now.</summary>
+    Public Function VisibleMessageBoxes() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm").ToList
+    End Function
 End Module
