@@ -348,17 +348,17 @@ Public Class FormCommandLine
                             End If
                         End If
 
-                        isOK = dataRFC.Add(rs("rfc_read_table").Value)
+                        isOK = dataRFC.Add(If(IsDBNull(rs("rfc_read_table").Value), "rfc_read_table", rs("rfc_read_table").Value))
 
                         If isOK Then
                             If IsDBNull(rs("filter").Value) Then
                                 filter = ""
                             Else
-                                filter = rs("filter").Value
+                                filter = ReplaceDateParameter(rs("filter").Value)
                             End If
 
 
-                            RFCParams = dataRFC.SetParamsList(rs("sourcetable").Value, " ", rsFields, filter, 0, 0)
+                            RFCParams = dataRFC.SetParamsList(rs("sourcetable").Value, " ", rsFields, filter, maxrecords, maxrecords * NoOfStep)
 
                             If DisplayForm = True Then
                                 FillDataGridViewWithDictionarylist(DataGridView1, RFCParams, True, False)
@@ -397,7 +397,7 @@ NextStep:
 
                     Dim bUpdate_Dest As String = Update_Dest(linkname, RFCParams, startodbc, flag)
 
-                    If maxrecords < 2 Then
+                    If NoOfPages < 2 Then
                         LogEntry("Commandline finished, link name: '" & linkname & "' " & bUpdate_Dest, LogTypes.LogTypInformation, False, "", "")
                     Else
                         LogEntry("Commandline finished step " & NoOfStep & " of total: " & NoOfPages & ", link name: '" & linkname & "' " & bUpdate_Dest, LogTypes.LogTypInformation, False, "", "")
@@ -407,15 +407,15 @@ NextStep:
 
                     NoOfStep += 1
                     If DisplayForm Then Cursor.Current = Cursors.Default
-                    ' Disconnects only when running inside a chain without NCo.
-                    If Not LocalSettings.UseNco And Not CHAINname = "" Then
+                    ' Disconnects only when running inside a chain without NCo, after the last page.
+                    If Not LocalSettings.UseNco And Not CHAINname = "" And NoOfStep >= NoOfPages Then
                         server.Disconnect()
                     End If
 
 
                     ' NoOfStep was already incremented, so from here it counts finished pages.
                     If bUpdate_Dest.Equals(String.Empty) Then
-                        If maxrecords < 2 Then
+                        If NoOfPages < 2 Then
                             AddText(translate("Link ") & "'" & linkname & "'" & translate(" finished successfully."), True)
                             Return True
                         ElseIf (NoOfStep > NoOfPages) Then
@@ -426,9 +426,8 @@ NextStep:
                     Else
                         AddText(bUpdate_Dest)
 
-                        ' A maxrecords of 0 or 1 ends the link after this first pass, whatever
-                        ' NoOfPages is.
-                        If maxrecords < 2 Or NoOfStep > NoOfPages Then Return False
+                        ' A single page ends the link after this first pass.
+                        If NoOfPages < 2 Or NoOfStep > NoOfPages Then Return False
 
                         ' An error text starting with "ErrorCode" stops the remaining pages; any
                         ' other error text lets the next page run.
@@ -452,14 +451,14 @@ NextStep:
             Dim tcommand = Parsen(commandName)
 
             AddText(translate("Execute command: " & tcommand), True)
-            Dim test As String() = commandName.Split(" ")
+            Dim test As String() = tcommand.Split(" ")
 
             If test.Count > 1 Then
                 ' Splits at the first space: "app.exe -a -b" starts "app.exe" with arguments "-a
                 ' -b".
-                System.Diagnostics.Process.Start(test(0), commandName.Substring(test(0).Length + 1))
+                System.Diagnostics.Process.Start(test(0), tcommand.Substring(test(0).Length + 1))
             Else
-                System.Diagnostics.Process.Start(commandName)
+                System.Diagnostics.Process.Start(tcommand)
             End If
 
             ' Process.Start does not wait, so True means the process was started, not that it

@@ -136,6 +136,34 @@ Public Class CommandLineTests
         Assert.False(f.Visible)
     End Sub
 
+    <Theory>
+    <InlineData(False, 2, False)>
+    <InlineData(False, 0, True)>
+    <InlineData(True, 1, False)>
+    Public Sub LinkRunWritesEachRowOncePageByPageWithTheDefaultFunction(useNco As Boolean, maxrecords As Integer, noFunction As Boolean)
+        SaveLogon(useNco)
+        AddCountryLink()
+        DBexecute("UPDATE links SET maxrecords = ?", maxrecords)
+        If noFunction Then DataBase.Execute("UPDATE links SET rfc_read_table = NULL")
+
+        Run(link:="COUNTRIES")
+
+        Assert.Equal({"AT|Austria", "DE|Germany", "IE|Ireland"}, DestRows("SELECT * FROM COUNTRY ORDER BY LAND1"))
+    End Sub
+
+    <Fact>
+    Public Sub ClassicLinkRunResolvesEveryDateParameterOfTheFilter()
+        SaveLogon(False)
+        DBexecute("INSERT INTO links (linkname, sourcetable, destinationtable, destinationodbc, active, rfc_read_table, connsap_id, transact, checkupdate, updatemode, maxrecords, filter) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
+                  "CUSTOMERS", "ZCUSTOMER", "CUSTOMER", dest, "1", "RFC_READ_TABLE", 1, "0", "0", "Default", 0, "ERDAT >= '#(YEAR-30)0101' AND ERDAT < '#(YEAR+1)0101'")
+        DBexecute("INSERT INTO fields (fieldname, sourcefield, destinationfield, length, typ, iskey, senddefault) VALUES (?, ?, ?, ?, ?, ?, ?)", "CUSTOMERS", "KUNNR", "KUNNR", 10, "C", "0", "0")
+        DestExecute("CREATE TABLE CUSTOMER (KUNNR VARCHAR(10))")
+
+        Run(link:="CUSTOMERS")
+
+        Assert.Equal(5, DestRows("SELECT * FROM CUSTOMER").Count)
+    End Sub
+
     <Fact>
     Public Sub QueryRunWritesTheListOfTheVariantIntoTheDestination()
         SaveLogon(True)
