@@ -49,8 +49,8 @@ Module Funktionen
         End If
     End Function
     Function mitatix_parameter(ByVal t3parameter As String) As String
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             rs = DataBase.Execute("SELECT * FROM mitatix_parameter WHERE t3parameter = '" & Replace(t3parameter, "'", "''") & "';")
             If rs.RecordCount = 1 Then
                 rs.MoveFirst()
@@ -60,6 +60,8 @@ Module Funktionen
             End If
         Catch ex As Exception
             Return Nothing
+        Finally
+            If Not rs Is Nothing Then rs.Close()
         End Try
     End Function
     Function Truncate(ByVal value As String, ByVal length As Integer) As String
@@ -89,21 +91,21 @@ End Module
             <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=33)> Public key As String
             <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=513)> Public message As String
         End Structure
-        Public Declare Function RfcOpenEx Lib "librfc32.dll" (ByVal ConString As String, ByRef RfcError As RFC_ERROR_INFO_EX) As Long
+        Public Declare Function RfcOpenEx Lib "librfc32.dll" (ByVal ConString As String, ByRef RfcError As RFC_ERROR_INFO_EX) As Integer
 
         'Definition der RFC-Funktion
 
-        Public Declare Function RfcAllocParamSpace Lib "librfc32.dll" (ByVal ExportCount As Long, ByVal ImportCount As Long, ByVal TableCount As Long) As Long
-        Public Declare Function RfcAddExportParam Lib "librfc32.dll" (ByVal hSpace As Long, ByVal ParamNo As Long, ByVal ParamName As String, ByVal nlen As Long, ByVal ParamType As Long, ByVal leng As Long, ByVal param As String) As Long
+        Public Declare Function RfcAllocParamSpace Lib "librfc32.dll" (ByVal ExportCount As Integer, ByVal ImportCount As Integer, ByVal TableCount As Integer) As Integer
+        Public Declare Function RfcAddExportParam Lib "librfc32.dll" (ByVal hSpace As Integer, ByVal ParamNo As Integer, ByVal ParamName As String, ByVal nlen As Integer, ByVal ParamType As Integer, ByVal leng As Integer, ByVal param As String) As Integer
 
         Public Function Connect(ByVal UserName As String, ByVal Password As String, ByVal AppServer As String, ByVal SysNum As String, ByVal Mandant As String) As String
 
-            Dim lngRfcOpen As Long
+            Dim lngRfcOpen As Integer
             Dim ui As RFC_ERROR_INFO_EX
             ui = New RFC_ERROR_INFO_EX
 
             Dim ConString As String
-            ConString = "ASHOST=" & AppServer & " SYSNR=" & SysNum & " CLIENT" & Mandant & " USER=" & UserName & " PASSWD=" & Password & " LANG=D"
+            ConString = "ASHOST=" & AppServer & " SYSNR=" & SysNum & " CLIENT=" & Mandant & " USER=" & UserName & " PASSWD=" & Password & " LANG=D"
             ui.message = ""
             ui.key = ""
             lngRfcOpen = RfcOpenEx(ConString, ui)
@@ -114,6 +116,7 @@ End Module
                     BMsgBox("Login erfolgreich", MsgBoxStyle.OkOnly, Nothing)
             End Select
             BMsgBox(lngRfcOpen.ToString(), MsgBoxStyle.OkOnly, Nothing)
+            If lngRfcOpen = 0 Then Return RFC_FAILURE
             Return RFC_OK
         End Function
 

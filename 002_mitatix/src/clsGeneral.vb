@@ -82,6 +82,7 @@ Public Class clsGetNumberOfEntries
 
       Dim lTmp
       lTmp = msapRFC.Tables("IT_TABLES")
+      lTmp.Rows.RemoveAll()
       lTmp.Rows.add()
       lTmp.Rows(1).Value(1) = TableName
       msapRFC.Call()

@@ -8,7 +8,7 @@ Public Class clsRFC
     Private msapRFCC As Object                      'As SAPLogonCtrl.SAPFunctionsControl <- control
 
     ' Events
-    Public Event FetchInProgress(ByVal lngRecord As Long, ByVal blnCancel As Boolean)
+    Public Event FetchInProgress(ByVal lngRecord As Long, ByRef blnCancel As Boolean)
     Public Event FetchComplete(ByVal lngRecords As Long)
     Public Event BAPIStatus(ByVal strType As String, ByVal strMessage As String)
 
@@ -20,7 +20,7 @@ Public Class clsRFC
 
     ''' <summary>
     ''' Without the NCo setting the functions control is created here; otherwise it is first
-    ''' attempted when SetParams or SetParamsList runs.
+    ''' attempted when Add, SetParams or SetParamsList runs.
     ''' </summary>
     Public Sub New()
         ' Create SAPFunctionsCOntrol if not created
@@ -48,6 +48,7 @@ Public Class clsRFC
     End Property
 
     Public Function Add(ByVal strRFCName As String) As Boolean
+        rfcCreate()
         Try
             If server.IsConnected Then
                 msapRFCC.Connection = server.Connection2
