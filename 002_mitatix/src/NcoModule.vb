@@ -87,7 +87,7 @@ Public Module NCoModule
 
                     'Try to connect to SAP
                     Try
-                        RfcDestinationManager.GetDestination(name).Ping()
+                        RfcDestinationManager.GetDestination(parameters).Ping()
                         LogEntry("Sap.Connect(silent=" & silent & ",FromSavedData=" & FromSavedData & "): Success, host: " & parameters("ASHOST") & ", sysnumber: SYSNR", LogTypes.LogTypInformation, False, "", "")
                         Return True
 
@@ -101,6 +101,7 @@ Public Module NCoModule
                 End If
             End If
         Catch ex As Exception
+            ReportException(ex, silent)
         End Try
     End Function
 
@@ -322,7 +323,6 @@ Public Module NCoModule
                 tmpStrSQL = "INSERT INTO connsap (client, applicationserver, sysnum, suser) VALUES (?, ?, ?, ?)"
                 ExecuteSql(tmpStrSQL, DestParameters("CLIENT").ToString, DestParameters("ASHOST").ToString, DestParameters("SYSNR"), DestParameters("USER").ToString)
                 mrec.Close()
-                mrec.Open()
                 tmpStrSQL = "SELECT id,pc, sappassword FROM connsap where client = ? and applicationserver = ? and sysnum = ? and suser = ?"
                 mrec = ExecuteSql(tmpStrSQL, DestParameters("CLIENT").ToString, DestParameters("ASHOST").ToString, DestParameters("SYSNR"), DestParameters("USER").ToString)
             End If
@@ -350,7 +350,7 @@ Public Module NCoModule
                         tmpValues.Add(AES_Encrypt(DestParameters("PASSWD"), Lizenz.PCID))
                     Else
                         tmpSQL &= ", sappassword = ?, pc = '0'"
-                        tmpValues.Add(AES_Encrypt(DestParameters("PASSWD"), Lizenz.PCID))
+                        tmpValues.Add(AES_Encrypt(DestParameters("PASSWD"), "<fallback-key>"))
                     End If
                 Else
                     Dim tmppw As String = ""

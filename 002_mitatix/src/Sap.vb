@@ -153,6 +153,7 @@ Public Class Sap
                 _sapconnection.Client = _client
                 _sapconnection.SystemNumber = _systemnumber
                 _sapconnection.ApplicationServer = _hostname
+                _sapconnection.Language = _language
 
                 Dim result As Boolean = _sapconnection.Logon(0, True)
                 LogEntry($"Sap.Connect(silent={silent},FromSavedData={FromSavedData}): {IIf(result, "Success", "Failed")}, host : {_sapconnection.applicationserver}, sysnumber: {_sapconnection.systemnumber}", LogTypes.LogTypInformation)
@@ -215,6 +216,7 @@ VALUES
                     connSAPID = rs.Fields(0).Value
                 Catch ex2 As Exception
                     ReportException(ex2, "SaveData")
+                    Return False
                 End Try
             End Try
         End If
@@ -346,7 +348,7 @@ VALUES
             Return _connected
         End Get
     End Property
-    ReadOnly Property Connection() As ADODB.Connection
+    ReadOnly Property Connection() As Object
         Get
             Return _sapconnection
         End Get

@@ -189,6 +189,18 @@ Public Class LogonTests
     End Sub
 
     <Fact>
+    Public Sub NcoSilentSaveOfPasswordGivesSilentLogon()
+        UseMode(True)
+        Dim p As New RfcConfigParameters
+        p("CLIENT") = Client : p("ASHOST") = Host : p("SYSNR") = SysNr : p("USER") = User : p("PASSWD") = Password : p("LANG") = "EN"
+
+        Assert.True(SaveSapLoginData(p, True, True))
+
+        Assert.True(CreateNCoDest(NcoConnID, True))
+        Assert.Equal(Password, NCoDestParameter("PASSWD"))
+    End Sub
+
+    <Fact>
     Public Sub SapGuiPasswordSavedFromChangeConnectionGivesSilentLogon()
         UseMode(False)
         AnswerGuiLogin(Password)
@@ -204,6 +216,18 @@ Public Class LogonTests
         server = New Sap
         Assert.True(server.Connect(True, True, id))
         Assert.True(SAPConnected())
+    End Sub
+
+    <Fact>
+    Public Sub SapGuiSilentLogonWithGivenDataUsesItsLanguage()
+        UseMode(False)
+        server.Client = Client : server.User = User : server.Password = Password
+        server.Hostname = Host : server.Systemnumber = SysNr : server.Language = "DE"
+
+        Assert.True(server.Connect(True))
+        Assert.True(server.SaveData())
+
+        Assert.Equal("DE", Row(server.sapconnID)("lang").Value)
     End Sub
 
     <Fact>
