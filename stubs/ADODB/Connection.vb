@@ -24,6 +24,13 @@ Namespace ADODB
 
         Public Property CursorLocation As CursorLocationEnum = CursorLocationEnum.adUseServer
 
+        ''' <summary>adStateOpen while opened and not closed, else adStateClosed (as ADO's ObjectStateEnum).</summary>
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(_link Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
         ''' <summary>Opens an ODBC connection string (DSN=...; or Driver=...;). A Provider=MSDASQL... part is dropped; any other
         ''' OLE DB provider (Jet/ACE for Access and Excel files) cannot be served here.</summary>
         Public Sub Open(Optional ConnectionString As String = "")

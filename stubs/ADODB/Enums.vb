@@ -69,4 +69,9 @@ Namespace ADODB
     Public Enum FieldAttributeEnum
         adFldUnspecified = -1
     End Enum
+
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
 End Namespace
