@@ -334,6 +334,7 @@ Partial Module MainModule
             DataBase.Execute("delete from links where linkname = '" & Replace(linkName, "'", "''") & "'")
             DataBase.Execute("delete from jobsteps where stepname = '" & Replace(linkName, "'", "''") & "'")
             DataBase.Execute("delete from fields where fieldname = '" & Replace(linkName, "'", "''") & "'")
+            Return True
         Catch ex As Exception
             ReportException(ex)
         End Try
@@ -511,6 +512,8 @@ Partial Module MainModule
                     Else
                         Errorcode = 1
                         LMsgBox("Checking of key fields is enabled, but there are no fields marked as key. Could not update. Please edit query or table structure.")
+                        If transact = True Then dba.RollbackTrans()
+                        dba.Close()
                         Return translate("Checking of key fields is enabled, but there are no fields marked as key. Could not update. Please edit query or table structure.")
                     End If
                 End If
@@ -864,12 +867,13 @@ Partial Module MainModule
                 Dim ssql = Parsen(Sql2ToExecute)
                 dba.Execute(ssql)
             End If
-            If transact = True Then dba.CommitTrans()
+            If transact = True And Errorcode = 0 Then dba.CommitTrans()
+            If transact = True And Errorcode <> 0 Then dba.RollbackTrans()
 
             LogEntry("Link '" & LinkName & "'finished successfully", LogTypes.LogTypInformation)
             ReportExTable(exTable)
+            dba.Close()
             If Errorcode = 0 Then
-                dba.Close()
                 Return ""
             Else
                 BMsgBox(translate("Link ") & "'" & LinkName & "'" & translate(" finished with error.") & Errorcode)
@@ -881,8 +885,8 @@ Partial Module MainModule
             If transact = True Then
                 If Direct_Copy = False Then
                     BMsgBox(ex.Message & " Transaction Rollback!", MsgBoxStyle.Critical)
-                    dba.RollbackTrans()
                 End If
+                If dba.State = ObjectStateEnum.adStateOpen Then dba.RollbackTrans()
                 ReportException(ex)
             Else
                 If Direct_Copy = False Then
@@ -890,7 +894,7 @@ Partial Module MainModule
                 End If
                 ReportException(ex)
             End If
-            dba.Close()
+            If dba.State = ObjectStateEnum.adStateOpen Then dba.Close()
             Return "Exception: " & ex.Message
         End Try
     End Function
@@ -912,6 +916,7 @@ Partial Module MainModule
             ' ---------------
             Dim Tablename As String = Trim(LinkInformationReco.Fields("destinationtable").Value)
             Dim destinationDB As String = Trim(LinkInformationReco.Fields("destinationodbc").Value)
+            If customodbc <> "" Then destinationDB = customodbc
 
             BuildFieldListStruct(LinkName, dt, DestColumnList)
 
@@ -1063,7 +1068,7 @@ Partial Module MainModule
     End Sub
 
     Public Sub FillDataGridViewWithDictionarylist(ByRef gridview As DataGridView, SourceList As List(Of Dictionary(Of String, String)), Optional dotrim As Boolean = True, Optional noColumClear As Boolean = False)
-        Dim totcol As Integer = SourceList(0).Count
+        Dim totcol As Integer = If(SourceList.Count > 0, SourceList(0).Count, 0)
 
         Dim maxLines As Integer = Math.Max(MaxDisplayedRecords, 1)
         Dim totrows As Integer = Math.Min(SourceList.Count, maxLines)

@@ -207,6 +207,50 @@ Public Class LinkTests
         Assert.Equal(1, DBexecute("SELECT id FROM logtab WHERE stext LIKE ?", "Unregistered version%").RecordCount)
     End Sub
 
+    <Fact>
+    Public Sub Update_InATransaction_RollsBackWhenARowFails()
+        Logon(True)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        CreateDestinationTable("COUNTRIES", "ZLAND")
+        Dest("CREATE UNIQUE INDEX ZLAND_LAND1 ON ZLAND (LAND1)")
+        Dest("INSERT INTO ZLAND (LAND1, LANDX) VALUES ('IE', 'Old name')")
+        DBexecute("UPDATE links SET transact = ? WHERE linkname = ?", "1", "COUNTRIES")
+
+        Run("COUNTRIES")
+
+        Assert.Equal({"IE|Old name"}, Column("SELECT LAND1 || '|' || LANDX FROM ZLAND"))
+    End Sub
+
+    <Theory>
+    <InlineData("0")>
+    <InlineData("1")>
+    Public Sub Update_ToADestinationThatDoesNotOpen_IsReported(transact As String)
+        Logon(True)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        DBexecute("UPDATE links SET transact = ?, destinationodbc = ? WHERE linkname = ?", transact, "DSN=mitatix-missing;", "COUNTRIES")
+
+        Run("COUNTRIES")
+
+        Assert.Equal(1, DBexecute("SELECT id FROM logtab WHERE stext LIKE ?", "ReportException(Exception): %").RecordCount)
+    End Sub
+
+    <Fact>
+    Public Sub ChainSimulation_LinkWithNoRowsInSapGuiMode_Finishes()
+        Logon(False)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        CreateDestinationTable("COUNTRIES", "ZLAND")
+        DBexecute("UPDATE links SET filter = ? WHERE linkname = ?", "LAND1 = 'XX'", "COUNTRIES")
+        Forms.FormStart.CommandlineCHAINname = ""
+        Forms.FormStart.Commandlinelinkname = "COUNTRIES"
+
+        Dim f As New FormCommandLine
+        f.setCallInteractively(True)
+        f.Show()
+        f.Close()
+
+        Assert.Equal(1, DBexecute("SELECT id FROM logtab WHERE stext LIKE ?", "Link COUNTRIES finished successfully%").RecordCount)
+    End Sub
+
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
