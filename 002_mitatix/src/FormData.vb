@@ -116,9 +116,9 @@ Partial Public Class FormData
                     ' selection field, and the first matching row is used. Queryfilter's own
                     ' s/op/low/high values are added at the same index, so all lists grow
                     ' together.
-                    Dim locCmd2 As ADODB.Recordset = DataBase.Execute("SELECT fieldkind, fieldinternname from queryselectionfields WHERE queryname = '" & Replace(pQuery, "'", "''") & "' AND fieldname = '" & locCmd.Fields("selname").Value & "';")
-                    qf.Selname.Add(locCmd2.Fields("fieldinternname").Value)
-                    qf.k.Add(locCmd2.Fields("fieldkind").Value)
+                    Dim locCmd2 As ADODB.Recordset = DBexecute("SELECT fieldkind, fieldinternname from queryselectionfields WHERE queryname = ? AND fieldname = ?", pQuery, locCmd.Fields("selname").Value)
+                    qf.Selname.Add(If(locCmd2.EOF, locCmd.Fields("selname").Value, locCmd2.Fields("fieldinternname").Value))
+                    qf.k.Add(If(locCmd2.EOF, locCmd.Fields("k").Value, locCmd2.Fields("fieldkind").Value))
                     qf.s.Add(locCmd.Fields("s").Value)
                     qf.op.Add(locCmd.Fields("op").Value)
                     qf.low.Add(ReplaceDateParameter(locCmd.Fields("low").Value))
@@ -261,7 +261,8 @@ Partial Public Class FormData
             Dim destinationTableFound As Boolean = FormSQLTable.dbTableExists(DestinationConn, destinationtable)
             If Not destinationTableFound Then
 
-                BMsgBox(translate("Table ") & destinationtable & translate(" could not be found") & ", Connection String " & pODBC, MsgBoxStyle.OkOnly, "", True, LogTypes.LogTypeError)
+                Dim notFound As String = translate("Table ") & destinationtable & translate(" could not be found") & ", Connection String " & pODBC
+                If display Then BMsgBox(notFound, MsgBoxStyle.OkOnly, "", True, LogTypes.LogTypeError) Else LogEntry(notFound, LogTypes.LogTypeError, True)
                 Return translate("Destination table not defined, transmission cancelled!")
 
             End If
@@ -325,7 +326,7 @@ Partial Public Class FormData
                                 locCmd3.MoveNext()
                             Loop
                         Else
-                            LMsgBox("Checking of key fields is enabled, but there are no fields marked as key. Could not update. Please edit query or table structure.")
+                            LMsgBox("Checking of key fields is enabled, but there are no fields marked as key. Could not update. Please edit query or table structure.", LogTypes.LogTypInformation, display)
                             Return translate("Checking of key fields is enabled, but there are no fields marked as key. Could not update. Please edit query or table structure.")
                         End If
 
@@ -369,8 +370,8 @@ Partial Public Class FormData
                     Try
                         DestinationConn.Execute(Parsen(PreSQLStatement)) ''Exec Pre SQL statement
                     Catch ex As Exception
-                        ReportException(ex, False)
-                        LMsgBox("Error when executing Pre SQL statement!", CType(CInt(display), LogTypes))
+                        ReportException(ex, Not display)
+                        LMsgBox("Error when executing Pre SQL statement!", LogTypes.LogTypeError, display)
                     End Try
                 End If
 
@@ -522,12 +523,13 @@ Partial Public Class FormData
 
             Else
                 LMsgBox("Wrong Query Entry!", LogTypes.LogTypeError, display, False, "-")
+                Return translate("Wrong Query Entry!")
             End If
 
             ' Collected row errors are reported first, and the success message follows in either
             ' case.
-            ReportExTable(exTable)
-            BMsgBox($"{translate("query ")}{pQueryName}{translate(" finished successfully")}", MsgBoxStyle.OkOnly, Nothing)
+            If display Then ReportExTable(exTable)
+            If display Then BMsgBox($"{translate("query ")}{pQueryName}{translate(" finished successfully")}", MsgBoxStyle.OkOnly, Nothing)
             LogEntry($"{translate("query ")}'{pQueryName}'{translate(" finished successfully")}", LogTypes.LogTypInformation, True, "", "")
 
             Return ""
@@ -535,22 +537,24 @@ Partial Public Class FormData
         Catch ex As Exception
 
             If inTransaction Then
-                ' With Direct_Copy set, neither the message box nor the rollback runs, but the
-                ' exception is still reported.
-                If Not Direct_Copy Then
+                ' With Direct_Copy set, the message box does not show, but the transaction is
+                ' still rolled back and the exception is still reported.
+                If Not Direct_Copy And display Then
                     BMsgBox(ex.Message & " Transaction Rollback!", MsgBoxStyle.Critical, Nothing)
-                    DestinationConn.RollbackTrans()
                 End If
-                ReportException(ex, False)
+                If DestinationConn.State = ObjectStateEnum.adStateOpen Then DestinationConn.RollbackTrans()
+                ReportException(ex, Not display)
             Else
-                If Not Direct_Copy Then
+                If Not Direct_Copy And display Then
                     BMsgBox(ex.Message, MsgBoxStyle.Critical, Nothing)
                 End If
-                ReportException(ex, False)
+                ReportException(ex, Not display)
             End If
 
             Return $"Error when executing query: {ex.Message}"
 
+        Finally
+            If DestinationConn.State = ObjectStateEnum.adStateOpen Then DestinationConn.Close()
         End Try
 
     End Function

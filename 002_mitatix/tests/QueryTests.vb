@@ -11,6 +11,7 @@ Public Class QueryTests
     Private ReadOnly destFile As String = TestDatabase.NewDatabaseFile()
     Private ReadOnly dest As String = TestDatabase.ConnectionFor(destFile)
     Private WithEvents AnswerTimer As New Timer With {.Interval = 50}
+    Private answered As Integer
 
     Public Sub New()
         TestDatabase.OpenNew()
@@ -44,6 +45,7 @@ Public Class QueryTests
     Private Sub AnswerTimer_Tick(sender As Object, e As EventArgs) Handles AnswerTimer.Tick
         For Each m As Form In TestDatabase.VisibleMessageBoxes()
             m.DialogResult = DialogResult.Yes
+            answered += 1
         Next
         Dim f = Application.OpenForms.OfType(Of Global.mitatix.FormCreate).FirstOrDefault(Function(x) x.Visible)
         If f Is Nothing Then Return
@@ -199,6 +201,20 @@ Public Class QueryTests
         Assert.Equal({"0000500002|0000001001|10.01.2023|350.50|EUR", "0000500003|0000001000|01.06.2023|8900.00|EUR", "0000500004|0000001002|30.11.2023|75.25|EUR"},
                      DestRows("SELECT * FROM ORDERS ORDER BY VBELN"))
         Assert.Equal({"3", "3"}, DestRows("SELECT N FROM RUNLOG"))
+    End Sub
+
+    <Fact>
+    Public Sub RedeemWithoutDisplayWritesWithoutMessageBoxes()
+        GetStructure("ZORDERS", "Y2023", skip:="MENGE")
+        EditAndCreateTable("ZORDERS", "ORDERS")
+        Dim frm = Run("ZORDERS", False)
+        Background = False
+        answered = 0
+        AnswerTimer.Start()
+
+        Assert.Equal("", frm.RedeemQuery("ZORDERS", dest, frm.DataGridView, False))
+        Assert.Equal(0, answered)
+        Assert.Equal(3, DestRows("SELECT * FROM ORDERS").Count)
     End Sub
 
     <Fact>
