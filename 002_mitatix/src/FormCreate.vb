@@ -22,27 +22,31 @@ Public Class FormCreate
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRunSQL.Click
 
         Try
-            If ConnectionString = LabelODBC.Text AndAlso IsNothing(DestConn) Then
+            ' ShowDialog shows the ODBC string behind the display prefix "ODBC: ".
+            Dim odbc As String = If(LabelODBC.Text.StartsWith("ODBC: "), LabelODBC.Text.Substring(6), LabelODBC.Text)
+            If ConnectionString = odbc AndAlso IsNothing(DestConn) Then
                 DataBase.Execute(RichTextBoxSQLString.Text)
             Else
                 Dim OdbcConn As New ADODB.Connection
                 OdbcConn.CursorLocation = 3 'adUseClient
 
                 If IsNothing(DestConn) Then
-                    OdbcConn.Open(LabelODBC.Text)
+                    OdbcConn.Open(odbc)
                 Else
                     ' The cursor setting above applies only to connections opened here; DestConn
                     ' runs with its own settings.
                     OdbcConn = DestConn
                 End If
 
-                OdbcConn.Execute(RichTextBoxSQLString.Text)
-
-                ' Only a connection opened here is closed; a passed-in DestConn stays open for its
-                ' caller.
-                If IsNothing(DestConn) Then
-                    OdbcConn.Close()
-                End If
+                ' Only a connection opened here is closed, also when the SQL fails; a passed-in
+                ' DestConn stays open for its caller.
+                Try
+                    OdbcConn.Execute(RichTextBoxSQLString.Text)
+                Finally
+                    If IsNothing(DestConn) Then
+                        OdbcConn.Close()
+                    End If
+                End Try
             End If
 
             BMsgBox(CStr(LanguageMsgBox(LocalSettings.CurrentLanguagePack)("FormCreateTableCreated")), MsgBoxStyle.OkOnly, Nothing, True, LogTypes.LogTypInformation)

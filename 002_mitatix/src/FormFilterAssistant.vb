@@ -17,9 +17,8 @@ Public Class FormFilterAssistant
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonAktualisieren.Click
 
-        ' The text is converted to Integer on assignment; text that is not a number raises a
-        ' conversion error.
-        anzahlcontrolrows = TextBoxAnzahl.Text
+        ' Text that is not a number gives 0, which SetControls turns down like any count below 1.
+        Integer.TryParse(TextBoxAnzahl.Text, anzahlcontrolrows)
         SetControls(anzahlcontrolrows)
 
 
@@ -71,8 +70,9 @@ Public Class FormFilterAssistant
                     textboxes.Add(dynamicTextBox)
 
                     Dim dynamicTextBox2 As New ComboBox()
-                    ' The value box repeats the row number, so row 3 is named "TextBox33".
-                    dynamicTextBox2.Name = "TextBox" + (index + previouscontrolrows).ToString + (index + previouscontrolrows).ToString
+                    ' The value box repeats the row number after "_", so row 3 is named "TextBox3_3"
+                    ' and row 1's value box never shares a name with row 11's field box.
+                    dynamicTextBox2.Name = "TextBox" + (index + previouscontrolrows).ToString + "_" + (index + previouscontrolrows).ToString
                     dynamicTextBox2.Location = New Point(224, 50 + 50 * (index + previouscontrolrows))
                     dynamicTextBox2.Size = New System.Drawing.Size(100, 20)
                     dynamicTextBox2.Items.Add("#SDATE")
@@ -140,7 +140,7 @@ Public Class FormFilterAssistant
                     comboboxes.Remove(comboboxes(index))
                     Me.Controls.Remove(Me.Controls("TextBox" + index.ToString))
                     textboxes.Remove(textboxes(index))
-                    Me.Controls.Remove(Me.Controls("TextBox" + index.ToString + index.ToString))
+                    Me.Controls.Remove(Me.Controls("TextBox" + index.ToString + "_" + index.ToString))
                     textboxes2.Remove(textboxes2(index))
                     Me.Controls.Remove(Me.Controls("Label" + index.ToString))
                     labels.Remove(labels(index))
@@ -165,9 +165,11 @@ Public Class FormFilterAssistant
 
         Else
 
-            ' A count below 1 changes no controls; only the count box is reset to 1.
+            ' A count below 1 changes no controls; the count box is reset to 1 and the count
+            ' goes back to the rows there are.
             BMsgBox("Die Mindestanzahl von Abfragen ist 1", MsgBoxStyle.OkOnly, Nothing)
             TextBoxAnzahl.Text = 1.ToString
+            anzahlcontrolrows = comboboxes.Count
 
         End If
 
@@ -205,7 +207,7 @@ Public Class FormFilterAssistant
 
             Dim combobox = CType(Me.Controls("ComboBox" + index.ToString), ComboBox)
             Dim textbox = CType(Me.Controls("TextBox" + index.ToString), ComboBox)
-            Dim textbox2 = CType(Me.Controls("TextBox" + index.ToString + index.ToString), ComboBox)
+            Dim textbox2 = CType(Me.Controls("TextBox" + index.ToString + "_" + index.ToString), ComboBox)
 
             If combobox.SelectedIndex <= 5 Then
                 'eq, ne,  ..
@@ -250,7 +252,7 @@ Public Class FormFilterAssistant
             For reihe = number To comboboxes.Count - 2
                 Me.Controls("ComboBox" + reihe.ToString).Text = Me.Controls("ComboBox" + (reihe + 1).ToString).Text
                 Me.Controls("TextBox" + reihe.ToString).Text = Me.Controls("TextBox" + (reihe + 1).ToString).Text
-                Me.Controls("TextBox" + reihe.ToString + reihe.ToString).Text = Me.Controls("TextBox" + (reihe + 1).ToString + (reihe + 1).ToString).Text
+                Me.Controls("TextBox" + reihe.ToString + "_" + reihe.ToString).Text = Me.Controls("TextBox" + (reihe + 1).ToString + "_" + (reihe + 1).ToString).Text
                 Me.Controls("Label" + reihe.ToString).Text = Me.Controls("Label" + (reihe + 1).ToString).Text
             Next
             'erkennnen von letzter Reihe
@@ -259,7 +261,7 @@ Public Class FormFilterAssistant
             comboboxes.Remove(comboboxes(index))
             Me.Controls.Remove(Me.Controls("TextBox" + index.ToString))
             textboxes.Remove(textboxes(index))
-            Me.Controls.Remove(Me.Controls("TextBox" + index.ToString + index.ToString))
+            Me.Controls.Remove(Me.Controls("TextBox" + index.ToString + "_" + index.ToString))
             textboxes2.Remove(textboxes2(index))
             Me.Controls.Remove(Me.Controls("Label" + index.ToString))
             labels.Remove(labels(index))

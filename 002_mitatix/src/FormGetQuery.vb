@@ -16,6 +16,8 @@ Public Class FormGetQuery
 
     Private Sub ComboBoxQueryName_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles ComboBoxQueryName.DrawItem
 
+        ' Index -1 (an empty list or no selection) has no item to draw.
+        If e.Index < 0 Then Return
         Dim sText As String = ComboBoxQueryName.GetItemText(ComboBoxQueryName.Items(e.Index))
 
         e.DrawBackground()
@@ -64,6 +66,8 @@ Public Class FormGetQuery
 
     Private Sub ComboBoxUserGroup_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles ComboBoxUserGroup.DrawItem
 
+        ' Index -1 (an empty list or no selection) has no item to draw.
+        If e.Index < 0 Then Return
         Dim sText As String = ComboBoxUserGroup.GetItemText(ComboBoxUserGroup.Items(e.Index))
 
         e.DrawBackground()
@@ -162,9 +166,9 @@ Public Class FormGetQuery
             'Also QueryName löschen und zum Neueintrag zwingen, um pot. Fehler zu vermeiden.
             ComboBoxQueryName.Items.Clear()
             ComboBoxQueryName.Text = ""
-            ' Moving focus raises the query box's Enter handler, which reloads the catalog for the
-            ' new group.
-            ComboBoxQueryName.Focus()
+            ' A group picked from the list moves focus, which raises the query box's Enter handler
+            ' and reloads the catalog for the new group; while the group is typed, focus stays.
+            If ComboBoxUserGroup.SelectedIndex > -1 Then ComboBoxQueryName.Focus()
         End If
         ' Variants depend on both the query and the group, so they are always cleared here.
         ComboBoxVariant.Items.Clear()

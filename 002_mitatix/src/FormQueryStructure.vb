@@ -283,8 +283,8 @@ Public Class FormQueryStructure
     End Sub
     ''' <summary>
     ''' Field rows are written before the query row, each as its own statement. Every WHERE uses
-    ''' queryName, the name the form was opened with, while the SET moves the rows to
-    ''' TextBoxLinkName.Text.
+    ''' queryName, the name saved last, while the SET moves the rows to TextBoxLinkName.Text,
+    ''' which then becomes queryName.
     ''' </summary>
     Private Sub Save()
         Dim count As Integer = DataGridView1.RowCount
@@ -331,6 +331,15 @@ Public Class FormQueryStructure
             Else
                 DataBase.Execute("UPDATE query SET queryname = '" & SqlText(TextBoxLinkName.Text) & "', odbc = '" & SqlText(TextBoxDestinationODBC.Text) & "', dbacc = '" & SqlText(TextBoxDBACC.Text) & "', variant = '" & SqlText(TextBoxVariant.Text) & "', destinationtable = '" & SqlText(TextBoxDestinationTable.Text) & "', sql1 = '" & TextBoxSQLbefore.Text.Replace("'", "''") & "', sql2 = '" & TextBoxSQLafter.Text.Replace("'", "''") & "', functionmodule = '" & SqlText(TextBoxRFCfunctionmodule.Text) & "', active = " & If(CheckBoxActive.Checked, 1, 0) & ", transact = " & If(CheckBoxTransactional.Checked, 1, 0) & ", connsap_id = '" & SqlText(connsap(0)) & "' WHERE queryname = '" & SqlText(queryName) & "';")
             End If
+            ' After a rename the filters, the selection fields and every later save, refresh and
+            ' schedule follow the new name.
+            DBexecute("UPDATE queryfilter SET query = ? WHERE query = ?", TextBoxLinkName.Text, queryName)
+            DBexecute("UPDATE queryselectionfields SET queryname = ? WHERE queryname = ?", TextBoxLinkName.Text, queryName)
+            queryName = TextBoxLinkName.Text
+            For i = 0 To count - 1
+                DataGridView1.Item(RowValue.Name, i).Value = queryName
+            Next
+            TextBoxCommandline.Text = """mitatix.exe"" -Q " & queryName
         Catch ex As Exception
             ReportException(ex, False)
         End Try
@@ -384,7 +393,7 @@ Public Class FormQueryStructure
     End Sub
     ''' <summary>
     ''' A task is registered only for an administrator. The overview opens either way, and
-    ''' registration errors are dropped silently.
+    ''' registration errors are reported.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonScheduleJob.Click
         Dim td As Microsoft.Win32.TaskScheduler.TaskDefinition = FormSchedulerOverview.ts.NewTask()
@@ -405,6 +414,7 @@ Public Class FormQueryStructure
                 FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition("MITATIX UPDATE " & queryName.ToUpper, td)
                 LMsgBox("Job " & mytrigger.Id & " created.")
             Catch ex As Exception
+                ReportException(ex)
             End Try
         End If
         FormSchedulerOverview.Show()
@@ -471,7 +481,7 @@ Public Class FormQueryStructure
     End Sub
     Private Sub ButtonCreateTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCreateTable.Click
         ' Save runs first, and the table is created only when both the ODBC string and the table
-        ' name are set. Errors here are dropped silently.
+        ' name are set. Errors here are reported.
         If MessageBoxYesNo.ShowDialog(translate("To create the table all changes have to be saved. Save and continue?"), "mitatix", True) = Windows.Forms.DialogResult.Yes Then
             Try
                 Save()
@@ -482,6 +492,7 @@ Public Class FormQueryStructure
                     RefreshTableButtons(DestConn)
                 End If
             Catch ex As Exception
+                ReportException(ex)
             End Try
         End If
     End Sub

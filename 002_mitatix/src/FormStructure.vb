@@ -242,7 +242,7 @@ Partial Public Class FormStructure
             ' so Load connects several times.
             TextBoxDestinationTable.Text = reco2.Fields("destinationtable").Value
 
-            If Not IsDBNull(reco2.Fields("active")) Then
+            If Not IsDBNull(reco2.Fields("active").Value) Then
                 CheckBoxActive.Checked = (reco2.Fields("active").Value = "1")
             End If
 
@@ -314,7 +314,7 @@ Partial Public Class FormStructure
 
     ''' <summary>
     ''' Maps the translated combo text back to the key stored in links.updatemode. Text matching
-    ''' none of the three descriptions is stored as the translated default description.
+    ''' none of the three descriptions is stored as the key "Default".
     ''' </summary>
     Private Function UpdateModeDescToAbr(Description As String) As String
         If Description = translate("UpdateModeDefault") Then
@@ -324,7 +324,7 @@ Partial Public Class FormStructure
         ElseIf Description = translate("UpdateModeCreateIndexes") Then
             Return "CreateIndexes"
         Else
-            Return translate("UpdateModeDefault")
+            Return "Default"
         End If
     End Function
 
@@ -419,6 +419,7 @@ Partial Public Class FormStructure
             Else
                 BMsgBox(LanguageMsgBox(CurrentLanguagePack).Item("FormStructureErrorWithLink") & strName, MsgBoxStyle.OkOnly, Nothing)
             End If
+            reco.Close()
         Catch ex As Exception
             ReportException(ex, False)
         End Try
@@ -550,8 +551,8 @@ Partial Public Class FormStructure
     End Sub
 
     ''' <summary>
-    ''' Only an administrator gets a task, and failures are swallowed silently. The scheduler
-    ''' overview opens in every case.
+    ''' Only an administrator gets a task, and failures are reported. The scheduler overview
+    ''' opens in every case.
     ''' </summary>
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles ButtonScheduleJob.Click
         Dim t = FormSchedulerOverview.ts.NewTask
@@ -578,7 +579,7 @@ Partial Public Class FormStructure
                 FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition("MITATIX UPDATE " & strName.ToUpper, t)
                 BMsgBox("Job " & dt.Id & " created.", MsgBoxStyle.OkOnly, Nothing)
             Catch ex As Exception
-
+                ReportException(ex)
             End Try
         End If
         FormSchedulerOverview.Show()
@@ -694,7 +695,7 @@ Partial Public Class FormStructure
 
     ''' <summary>
     ''' Save runs before CreateTable, and answering No does nothing. Both the connection string and
-    ''' the table name must be non-empty. Errors from creating the table are swallowed.
+    ''' the table name must be non-empty. Errors from creating the table are reported.
     ''' </summary>
     Private Sub ButtonCreateSQL_Click(sender As Object, e As EventArgs) Handles ButtonCreateSQL.Click
         If MessageBoxYesNo.ShowDialog(translate("To create the table all changes have to be saved. Save and continue?"), "mitatix", True) = DialogResult.Yes Then
@@ -716,7 +717,7 @@ Partial Public Class FormStructure
 
 
             Catch ex As Exception
-
+                ReportException(ex)
             End Try
         End If
 
@@ -749,6 +750,7 @@ Partial Public Class FormStructure
                         .MoveNext()
                     End While
                 End If
+                .Close()
             End With
 
         Catch ex As Exception

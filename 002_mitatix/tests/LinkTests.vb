@@ -48,6 +48,14 @@ Public Class LinkTests
         Forms.FormCreate.ButtonRunSQL.PerformClick()
     End Sub
 
+    ''' <summary>The link's structure window and its filter assistant, opened from the SAP options tab.</summary>
+    Private Shared Function FilterAssistant(name As String) As FormFilterAssistant
+        Forms.FormStructure.Show(name)
+        Forms.FormStructure.TabControlOverview.SelectedTab = Forms.FormStructure.TagPageSAPOptions
+        Forms.FormStructure.Button4.PerformClick()
+        Return Forms.FormFilterAssistant
+    End Function
+
     Private Shared Sub Run(name As String)
         Dim f As New FormData With {
             .Tag = New FormData.CallSpecification With {.callType = FormData.CallType.ReadTable, .tableName = name},
@@ -78,6 +86,8 @@ Public Class LinkTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Forms.FormFilterAssistant = Nothing
+        Forms.FormStructure = Nothing
         Forms.FormStart.isUnregistered = False
         If Forms.FormStart.DefaultWizard.Visible Then Forms.FormStart.DefaultWizard.Close()
         NCoDestConnected = False
@@ -243,5 +253,48 @@ Public Class LinkTests
         f.Close()
 
         Assert.Equal({"Austria", "Germany", "Éire"}, Column("SELECT LANDX FROM ZLAND ORDER BY LAND1"))
+    End Sub
+
+    <Fact>
+    Public Sub Structure_LinkWithoutActiveFlagLoads()
+        Logon(True)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        DBexecute("UPDATE links SET active = NULL WHERE linkname = ?", "COUNTRIES")
+
+        Forms.FormStructure.Show("COUNTRIES")
+
+        Assert.Equal("COUNTRIES", Forms.FormStructure.TextBoxLinkName.Text)
+        Assert.Equal("ZCOUNTRY", Forms.FormStructure.TextBoxSourceTable.Text)
+    End Sub
+
+    <Theory>
+    <InlineData("0")>
+    <InlineData("")>
+    Public Sub FilterAssistant_CountBelowOneKeepsTheRows(count As String)
+        Logon(True)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        Dim fa = FilterAssistant("COUNTRIES")
+        fa.TextBoxAnzahl.Text = "2" : fa.ButtonAktualisieren.PerformClick()
+        fa.TextBoxAnzahl.Text = count : fa.ButtonAktualisieren.PerformClick()
+        fa.ButtonNeueReihe.PerformClick()
+        fa.ButtonSave.PerformClick()
+
+        Assert.Equal(3, Split(Forms.FormStructure.TextBoxSAPFilter.Text, "§CR§").Length)
+    End Sub
+
+    <Fact>
+    Public Sub FilterAssistant_TwelveRowsKeepRowOneAndRowElevenApart()
+        Logon(True)
+        CreateLink("ZCOUNTRY", "COUNTRIES", "ZLAND")
+        Dim fa = FilterAssistant("COUNTRIES")
+        fa.TextBoxAnzahl.Text = "12" : fa.ButtonAktualisieren.PerformClick()
+        ' Field boxes stand at x 94, value boxes at x 224, row n at y 50 + 50 * n.
+        Dim box = Function(x As Integer, row As Integer) fa.Controls.OfType(Of ComboBox).Single(Function(c) c.Left = x AndAlso c.Top = 50 + 50 * row)
+        box(94, 1).Text = "LAND1" : box(224, 1).Text = "DE"
+        box(94, 11).Text = "LANDX" : box(224, 11).Text = "Ireland"
+        fa.ButtonSave.PerformClick()
+
+        Dim rows = Split(Forms.FormStructure.TextBoxSAPFilter.Text, " §CR§and ")
+        Assert.Equal({"LAND1 eq 'DE'", "LANDX eq 'Ireland'"}, {rows(1), rows(11)})
     End Sub
 End Class

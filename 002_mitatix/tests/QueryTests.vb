@@ -215,4 +215,56 @@ Public Class QueryTests
         Assert.Empty(Rows("SELECT * FROM queryfilter WHERE query = ?", "ZORDERS"))
         Assert.Equal({"ORDERS2023|ZORDERS|Y2023"}, Rows("SELECT queryname, query, variant FROM query"))
     End Sub
+
+    <Fact>
+    Public Sub RenamedQueryKeepsSavingAndRefreshingUnderItsNewName()
+        GetStructure("ZORDERS", "Y2023")
+        DBexecute("INSERT INTO queryfilter (query, selname, k, s, op, low) VALUES (?, ?, ?, ?, ?, ?)", "ZORDERS", "AUDAT", "S", "I", "GE", "01.01.2023")
+        Dim qs = EditStructure("ZORDERS")
+        qs.TextBoxLinkName.Text = "ORDERS"
+        qs.ButtonApply.PerformClick()
+        qs.DataGridView1.Item(1, 0).Value = "ORDERNO"
+        qs.ButtonApply.PerformClick()
+        qs.ButtonRefresh.PerformClick()
+
+        Assert.False(qs.IsDisposed)
+        Assert.Equal({"ORDERNO"}, Rows("SELECT destinationfield FROM queryfields WHERE queryname = ? AND sourcefield = ?", "ORDERS", qs.DataGridView1.Item(2, 0).Value))
+        Assert.Equal({"AUDAT"}, qs.DataGridView2.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub CreateDialogWithoutAConnectionRunsTheSqlOnTheOdbcItShows()
+        Dim closer As New Timer With {.Interval = 3000}
+        AddHandler closer.Tick, Sub() forms.FormCreate.Close()
+        closer.Start()
+        AnswerTimer.Start()
+        forms.FormCreate.ShowDialog("CREATE TABLE T1 (A CHAR(5))", dest, Nothing)
+        closer.Dispose()
+
+        Assert.Empty(DestRows("SELECT * FROM T1"))
+    End Sub
+
+    <Theory>
+    <InlineData("ComboBoxQueryName")>
+    <InlineData("ComboBoxUserGroup")>
+    Public Sub GetQueryDrawsAnEmptyListWithoutError(box As String)
+        Dim f As New Global.mitatix.FormGetQuery
+        f.Show()
+        Dim c = CType(f.Controls.Find(box, True)(0), ComboBox)
+        Using g = c.CreateGraphics()
+            ' As the combo box raises DrawItem for its empty list.
+            GetType(ComboBox).GetMethod("OnDrawItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New DrawItemEventArgs(g, c.Font, c.ClientRectangle, -1, DrawItemState.None)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GetQueryKeepsFocusInTheGroupBoxWhileTyping()
+        Dim f As New Global.mitatix.FormGetQuery
+        f.Show()
+        f.ComboBoxUserGroup.Focus()
+        f.ComboBoxUserGroup.Text = "Z"
+        f.ComboBoxUserGroup.Text = "ZS"
+
+        Assert.Same(f.ComboBoxUserGroup, f.ActiveControl)
+    End Sub
 End Class
