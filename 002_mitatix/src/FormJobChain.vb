@@ -95,9 +95,12 @@ Public Class FormJobChain
 
     Private Sub StepAdd()
         f.ShowDialog()
-        ' Steps are numbered in tens from the grid's row count, e.g. 4 rows give 40, which leaves
-        ' room for inserted steps.
-        Dim i As Integer = DataGridView1.Rows.Count * 10
+        ' Steps are numbered in tens after the highest step in the grid, e.g. steps 10 and 30 give
+        ' 40, which leaves room for inserted steps.
+        Dim i As Integer = 10
+        For Each row As DataGridViewRow In DataGridView1.Rows
+            If Not IsNothing(row.Cells(0).Value) Then i = Math.Max(i, CInt(Val(row.Cells(0).Value)) + 10)
+        Next
         If f.stepname <> "" Then DataGridView1.Rows.Add(i, f.steptype, False, f.stepname)
     End Sub
 
@@ -106,20 +109,31 @@ Public Class FormJobChain
             f.ShowDialog()
             Dim i As Integer = DataGridView1.SelectedRows(0).Index
             ' The new row goes above the selected row and gets a step one lower, e.g. inserting
-            ' before step 20 gives 19, so reloading in step order keeps the position.
-            If f.stepname <> "" Then Dim ii = DataGridView1.SelectedRows(0).Cells(0).Value - 1 : DataGridView1.Rows.Insert(i, ii, f.steptype, False, f.stepname)
+            ' before step 20 gives 19. A row whose step is not above the row before it then gets
+            ' that step plus one, e.g. a second insert before 20 turns 19, 19, 20 into 19, 20, 21,
+            ' so reloading in step order keeps the position.
+            If f.stepname <> "" Then
+                Dim ii = DataGridView1.SelectedRows(0).Cells(0).Value - 1 : DataGridView1.Rows.Insert(i, ii, f.steptype, False, f.stepname)
+                For k As Integer = Math.Max(i, 1) To DataGridView1.Rows.Count - 1
+                    If Not DataGridView1.Rows(k).IsNewRow AndAlso Val(DataGridView1.Rows(k).Cells(0).Value) <= Val(DataGridView1.Rows(k - 1).Cells(0).Value) Then DataGridView1.Rows(k).Cells(0).Value = CInt(Val(DataGridView1.Rows(k - 1).Cells(0).Value)) + 1
+                Next
+            End If
         Else
             StepAdd()
         End If
     End Sub
 
     Private Sub newJob()
-        ' The new name uses the list count plus one, e.g. 2 entries give JOB3 at index 2.
-        ' Selecting it fires SelectedIndexChanged, which clears the grid.
+        ' The new name uses the list count plus one, e.g. 2 entries give JOB3, or the next number
+        ' no stored chain (inactive ones included) has. Selecting it fires SelectedIndexChanged,
+        ' which clears the grid.
         Dim i As Integer = ComboBox1.Items.Count + 1
+        While Not DBexecute("select jobname from jobchains where jobname = ?", "JOB" & i).EOF
+            i = i + 1
+        End While
         ComboBox1.Items.Add("JOB" & i)
         textboxJobName.Text = "Job created " & Now()
-        ComboBox1.SelectedIndex = i - 1
+        ComboBox1.SelectedIndex = ComboBox1.Items.Count - 1
         ComboBox1.Refresh()
     End Sub
 

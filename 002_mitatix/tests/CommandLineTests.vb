@@ -215,6 +215,46 @@ Public Class CommandLineTests
         Assert.Empty(Values(DBexecute("SELECT * FROM jobsteps")))
     End Sub
 
+    <Fact>
+    Public Sub JobChainStepsAddedAfterADeleteAndInsertedTwiceKeepTheirOrder()
+        AddCountryLink()
+        For Each answer As Integer In {0, 0, 0, 0, 2, 2}
+            stepAnswers.Enqueue(answer)
+        Next
+        AnswerTimer.Start()
+        Dim chains = forms.FormJobChain
+        chains.Show()
+        chains.btnAddStep.PerformClick()
+        chains.btnAddStep.PerformClick()
+        chains.DataGridView1.ClearSelection()
+        chains.DataGridView1.Rows(1).Selected = True
+        chains.btnDelStep.PerformClick()
+        chains.btnAddStep.PerformClick()
+        Assert.Equal(40, chains.DataGridView1.Rows(2).Cells("xstep").Value)
+        chains.DataGridView1.ClearSelection()
+        chains.DataGridView1.Rows(1).Selected = True
+        chains.btnInsertStep.PerformClick()
+        chains.btnInsertStep.PerformClick()
+        Dim grid = chains.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("xstep").Value & "|" & r.Cells("stype").Value).ToList
+        chains.btnSave.PerformClick()
+
+        Assert.Equal({"T", "C", "C", "T", "T"}, grid.Select(Function(g) g.Split("|"c)(1)))
+        Assert.Equal(5, grid.Select(Function(g) g.Split("|"c)(0)).Distinct.Count)
+        Assert.Equal(grid, Values(DBexecute("SELECT step, stype FROM jobsteps ORDER BY step")))
+    End Sub
+
+    <Fact>
+    Public Sub ANewJobChainIsNotNamedAfterAStoredInactiveOne()
+        DBexecute("INSERT INTO jobchains (jobname, xactive, jobtext) VALUES (?, ?, ?)", "JOB1", 0, "kept")
+        DBexecute("INSERT INTO jobsteps (jobname, step, stype, stepname, continueonerror) VALUES (?, ?, ?, ?, ?)", "JOB1", 10, "C", "notepad", "0")
+        Dim chains = forms.FormJobChain
+        chains.Show()
+        chains.btnNew.PerformClick()
+
+        Assert.Equal("JOB2", chains.ComboBox1.Text)
+        Assert.Equal(0, chains.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+    End Sub
+
     <Theory>
     <InlineData("-L|CUSTOMERS|-display|true", "CUSTOMERS", "", "", True)>
     <InlineData("-link|CUSTOMERS|-display|false", "CUSTOMERS", "", "", False)>
