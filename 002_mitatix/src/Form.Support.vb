@@ -39,11 +39,11 @@ Public Class frmSupport
                 Dim rsT3AS = DBexecute("SELECT * from mitatix_parameter")
                 While Not rsT3AS.EOF
                     Dim s1 = ""
-                    If Not IsNothing(rsT3AS.Fields("t3parameter").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("t3parameter").Value) AndAlso Not IsDBNull(rsT3AS.Fields("t3parameter").Value) Then
                         s1 = CStr(rsT3AS.Fields("t3parameter").Value)
                     End If
                     Dim s2 = ""
-                    If Not IsNothing(rsT3AS.Fields("t3value").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("t3value").Value) AndAlso Not IsDBNull(rsT3AS.Fields("t3value").Value) Then
                         s2 = CStr(rsT3AS.Fields("t3value").Value)
                     End If
 
@@ -60,19 +60,19 @@ Public Class frmSupport
                 Dim rsT3AS = DBexecute("SELECT * from links")
                 While Not rsT3AS.EOF
                     Dim s1 = ""
-                    If Not IsNothing(rsT3AS.Fields("linkname").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("linkname").Value) AndAlso Not IsDBNull(rsT3AS.Fields("linkname").Value) Then
                         s1 = CStr(rsT3AS.Fields("linkname").Value)
                     End If
                     Dim s2 = ""
-                    If Not IsNothing(rsT3AS.Fields("destinationtable").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("destinationtable").Value) AndAlso Not IsDBNull(rsT3AS.Fields("destinationtable").Value) Then
                         s2 = CStr(rsT3AS.Fields("destinationtable").Value)
                     End If
                     Dim s3 = ""
-                    If Not IsNothing(rsT3AS.Fields("sourcetable").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("sourcetable").Value) AndAlso Not IsDBNull(rsT3AS.Fields("sourcetable").Value) Then
                         s3 = CStr(rsT3AS.Fields("sourcetable").Value)
                     End If
                     Dim s4 = ""
-                    If Not IsNothing(rsT3AS.Fields("destinationodbc").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("destinationodbc").Value) AndAlso Not IsDBNull(rsT3AS.Fields("destinationodbc").Value) Then
                         s4 = CStr(rsT3AS.Fields("destinationodbc").Value)
                     End If
 
@@ -91,19 +91,19 @@ Public Class frmSupport
                 Dim rsT3AS = DBexecute("SELECT * from query")
                 While Not rsT3AS.EOF
                     Dim s1 = ""
-                    If Not IsNothing(rsT3AS.Fields("query").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("query").Value) AndAlso Not IsDBNull(rsT3AS.Fields("query").Value) Then
                         s1 = CStr(rsT3AS.Fields("query").Value)
                     End If
                     Dim s2 = ""
-                    If Not IsNothing(rsT3AS.Fields("queryname").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("queryname").Value) AndAlso Not IsDBNull(rsT3AS.Fields("queryname").Value) Then
                         s2 = CStr(rsT3AS.Fields("queryname").Value)
                     End If
                     Dim s3 = ""
-                    If Not IsNothing(rsT3AS.Fields("destinationtable").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("destinationtable").Value) AndAlso Not IsDBNull(rsT3AS.Fields("destinationtable").Value) Then
                         s3 = CStr(rsT3AS.Fields("destinationtable").Value)
                     End If
                     Dim s4 = ""
-                    If Not IsNothing(rsT3AS.Fields("odbc").Value) Then
+                    If Not IsNothing(rsT3AS.Fields("odbc").Value) AndAlso Not IsDBNull(rsT3AS.Fields("odbc").Value) Then
                         s4 = CStr(rsT3AS.Fields("odbc").Value)
                     End If
 
@@ -165,15 +165,15 @@ Public Class frmSupport
         While Not rs.EOF And anz < maxrep ' 500 Zeilen
             anz = anz + 1
             Dim s1 = ""
-            If Not IsNothing(rs.Fields("sdate").Value) Then
+            If Not IsNothing(rs.Fields("sdate").Value) AndAlso Not IsDBNull(rs.Fields("sdate").Value) Then
                 s1 = CStr(rs.Fields("sdate").Value)
             End If
             Dim s2 = ""
-            If Not IsNothing(rs.Fields("styp").Value) Then
+            If Not IsNothing(rs.Fields("styp").Value) AndAlso Not IsDBNull(rs.Fields("styp").Value) Then
                 s2 = CStr(rs.Fields("styp").Value)
             End If
             Dim s3 = ""
-            If Not IsNothing(rs.Fields("stext").Value) Then
+            If Not IsNothing(rs.Fields("stext").Value) AndAlso Not IsDBNull(rs.Fields("stext").Value) Then
                 s3 = CStr(rs.Fields("stext").Value)
             End If
             Dim s4a = ""
@@ -183,16 +183,16 @@ Public Class frmSupport
             ' The empty Catch lets a logtab row still produce a line if one of these columns
             ' cannot be read. The failing field and the fields after it stay blank.
             Try
-                If Not IsNothing(rs.Fields("stechnical").Value) Then
+                If Not IsNothing(rs.Fields("stechnical").Value) AndAlso Not IsDBNull(rs.Fields("stechnical").Value) Then
                     s4a = CStr(rs.Fields("stechnical").Value)
                 End If
-                If Not IsNothing(rs.Fields("sobject").Value) Then
+                If Not IsNothing(rs.Fields("sobject").Value) AndAlso Not IsDBNull(rs.Fields("sobject").Value) Then
                     s4b = CStr(rs.Fields("sobject").Value)
                 End If
-                If Not IsNothing(rs.Fields("suser").Value) Then
+                If Not IsNothing(rs.Fields("suser").Value) AndAlso Not IsDBNull(rs.Fields("suser").Value) Then
                     s4c = CStr(rs.Fields("suser").Value)
                 End If
-                If Not IsNothing(rs.Fields("sstation").Value) Then
+                If Not IsNothing(rs.Fields("sstation").Value) AndAlso Not IsDBNull(rs.Fields("sstation").Value) Then
                     s4d = CStr(rs.Fields("sstation").Value)
                 End If
             Catch ex As Exception
@@ -206,7 +206,11 @@ Public Class frmSupport
     End Function
 
     Private Sub btnCopy_Click(sender As System.Object, e As System.EventArgs) Handles btnCopy.Click
-        Clipboard.SetText(GReptext)
+        Try
+            Clipboard.SetText(GReptext)
+        Catch ex As Exception
+            Call ReportException(ex, False)
+        End Try
     End Sub
 
     Private Sub FormStart_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -238,17 +242,18 @@ Public Class frmSupport
         Dim rsT3AS = DBexecute("SELECT * from mitatix_parameter")
         While Not rsT3AS.EOF
             Dim s1 = ""
-            If Not IsNothing(rsT3AS.Fields("t3parameter").Value) Then
+            If Not IsNothing(rsT3AS.Fields("t3parameter").Value) AndAlso Not IsDBNull(rsT3AS.Fields("t3parameter").Value) Then
                 s1 = CStr(rsT3AS.Fields("t3parameter").Value)
             End If
             Dim s2 = ""
-            If Not IsNothing(rsT3AS.Fields("t3value").Value) Then
+            If Not IsNothing(rsT3AS.Fields("t3value").Value) AndAlso Not IsDBNull(rsT3AS.Fields("t3value").Value) Then
                 s2 = CStr(rsT3AS.Fields("t3value").Value)
             End If
 
             ' Example: parameter REPORTLINES with value 200 gives SQL§INSERT INTO mitatix_parameter
-            ' (t3parameter, t3value) VALUES ("REPORTLINES", "200");
-            MyString = MyString & "SQL§INSERT INTO mitatix_parameter (t3parameter, t3value) VALUES (""" & s1 & """, """ & s2 & """);" & vbNewLine
+            ' (t3parameter, t3value) VALUES ("REPORTLINES", "200"); a double quote in a value is
+            ' doubled.
+            MyString = MyString & "SQL§INSERT INTO mitatix_parameter (t3parameter, t3value) VALUES (""" & s1.Replace("""", """""") & """, """ & s2.Replace("""", """""") & """);" & vbNewLine
             rsT3AS.MoveNext()
         End While
 

@@ -244,10 +244,11 @@ Public Class FormActivation
     End Sub
 
     Private Sub btn_Import_Click(sender As Object, e As EventArgs) Handles btn_Import.Click
-        Dim ServerSettingsSAP As New FormImport
         ' ShowDialog blocks until the import window closes. This window then closes whatever the
         ' import did.
-        ServerSettingsSAP.ShowDialog()
+        Using ServerSettingsSAP As New FormImport
+            ServerSettingsSAP.ShowDialog()
+        End Using
         Me.Close()
     End Sub
 

@@ -78,6 +78,7 @@ Public Class FormImport
                 ElseIf s <> vbLf Then
                     LogEntry("Not supported Action " & sql(0), LogTypes.LogTypeError, False, "", "")
                     BMsgBox("Not supported Action " & sql(0) & " - stopped")
+                    Exit Sub
                 End If
             Next
             If execsql = True Then

@@ -65,7 +65,9 @@ Public Class FormODBCData
         ' Enumerate System-DSNs
         If pDsnType = DSNType.System Or pDsnType = Nothing Then
             If Environment.Is64BitOperatingSystem = True Then
-                lRegKeys = GetLocalMachine.OpenSubKey("SOFTWARE\ODBC\ODBC.INI\ODBC Data Sources")
+                Using lLocalMachine = GetLocalMachine()
+                    lRegKeys = lLocalMachine.OpenSubKey("SOFTWARE\ODBC\ODBC.INI\ODBC Data Sources")
+                End Using
             Else
                 lRegKeys = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\ODBC\ODBC.INI\ODBC Data Sources")
             End If
@@ -82,7 +84,9 @@ Public Class FormODBCData
         End If
         ' Enumerate System-DSNs 32 Bit on 64 Bit
         If Environment.Is64BitOperatingSystem = True Then
-            lRegKeys = GetLocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\ODBC\ODBC.INI\ODBC Data Sources")
+            Using lLocalMachine = GetLocalMachine()
+                lRegKeys = lLocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\ODBC\ODBC.INI\ODBC Data Sources")
+            End Using
             If IsNothing(lRegKeys) = False Then
                 lRegNames = lRegKeys.GetValueNames
                 For Each lRegName As String In lRegNames
@@ -105,6 +109,7 @@ Public Class FormODBCData
                     lDSN.Type = DSNType.User
                     lDSNList.Add(lDSN)
                 Next
+                lRegKeys.Dispose()
             End If
         End If
         Return lDSNList

@@ -132,8 +132,9 @@ Public Class FormOption
             End If
         End If
 
-        ' The items are 1 to 5, but the text is converted with CInt, so it must be numeric.
-        LocalSettings.DebugLevel = CInt(ComboBoxDebugLevel.Text)
+        ' The items are 1 to 5, but the text can be edited; text that is not a number keeps the
+        ' current level.
+        If IsNumeric(ComboBoxDebugLevel.Text) Then LocalSettings.DebugLevel = CInt(ComboBoxDebugLevel.Text)
 
         LocalSettings.SaveSettings()
 

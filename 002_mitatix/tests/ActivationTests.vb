@@ -141,6 +141,15 @@ Public Class ActivationTests
         Dim shown As List(Of String) = Messages(Sub() activate.btnImportExec.PerformClick())
         Assert.False(Lizenz.Licensed Or Lizenz.TestLicense)
         Assert.Equal({"Activation failed: " & WrongKey & ";ACME;"}, shown)
+
+        ' A mistyped action stops the import before the lines after it.
+        Dim typo As New FormImport
+        typo.textImport.Text = "SLQ§DELETE FROM mitatix_parameter" & vbCrLf & "SQL§DELETE FROM mitatix_parameter"
+        typo.Show()
+        typo.btnImportExec.PerformClick()
+        Assert.Equal("help@example.org", Funktionen.mitatix_parameter("MAILTOSUPPORT"))
+        Assert.True(typo.Visible)
+        typo.Close()
     End Sub
 
     <Fact>
@@ -168,6 +177,23 @@ Public Class ActivationTests
         Assert.Equal(3, LocalSettings.DebugLevel)
         Assert.True(LocalSettings.AutoLogin)
         Assert.Equal(TestDatabase.ConnectionFor(file), LocalSettings.ConnectionString)
+    End Sub
+
+    <Fact>
+    Public Sub AClearedDebugLevelKeepsTheLevelAndTheOtherOptionsAreSaved()
+        TestDatabase.OpenNew()
+        LocalSettings.DebugLevel = 2
+        Dim options As New FormOption
+        options.Show()
+        options.TextBoxDATEFormat.Text = "yyyy-MM-dd"
+        options.ComboBoxDebugLevel.Text = ""
+        options.ButtonSave.PerformClick()
+        Assert.False(options.Visible)
+
+        LocalSettings.DateFormat = ""
+        ReadSettingsFile()
+        Assert.Equal("yyyy-MM-dd", LocalSettings.DateFormat)
+        Assert.Equal(2, LocalSettings.DebugLevel)
     End Sub
 
     <Fact>
@@ -230,5 +256,30 @@ Public Class ActivationTests
         Dim third As Integer = report.IndexOf("/support test third=")
         Assert.InRange(third, 0, report.IndexOf("/support test second="))
         Assert.DoesNotContain("support test first", report)
+    End Sub
+
+    <Fact>
+    Public Sub TheSupportReportListsLogRowsWithEmptyValues()
+        TestDatabase.OpenNew()
+        LogEntry("support test before", LogTypes.LogTypeError)
+        DataBase.Execute("INSERT INTO logtab (styp) VALUES ('E')")
+        Dim support As New frmSupport
+        support.Show()
+        Dim report As String = support.TextBox.Text
+        support.Close()
+
+        Assert.Contains(" /E/=", report)
+        Assert.Contains("/support test before=", report)
+    End Sub
+
+    <Fact>
+    Public Sub CopyAfterAFailedSupportReportReportsTheError()
+        TestDatabase.OpenNew()
+        DataBase.Execute("INSERT INTO mitatix_parameter (t3parameter, t3value) VALUES ('REPORTLINES', 'all')")
+        Dim support As New frmSupport
+        support.Show()
+        Assert.Equal("", support.TextBox.Text)
+        Assert.Null(Record.Exception(Sub() support.btnCopy.PerformClick()))
+        support.Close()
     End Sub
 End Class
