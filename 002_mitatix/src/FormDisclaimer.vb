@@ -4,8 +4,10 @@ Public Class FormDisclaimer
         Dim disclaimer_url As String = My.MySettings.Default.disclaimerURL
 
         Try
-            Dim client As New System.Net.WebClient()
-            Dim disclaimerHTML As String = client.DownloadString(disclaimer_url)
+            Dim disclaimerHTML As String
+            Using client As New System.Net.WebClient()
+                disclaimerHTML = client.DownloadString(disclaimer_url)
+            End Using
 
             Dim context_start As String = "<div id=""docustart"">Â </div>"
             Dim context_end As String = "<div id=""docustop"">Â </div>"

@@ -24,6 +24,9 @@ Public Class FormHelp
             strHelpContents = Replace(strHelpContents, "â€ž", "„")
             strHelpContents = Replace(strHelpContents, "â€œ", """")
             strHelpContents = Replace(strHelpContents, "ÃŸ", "ß")
+            strHelpContents = Replace(strHelpContents, "â€™", "’")
+            strHelpContents = Replace(strHelpContents, "â€" & ChrW(&H201C), "–")
+            strHelpContents = Replace(strHelpContents, "â€¦", "…")
 
             strHelpContents = Replace(strHelpContents, "â€", """")
 

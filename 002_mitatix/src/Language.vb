@@ -174,13 +174,13 @@ Module Language
         ' Menu-Strip
         ' ##################################################################################
         Try
-            ' Any exception while renaming menu items is swallowed here without a log entry, so
-            ' the menu stays partly translated. The control walk below still runs.
+            ' An exception while renaming menu items is logged here, so the menu stays partly
+            ' translated. The control walk below still runs.
             If Not IsNothing(formcontent.MainMenuStrip) Then
                 nameSubItem(formcontent.MainMenuStrip.Items, GetFromLanguage)
             End If
         Catch ex As Exception
-
+            debug_print("Sprache(Form::" & formcontent.Name & "::MenuStrip) " & ex.Message, "S")
         End Try
 
         ' ##################################################################################
@@ -192,11 +192,9 @@ Module Language
     End Sub
 
     Public Sub nameSubItem(ByRef mainmenuitems As ToolStripItemCollection, ByRef pack() As Hashtable)
-        ' The For Each casts every entry to ToolStripMenuItem, so this collection is expected to
-        ' hold only menu items. A separator or other ToolStripItem at this level raises
-        ' InvalidCastException, which ends the walk for the rest of this collection and its
-        ' parents.
-        For Each item As ToolStripMenuItem In mainmenuitems
+        ' Only the menu items of this collection are walked here. A separator or other
+        ' ToolStripItem is skipped, and the loop below still names it.
+        For Each item As ToolStripMenuItem In mainmenuitems.OfType(Of ToolStripMenuItem)()
             ' Hashtable returns Nothing for an absent key rather than throwing, so a missing entry
             ' is logged and the loop continues.
             If Not IsNothing(pack(CurrentLanguagePack).Item(item.Name)) Then
@@ -1596,7 +1594,7 @@ Module Language
             .Add("Period", "Period")
             .Add("Table with too many fields created. Max. length is 512. Length: ", "Table with too many fields created. Max. length is 512. Length: ")
             .Add("Table with too many fields updated! Max. length is 512. Length: ", "Table with too many fields updated! Max. length is 512. Length: ")
-            .Add("Flag 'active' not set!", "Flag 'active' ist nicht gesetzt! Diese Abfrage wird nicht im Hintergrund bzw. als Job ausgeführt")
+            .Add("Flag 'active' not set!", "Flag 'active' not set! This Query will not be executed in background / job.")
             .Add("This Link Name is already defined. Please use another name", "This Link Name is already defined. Please use another name")
             .Add("This Link Name is in use for a query already, please change", "This Link Name is in use for a query already, please change")
             .Add("Update existing entry?", "A Link or Query with this name already exists. Do you want to update the existing entry?")
@@ -1763,7 +1761,7 @@ Module Language
             .Add("Table with too many fields. Max. length is 512. Length:", "Tabelle mit zuvielen Feldern. Max. Länge ist 512. Länge:")
             .Add("Table with too many fields created. Max. length is 512. Length: ", "Tabelle mit zuvielen Feldern erstellt. Max. Länge ist 512. Länge: ")
             .Add("Table with too many fields updated! Max. length is 512. Length: ", "Tabelle mit zuvielen Feldern aktualisiert. Max. Länge ist 512. Länge: ")
-            .Add("Flag 'active' not set!", "Flag 'active' not set! This Query will not be executed in background / job.")
+            .Add("Flag 'active' not set!", "Flag 'active' ist nicht gesetzt! Diese Abfrage wird nicht im Hintergrund bzw. als Job ausgeführt")
             .Add("This Link Name is already defined. Please use another name", "Dieser Link-Name ist bereits definiert. Bitte einen anderen Namen nutzen")
             .Add("This Link Name is in use for a query already, please change", "Dieser Link-Name ist bereits für ein Query definiert, bitte ändern")
             .Add("Update existing entry?", "Ein Link oder eine Query mit diesem namen existiert bereits. Wollen Sie den bestehenden Eintrag aktualisieren?")
@@ -1797,6 +1795,8 @@ Module Language
             .Add("Please connect with SAP.", "Bitte mit SAP verbinden.")
             .Add("Could not connect to Database, the process will be cancelled.", "Konnte keine Verbindung zur Datenbank herstellen, der Vorgang wird beendet.")
             .Add("COULD NOT CONNECT", "Konnte keine Verbindung zur Datenbank herstellen, der Vorgang wird beendet.")
+            .Add("Critical tables missing", "Die folgenden kritischen Tabellen fehlen:")
+            .Add("functionality limited", "Die Funktionalität des Programms wird eingeschränkt sein.")
             .Add("Could not connect to SAP, the process will be cancelled.", "Konnte keine Verbindung zum SAP herstellen, der Vorgang wird beendet.")
             .Add("Error when reading settings file. Application will be closed. If the error persists, please delete the file '", "Fehler beim lesen der Einstellungsdatei, das Programm wird geschlossen. Wenn der Fehler weiterhin besteht löschen Sie die Datei '")
             .Add("Wrong password, please enter the correct password.", "Falsches Passwort, bitte Passwort erneut bestätigen.")

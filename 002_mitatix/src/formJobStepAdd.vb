@@ -66,9 +66,8 @@ Public Class formJobStepAdd
                 ' Command steps come from this fixed list, not from the database.
                 ComboBoxStepName.Items.Add("notepad")
             Else
-                ' Only rows with active true are listed. An empty recordset makes MoveFirst fail,
-                ' and the catch leaves the list empty.
-                r.MoveFirst()
+                ' Only rows with active true are listed. An empty recordset leaves the list empty.
+                If Not r.EOF Then r.MoveFirst()
                 Do While r.EOF = False
                     If CBool(r.Fields("active").Value) = True Then
                         If steptype = "T" Then
@@ -80,11 +79,13 @@ Public Class formJobStepAdd
                     End If
                     r.MoveNext()
                 Loop
+                r.Close()
             End If
-            ' Fails on an empty list; the error is swallowed, so nothing is selected.
-            ComboBoxStepName.SelectedIndex = 0
+            ' An empty list leaves nothing selected.
+            If ComboBoxStepName.Items.Count > 0 Then ComboBoxStepName.SelectedIndex = 0
             ComboBoxStepName.Refresh()
         Catch ex As Exception
+            ReportException(ex, False)
         End Try
     End Sub
 

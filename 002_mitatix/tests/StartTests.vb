@@ -62,6 +62,23 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheMenuIsTranslatedPastASeparator()
+        TestDatabase.OpenNew()
+        Dim start As New FormStart
+        start.MenuStrip1.Items.Insert(1, New ToolStripSeparator)
+        start.RunToolStripMenuItem.DropDownItems.Insert(1, New ToolStripSeparator)
+        LocalSettings.CurrentLanguagePack = 1
+        Try
+            LoadLanguage(start)
+            Assert.Equal(LanguageFormStart(1)("HelpToolStripMenuItem"), start.HelpToolStripMenuItem.Text)
+            Assert.Equal(LanguageFormStart(1)("JobChainToolStripMenuItem"), start.JobChainToolStripMenuItem.Text)
+        Finally
+            LocalSettings.CurrentLanguagePack = 0
+            start.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DbVersionCheckReportsAMissingColumn()
         TestDatabase.OpenNew()
         DbVersionCheck()
