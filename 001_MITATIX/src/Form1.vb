@@ -6,6 +6,7 @@ Imports System.Net
 Imports System.Runtime.InteropServices
 Imports System.Xml.Serialization
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 
 Public Class Form1
 
@@ -14,7 +15,7 @@ Public Class Form1
     Dim currnetDirectory As String
     Dim currentDependenciesPath As String
     Dim tempDependenciesPath As String = Path.Combine(Path.GetTempPath, "mitatixDependencies.xml")
-    Dim rootPath As String = "http://mitatix.telmedor.example/update/"
+    Dim rootPath As String = "https://mitatix.telmedor.example/update/"
     Dim myWebClient As New WebClient
     Private spras As String = CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower
 
@@ -78,6 +79,7 @@ Public Class Form1
     Private Sub OnDownloadDependenciesFileCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
 
         Try
+            If e.Error IsNot Nothing Then Throw e.Error
             serverFilesStatus = ReadDependenciesFromFile(tempDependenciesPath)
             Dim needUpdate As Boolean = False
             For Each d In serverFilesStatus
@@ -250,7 +252,7 @@ Public Class Form1
             Dim computeArguments As String = String.Empty
 
             For i As Integer = 1 To args.Length - 1
-                computeArguments += args(i) & " "
+                computeArguments += QuoteArgument(args(i)) & " "
             Next
 
             Dim appToStart As String = Path.Combine(currnetDirectory, "mitatix.exe")
@@ -296,6 +298,11 @@ Public Class Form1
         Return targetPath
     End Function
 
+    ' One argument as the started program's command line reads it back: in quotes, with each quote and the backslashes before a quote or the end escaped.
+    Private Function QuoteArgument(ByVal arg As String) As String
+        Return """" & Regex.Replace(Regex.Replace(arg, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
+    End Function
+
     Private Sub RunApp()
         Dim app As String = Path.Combine(currnetDirectory, "mitatix.exe")
 
@@ -306,7 +313,7 @@ Public Class Form1
             computeArguments = String.Empty
 
             For i As Integer = 1 To args.Length - 1
-                computeArguments += args(i) & " "
+                computeArguments += QuoteArgument(args(i)) & " "
             Next
 
             System.Diagnostics.Process.Start(app, computeArguments)
