@@ -57,13 +57,14 @@ Public Class FormAddSchedule
                 Dim rs As New ADODB.Recordset
                 rs.ActiveConnection = DataBase
                 rs.Open("select * from jobchains where xactive = true order by jobname")
-                ' On an empty recordset MoveFirst raises an error, and the catch leaves only the
-                ' prompt.
-                rs.MoveFirst()
+                ' On an empty recordset MoveFirst would raise an error, so it is skipped and only the
+                ' prompt stays.
+                If Not rs.EOF Then rs.MoveFirst()
                 While rs.EOF = False
                     Me.ComboBoxLinks.Items.Add(rs.Fields("jobname").Value)
                     rs.MoveNext()
                 End While
+                rs.Close()
             Catch ex As Exception
 
             End Try
@@ -168,11 +169,16 @@ Public Class FormAddSchedule
             ElseIf ComboBox1.SelectedIndex = 2 Then
                 param = "-chain "
             End If
+            ' Item 0 is the prompt, not a link, query or chain: its text is the message.
+            If ComboBoxLinks.SelectedIndex = 0 Then Throw New InvalidOperationException(ComboBoxLinks.Text)
             Definition.Actions.Add(New ExecAction(Application.ExecutablePath, param & ComboBoxLinks.Text.ToString.ToUpper & " -display true", Application.StartupPath))
 
             ' The registered name comes from the upper-cased link text, not from the suggested
-            ' task name. That name survives only inside the description.
-            FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition("MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper, Definition)
+            ' task name. That name survives only inside the description. A task of that name is
+            ' kept, not replaced.
+            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper
+            If FormSchedulerOverview.ts.GetTask(taskName) IsNot Nothing Then Throw New InvalidOperationException("The task """ & taskName & """ exists already.")
+            FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition(taskName, Definition)
 
             FormSchedulerOverview.ReadTasks()
         Catch ex As Exception

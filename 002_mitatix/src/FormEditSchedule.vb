@@ -73,11 +73,12 @@ Public Class FormEditSchedule
                 Dim _rs As New ADODB.Recordset
                 _rs.ActiveConnection = DataBase
                 _rs.Open("select * from jobchains where xactive = true order by jobname")
-                _rs.MoveFirst()
+                If Not _rs.EOF Then _rs.MoveFirst()
                 While Not _rs.EOF
                     ComboBoxLinks.Items.Add(_rs.Fields("jobname").Value)
                     _rs.MoveNext()
                 End While
+                _rs.Close()
             Catch ex As Exception
 
             End Try
@@ -109,8 +110,8 @@ Public Class FormEditSchedule
             ComboBox1.SelectedIndex = 2
         End If
 
-        ' This must run after ComboBox1 is set, because setting it reloads ComboBoxLinks for Link
-        ' and Query and would reset the selection made here.
+        ' This must run after ComboBox1 is set, because setting it reloads ComboBoxLinks for Link,
+        ' Query and Job Chain and would reset the selection made here.
         Dim found As Boolean = False
         Dim task As String = FormSchedulerOverview.ListView1.Items(FormSchedulerOverview.ListView1.SelectedIndices(0)).SubItems(1).Text
         For i = 0 To ComboBoxLinks.Items.Count - 1
@@ -126,13 +127,12 @@ Public Class FormEditSchedule
             ComboBoxLinks.SelectedIndex = ComboBoxLinks.Items.Count - 1
         End If
 
-        ' The task name is used as a regular expression, and the first match is taken. At least
-        ' one task must match.
-        currenttask = FormSchedulerOverview.ts.FindAllTasks(New System.Text.RegularExpressions.Regex(FormSchedulerOverview.ListView1.Items(FormSchedulerOverview.ListView1.SelectedIndices(0)).SubItems(1).Text), True)(0)
+        ' The task is the one of the row's full task name.
+        currenttask = FormSchedulerOverview.ts.GetTask(FormSchedulerOverview.ListView1.Items(FormSchedulerOverview.ListView1.SelectedIndices(0)).Text)
         'Info auslesen
         Dim taskname As String = Split(currenttask.Definition.RegistrationInfo.Description, vbNewLine)(0)
         Dim author As String = currenttask.Definition.RegistrationInfo.Author
-        Dim description As String = currenttask.Definition.RegistrationInfo.Description
+        Dim description As String = Mid(currenttask.Definition.RegistrationInfo.Description, Len(taskname) + Len(vbNewLine) + 1)
 
         TextBoxTaskname.Text = taskname
         TextBoxAuthor.Text = author
@@ -192,8 +192,8 @@ Public Class FormEditSchedule
         Try
             taskDefinition.RegistrationInfo.Author = "MITATIX"
             ' The first line of the description holds the task name, which the load step reads
-            ' back as the task name.
-            taskDefinition.RegistrationInfo.Description = TextBoxTaskname.Text & vbNewLine & Replace(TextBoxDescription.Text, TextBoxTaskname.Text, "", 1)
+            ' back as the task name; the description box holds the lines after it.
+            taskDefinition.RegistrationInfo.Description = TextBoxTaskname.Text & vbNewLine & TextBoxDescription.Text
             'Trigger löschen und neu setzen
             taskDefinition.Triggers.Clear()
             ' A trigger that the definition refuses is skipped, and the rest are still saved.
@@ -216,10 +216,16 @@ Public Class FormEditSchedule
             ' The target is upper-cased, for example query "sales" gives the arguments "-query
             ' SALES -display true".
             taskDefinition.Actions.Add(New Microsoft.Win32.TaskScheduler.ExecAction(Application.ExecutablePath, command & ComboBoxLinks.Text.ToString.ToUpper & " -display true", Application.StartupPath))
-            ' The old task is deleted first, so the new registration may reuse the same name. The
-            ' new name follows the chosen target.
-            FormSchedulerOverview.ts.RootFolder.DeleteTask(currenttask.Name)
-            FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition("MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper, taskDefinition)
+            ' The chain prompt is not a chain: its text is the message.
+            If ComboBox1.SelectedIndex = 2 AndAlso ComboBoxLinks.SelectedIndex = 0 Then Throw New InvalidOperationException(ComboBoxLinks.Text)
+            ' The new name follows the chosen target. The new definition is registered first, so a
+            ' failed registration keeps the old task, which is deleted afterwards only when the
+            ' name changed; another task of the new name is kept, not replaced.
+            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper
+            Dim renamed As Boolean = String.Compare(currenttask.Name, taskName, True) <> 0
+            If renamed AndAlso FormSchedulerOverview.ts.GetTask(taskName) IsNot Nothing Then Throw New InvalidOperationException("The task """ & taskName & """ exists already.")
+            FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition(taskName, taskDefinition)
+            If renamed Then FormSchedulerOverview.ts.RootFolder.DeleteTask(currenttask.Name)
             FormSchedulerOverview.ReadTasks()
 
         Catch ex As Exception
@@ -250,6 +256,8 @@ Public Class FormEditSchedule
             LoadLinks(LoadType.Link)
         ElseIf ComboBox1.SelectedIndex = 1 Then
             LoadLinks(LoadType.Query)
+        ElseIf ComboBox1.SelectedIndex = 2 Then
+            LoadLinks(LoadType.Chain)
         End If
     End Sub
 End Class

@@ -76,6 +76,14 @@ Public Class SchedulerTests
     End Sub
 
     <Fact>
+    Public Sub SecondScheduleForTheSameLinkKeepsTheFirst()
+        AddScheduleForSample()
+        AddScheduleForSample()
+
+        Assert.StartsWith("MITATIX0" & vbCrLf, StoredTask().Definition.RegistrationInfo.Description)
+    End Sub
+
+    <Fact>
     Public Sub OverviewRowGivesTargetAndKind()
         AddScheduleForSample()
 
@@ -120,6 +128,44 @@ Public Class SchedulerTests
         Assert.Equal(DaysOfTheWeek.Monday Or DaysOfTheWeek.Friday, w.DaysOfWeek)
         Assert.Equal(Today.AddHours(6.5), w.StartBoundary)
         Assert.Contains("Monday, Friday", ov.ListView1.Items(0).SubItems(2).Text)
+    End Sub
+
+    <Fact>
+    Public Sub EditSavesTheSelectedTaskNotOneWhoseNameContainsItsTarget()
+        Dim ts As New TaskService
+        Dim def = ts.NewTask()
+        def.Actions.Add(New ExecAction("mitatix.exe", "-link ASAMPLE -display true", Nothing))
+        ts.RootFolder.RegisterTaskDefinition("MITATIX UPDATE ASAMPLE", def)
+        AddScheduleForSample()
+        Dim ov = OverviewWithFirstRowSelected()
+        ov.ListView1.Items(1).Selected = True
+        ov.ButtonTasksEditieren.PerformClick()
+        forms.FormEditSchedule.ButtonSave.PerformClick()
+
+        Assert.NotNull(ts.GetTask("MITATIX UPDATE ASAMPLE"))
+        Assert.StartsWith("MITATIX0" & vbCrLf, StoredTask().Definition.RegistrationInfo.Description)
+    End Sub
+
+    <Fact>
+    Public Sub EditWhoseRegistrationFailsKeepsTheTask()
+        AddScheduleForSample()
+        OverviewWithFirstRowSelected().ButtonTasksEditieren.PerformClick()
+        forms.FormEditSchedule.ComboBoxLinks.Text = New String("X"c, 250)
+        forms.FormEditSchedule.ButtonSave.PerformClick()
+
+        Assert.NotNull(StoredTask())
+    End Sub
+
+    <Fact>
+    Public Sub EditSwitchedToJobChainOffersTheChains()
+        DBexecute(False, "INSERT INTO jobchains (jobname, xactive, jobtext) VALUES (?, ?, ?)", "NIGHTLY", 1, "")
+        AddScheduleForSample()
+        OverviewWithFirstRowSelected().ButtonTasksEditieren.PerformClick()
+        Dim ed = forms.FormEditSchedule
+        ed.ComboBox1.SelectedIndex = 2
+
+        Assert.Contains("NIGHTLY", ed.ComboBoxLinks.Items.Cast(Of String))
+        Assert.DoesNotContain("Sample", ed.ComboBoxLinks.Items.Cast(Of String))
     End Sub
 
     <Fact>
