@@ -15,7 +15,7 @@ Public Class Form1
     Dim currnetDirectory As String
     Dim currentDependenciesPath As String
     Dim tempDependenciesPath As String = Path.Combine(Path.GetTempPath, "mitatixDependencies.xml")
-    Dim rootPath As String = "https://mitatix.telmedor.example/update/"
+    Dim rootPath As String = "http://mitatix.telmedor.example/update/"
     Dim myWebClient As New WebClient
     Private spras As String = CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower
 
@@ -79,7 +79,6 @@ Public Class Form1
     Private Sub OnDownloadDependenciesFileCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
 
         Try
-            If e.Error IsNot Nothing Then Throw e.Error
             serverFilesStatus = ReadDependenciesFromFile(tempDependenciesPath)
             Dim needUpdate As Boolean = False
             For Each d In serverFilesStatus

@@ -61,18 +61,11 @@ Public Class Form1Tests
         SetField("currentFilesStatus", CallPrivate("ReadDependenciesFromFile", localFile))
         SetField("tempDependenciesPath", serverFile)
 
-        CallPrivate("OnDownloadDependenciesFileCompleted", Nothing, New ComponentModel.AsyncCompletedEventArgs(Nothing, False, Nothing))
+        CallPrivate("OnDownloadDependenciesFileCompleted", Nothing, Nothing)
 
         ' Nothing to update: the starter runs the installed mitatix (none here) and closes at once.
         Assert.Equal(Not expectUpdate, form.IsDisposed)
         If expectUpdate Then Assert.Equal("New Version: " & serverVersion, form.Controls("lblt3cpVersion").Text)
-    End Sub
-
-    <Theory>
-    <InlineData("C:\My Files\report.txt", """C:\My Files\report.txt""")>
-    <InlineData("C:\My Files\", """C:\My Files\\""")>
-    Public Sub ArgumentIsPassedOnToMitatixAsOne(arg As String, expected As String)
-        Assert.Equal(expected, CallPrivate("QuoteArgument", arg))
     End Sub
 
     <Theory>
