@@ -6,6 +6,7 @@ Imports System.Net
 Imports System.Runtime.InteropServices
 Imports System.Xml.Serialization
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 
 Public Class Form1
 
@@ -250,7 +251,7 @@ Public Class Form1
             Dim computeArguments As String = String.Empty
 
             For i As Integer = 1 To args.Length - 1
-                computeArguments += args(i) & " "
+                computeArguments += QuoteArgument(args(i)) & " "
             Next
 
             Dim appToStart As String = Path.Combine(currnetDirectory, "mitatix.exe")
@@ -296,6 +297,11 @@ Public Class Form1
         Return targetPath
     End Function
 
+    ' One argument as the started program's command line reads it back: in quotes, with each quote and the backslashes before a quote or the end escaped.
+    Private Function QuoteArgument(ByVal arg As String) As String
+        Return """" & Regex.Replace(Regex.Replace(arg, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
+    End Function
+
     Private Sub RunApp()
         Dim app As String = Path.Combine(currnetDirectory, "mitatix.exe")
 
@@ -306,7 +312,7 @@ Public Class Form1
             computeArguments = String.Empty
 
             For i As Integer = 1 To args.Length - 1
-                computeArguments += args(i) & " "
+                computeArguments += QuoteArgument(args(i)) & " "
             Next
 
             System.Diagnostics.Process.Start(app, computeArguments)
