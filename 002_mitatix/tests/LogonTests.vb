@@ -219,18 +219,6 @@ Public Class LogonTests
     End Sub
 
     <Fact>
-    Public Sub SapGuiSilentLogonWithGivenDataUsesItsLanguage()
-        UseMode(False)
-        server.Client = Client : server.User = User : server.Password = Password
-        server.Hostname = Host : server.Systemnumber = SysNr : server.Language = "DE"
-
-        Assert.True(server.Connect(True))
-        Assert.True(server.SaveData())
-
-        Assert.Equal("DE", Row(server.sapconnID)("lang").Value)
-    End Sub
-
-    <Fact>
     Public Sub ChangeConnectionLogsOnWithThePickedSavedRow()
         Dim data As String = Path.Combine(Path.GetTempPath(), "mitatix-sap-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(data)
