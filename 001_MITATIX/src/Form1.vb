@@ -12,7 +12,7 @@ Public Class Form1
 
     Dim currentFilesStatus As List(Of DependencyInfo)
     Dim serverFilesStatus As List(Of DependencyInfo)
-    Dim currnetDirectory As String
+    Dim currentDirectory As String
     Dim currentDependenciesPath As String
     Dim tempDependenciesPath As String = Path.Combine(Path.GetTempPath, "mitatixDependencies.xml")
     Dim rootPath As String = "http://mitatix.telmedor.example/update/"
@@ -23,27 +23,27 @@ Public Class Form1
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Try
-            currnetDirectory = Path.Combine(Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)), "Local\MITATIX")
+            currentDirectory = Path.Combine(Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)), "Local\MITATIX")
             Dim mitatixRegistryKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\TELMEDOR\MITATIX")
             If Not IsNothing(mitatixRegistryKey) Then
                 Dim storedLocation As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", "0").ToString
                 If storedLocation <> "0" Then
-                    currnetDirectory = storedLocation
+                    currentDirectory = storedLocation
                 Else
-                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currnetDirectory)
+                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currentDirectory)
                 End If
             Else
                 ' create key
                 Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TELMEDOR\MITATIX\")
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currnetDirectory)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currentDirectory)
             End If
 
         Catch ex As Exception
             ' Do nothing
         End Try
 
-        If Not Directory.Exists(currnetDirectory) Then ' If the application folder does not exist, we suppose it is first start
-            Directory.CreateDirectory(currnetDirectory)
+        If Not Directory.Exists(currentDirectory) Then ' If the application folder does not exist, we suppose it is first start
+            Directory.CreateDirectory(currentDirectory)
             If (spras = "de") Then
                 Button1.Text = "Installieren"
             Else
@@ -54,7 +54,7 @@ Public Class Form1
 
 
         lblVersion.Text = "V: " & Application.ProductVersion
-        lblPath.Text = currnetDirectory
+        lblPath.Text = currentDirectory
 
         If (spras = "de") Then
             Label1.Text = "MITATIX Starter: Prüfe vorhandene Updates"
@@ -70,7 +70,7 @@ Public Class Form1
 
         End If
 
-        currentDependenciesPath = Path.Combine(currnetDirectory, "mitatixDependencies.xml")
+        currentDependenciesPath = Path.Combine(currentDirectory, "mitatixDependencies.xml")
 
         Timer1.Start()
 
@@ -116,12 +116,12 @@ Public Class Form1
         End Try
     End Sub
 
-    Private Function ReadDependenciesFromFile(ByVal currentAppPath As String) As List(Of DependencyInfo)
+    Private Function ReadDependenciesFromFile(ByVal dependenciesFile As String) As List(Of DependencyInfo)
         Dim dependencyFiles As New List(Of DependencyInfo)
 
-        If File.Exists(currentAppPath) Then
+        If File.Exists(dependenciesFile) Then
             Dim depFromFile As List(Of DependencyInfo)
-            Dim reader As New StreamReader(currentAppPath)
+            Dim reader As New StreamReader(dependenciesFile)
             Dim serializer As XmlSerializer = New XmlSerializer(dependencyFiles.GetType)
 
             depFromFile = serializer.Deserialize(reader)
@@ -136,12 +136,12 @@ Public Class Form1
         Return dependencyFiles
     End Function
 
-    Private Sub WriteDependenciesFromFile(ByVal currentAppPath As String, ByVal list As List(Of DependencyInfo))
+    Private Sub WriteDependenciesToFile(ByVal dependenciesFile As String, ByVal list As List(Of DependencyInfo))
 
         If list Is Nothing Then
 
         Else
-            Dim writer As New StreamWriter(currentAppPath)
+            Dim writer As New StreamWriter(dependenciesFile)
             Dim serializer As XmlSerializer = New XmlSerializer(list.GetType)
 
             serializer.Serialize(writer, list)
@@ -152,7 +152,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub UpdateVersio(ByVal currentFilesStatus As List(Of DependencyInfo), ByVal s As DependencyInfo)
+    Private Sub UpdateVersion(ByVal currentFilesStatus As List(Of DependencyInfo), ByVal s As DependencyInfo)
         Dim tempListDepList As New List(Of DependencyInfo)(currentFilesStatus)
 
         For Each d In tempListDepList
@@ -240,12 +240,12 @@ Public Class Form1
                 Label2.Refresh()
                 If Not currentFilesStatus.Contains(d) Then
                     myWebClient.DownloadFile(New Uri(rootPath & d.AliasName), GetTargetPath(d.FileName))
-                    UpdateVersio(currentFilesStatus, d)
+                    UpdateVersion(currentFilesStatus, d)
                 End If
                 ProgressBar1.Value = Math.Min(ProgressBar1.Value + oneProgressUnit, 100)
             Next
 
-            WriteDependenciesFromFile(currentDependenciesPath, currentFilesStatus)
+            WriteDependenciesToFile(currentDependenciesPath, currentFilesStatus)
             ProgressBar1.Value = 100
             Dim args As String() = Environment.GetCommandLineArgs
             Dim computeArguments As String = String.Empty
@@ -254,7 +254,7 @@ Public Class Form1
                 computeArguments += QuoteArgument(args(i)) & " "
             Next
 
-            Dim appToStart As String = Path.Combine(currnetDirectory, "mitatix.exe")
+            Dim appToStart As String = Path.Combine(currentDirectory, "mitatix.exe")
 
             If chkDesktop.Checked Then
                 appShortcutToDesktop(appToStart)
@@ -288,7 +288,7 @@ Public Class Form1
     End Sub
 
     Private Function GetTargetPath(ByVal fileName As String) As String
-        Dim basePath As String = Path.GetFullPath(currnetDirectory)
+        Dim basePath As String = Path.GetFullPath(currentDirectory)
         Dim baseWithSeparator As String = basePath.TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) & Path.DirectorySeparatorChar
         Dim targetPath As String = Path.GetFullPath(Path.Combine(basePath, fileName))
         If Not targetPath.StartsWith(baseWithSeparator, StringComparison.OrdinalIgnoreCase) Then
@@ -303,7 +303,7 @@ Public Class Form1
     End Function
 
     Private Sub RunApp()
-        Dim app As String = Path.Combine(currnetDirectory, "mitatix.exe")
+        Dim app As String = Path.Combine(currentDirectory, "mitatix.exe")
 
         If File.Exists(app) Then
             Dim computeArguments As String
@@ -358,14 +358,14 @@ Public Class Form1
     Private Sub btnFolder_Click(sender As System.Object, e As System.EventArgs) Handles btnFolder.Click
         Dim folderPicker As New FolderBrowserDialog
         If (folderPicker.ShowDialog() = DialogResult.OK) Then
-            currnetDirectory = folderPicker.SelectedPath()
-            If Not Directory.Exists(currnetDirectory) Then ' If the application folder does not exist, we suppose it is first start
-                Directory.CreateDirectory(currnetDirectory)
+            currentDirectory = folderPicker.SelectedPath()
+            If Not Directory.Exists(currentDirectory) Then ' If the application folder does not exist, we suppose it is first start
+                Directory.CreateDirectory(currentDirectory)
             End If
-            lblPath.Text = currnetDirectory
-            currentDependenciesPath = Path.Combine(currnetDirectory, "mitatixDependencies.xml")
+            lblPath.Text = currentDirectory
+            currentDependenciesPath = Path.Combine(currentDirectory, "mitatixDependencies.xml")
             currentFilesStatus = ReadDependenciesFromFile(currentDependenciesPath)
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currnetDirectory)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELMEDOR\MITATIX", "Location", currentDirectory)
         End If
 
     End Sub

@@ -13,7 +13,7 @@ Public Class Form1Tests
 
     Public Sub New()
         Directory.CreateDirectory(dir)
-        SetField("currnetDirectory", dir)
+        SetField("currentDirectory", dir)
         SetField("spras", "en")
     End Sub
 
@@ -43,7 +43,7 @@ Public Class Form1Tests
         Dim file As String = Path.Combine(dir, "mitatixDependencies.xml")
         Dim list As New List(Of DependencyInfo) From {Dep("mitatix.exe", "1.2.0.0"), Dep("ADODB.dll", "1.0.0.0")}
 
-        CallPrivate("WriteDependenciesFromFile", file, list)
+        CallPrivate("WriteDependenciesToFile", file, list)
 
         Dim first As XElement = XDocument.Load(file).Root.Element("DependencyInfo")
         Assert.Equal("ArrayOfDependencyInfo", first.Parent.Name.LocalName)
@@ -56,8 +56,8 @@ Public Class Form1Tests
     <InlineData("1.3.0.0", True)>
     Public Sub ServerListDecidesWhetherToUpdate(serverVersion As String, expectUpdate As Boolean)
         Dim localFile As String = Path.Combine(dir, "local.xml"), serverFile As String = Path.Combine(dir, "server.xml")
-        CallPrivate("WriteDependenciesFromFile", localFile, New List(Of DependencyInfo) From {Dep("mitatix.exe", "1.2.0.0"), Dep("ADODB.dll", "1.0.0.0")})
-        CallPrivate("WriteDependenciesFromFile", serverFile, New List(Of DependencyInfo) From {Dep("mitatix.exe", serverVersion), Dep("ADODB.dll", "1.0.0.0")})
+        CallPrivate("WriteDependenciesToFile", localFile, New List(Of DependencyInfo) From {Dep("mitatix.exe", "1.2.0.0"), Dep("ADODB.dll", "1.0.0.0")})
+        CallPrivate("WriteDependenciesToFile", serverFile, New List(Of DependencyInfo) From {Dep("mitatix.exe", serverVersion), Dep("ADODB.dll", "1.0.0.0")})
         SetField("currentFilesStatus", CallPrivate("ReadDependenciesFromFile", localFile))
         SetField("tempDependenciesPath", serverFile)
 
