@@ -113,8 +113,8 @@ Public Class FormGetStructure
             FormStart.RefreshData(FormStart.RefreshDataType.Links)
             With FormStart.DefaultWizard
                 If .Visible Then
-                    .Tablename = link
-                    .NameOfTable = dest
+                    .LinkName = link
+                    .DestinationTable = dest
                     .TableConStr = odbc
                     .CurrentStep = FormWizard.Steps.EditTableStructure
                     .ButtonEditTableStructure.Enabled = True

@@ -4,7 +4,7 @@ Public Class FormOption
     ''' Read once when the form instance is created, not on each Load. ShowHelp(show:=True) only
     ''' ever sets it to True, so the icons stay visible for the rest of this instance.
     ''' </summary>
-    Private helpIsVsibleLocal As Boolean = LocalSettings.ShowHelp
+    Private helpIsVisibleLocal As Boolean = LocalSettings.ShowHelp
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxSelectLanguage.SelectedIndexChanged
 
@@ -15,14 +15,14 @@ Public Class FormOption
     ''' others.
     ''' </summary>
     Private Sub ShowHelp(Optional show As Boolean = False)
-        If show Then helpIsVsibleLocal = True
-        PictureBox2.Visible = helpIsVsibleLocal
-        PictureBox3.Visible = helpIsVsibleLocal
-        PictureBox4.Visible = helpIsVsibleLocal
-        PictureBox5.Visible = helpIsVsibleLocal
-        PictureBox6.Visible = helpIsVsibleLocal
-        PictureBox7.Visible = helpIsVsibleLocal
-        PictureBox8.Visible = helpIsVsibleLocal
+        If show Then helpIsVisibleLocal = True
+        PictureBox2.Visible = helpIsVisibleLocal
+        PictureBox3.Visible = helpIsVisibleLocal
+        PictureBox4.Visible = helpIsVisibleLocal
+        PictureBox5.Visible = helpIsVisibleLocal
+        PictureBox6.Visible = helpIsVisibleLocal
+        PictureBox7.Visible = helpIsVisibleLocal
+        PictureBox8.Visible = helpIsVisibleLocal
     End Sub
     Private Sub FormOption_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

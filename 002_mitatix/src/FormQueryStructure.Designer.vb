@@ -36,7 +36,7 @@ Partial Class FormQueryStructure
         Me.SQLOptionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SAPOptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.btnShowContent = New System.Windows.Forms.Button()
-        Me.TagPageSAPOptions = New System.Windows.Forms.TabPage()
+        Me.TabPageSAPOptions = New System.Windows.Forms.TabPage()
         Me.PictureBox10 = New System.Windows.Forms.PictureBox()
         Me.PictureBox9 = New System.Windows.Forms.PictureBox()
         Me.PictureBox8 = New System.Windows.Forms.PictureBox()
@@ -107,7 +107,7 @@ Partial Class FormQueryStructure
         Me.PictureBox14 = New System.Windows.Forms.PictureBox()
         Me.PictureBox15 = New System.Windows.Forms.PictureBox()
         Me.MenuStrip1.SuspendLayout()
-        Me.TagPageSAPOptions.SuspendLayout()
+        Me.TabPageSAPOptions.SuspendLayout()
         CType(Me.PictureBox10, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox9, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox8, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -218,31 +218,31 @@ Partial Class FormQueryStructure
         Me.btnShowContent.Text = "Zeige Inhalt"
         Me.btnShowContent.UseVisualStyleBackColor = True
         '
-        'TagPageSAPOptions
+        'TabPageSAPOptions
         '
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox10)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox9)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox8)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox7)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelSystem)
-        Me.TagPageSAPOptions.Controls.Add(Me.ComboBoxSystem)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelSAPFilter)
-        Me.TagPageSAPOptions.Controls.Add(Me.DataGridView2)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxDBACC)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelDBACC)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxVariant)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelVariant)
-        Me.TagPageSAPOptions.Controls.Add(Me.Button4)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxRFCfunctionmodule)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelRFCFunctionModule)
-        Me.TagPageSAPOptions.Location = New System.Drawing.Point(4, 29)
-        Me.TagPageSAPOptions.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TagPageSAPOptions.Name = "TagPageSAPOptions"
-        Me.TagPageSAPOptions.Padding = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TagPageSAPOptions.Size = New System.Drawing.Size(925, 679)
-        Me.TagPageSAPOptions.TabIndex = 2
-        Me.TagPageSAPOptions.Text = "SAP Options"
-        Me.TagPageSAPOptions.UseVisualStyleBackColor = True
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox10)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox9)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox8)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox7)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelSystem)
+        Me.TabPageSAPOptions.Controls.Add(Me.ComboBoxSystem)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelSAPFilter)
+        Me.TabPageSAPOptions.Controls.Add(Me.DataGridView2)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxDBACC)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelDBACC)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxVariant)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelVariant)
+        Me.TabPageSAPOptions.Controls.Add(Me.Button4)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxRFCfunctionmodule)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelRFCFunctionModule)
+        Me.TabPageSAPOptions.Location = New System.Drawing.Point(4, 29)
+        Me.TabPageSAPOptions.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.TabPageSAPOptions.Name = "TabPageSAPOptions"
+        Me.TabPageSAPOptions.Padding = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.TabPageSAPOptions.Size = New System.Drawing.Size(925, 679)
+        Me.TabPageSAPOptions.TabIndex = 2
+        Me.TabPageSAPOptions.Text = "SAP Options"
+        Me.TabPageSAPOptions.UseVisualStyleBackColor = True
         '
         'PictureBox10
         '
@@ -825,7 +825,7 @@ Partial Class FormQueryStructure
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TabControlOverview.Controls.Add(Me.TabPageFieldList)
         Me.TabControlOverview.Controls.Add(Me.TabPageSQLOptions)
-        Me.TabControlOverview.Controls.Add(Me.TagPageSAPOptions)
+        Me.TabControlOverview.Controls.Add(Me.TabPageSAPOptions)
         Me.TabControlOverview.Location = New System.Drawing.Point(14, 85)
         Me.TabControlOverview.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.TabControlOverview.Name = "TabControlOverview"
@@ -1009,8 +1009,8 @@ Partial Class FormQueryStructure
         Me.Text = "Query Structure"
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
-        Me.TagPageSAPOptions.ResumeLayout(False)
-        Me.TagPageSAPOptions.PerformLayout()
+        Me.TabPageSAPOptions.ResumeLayout(False)
+        Me.TabPageSAPOptions.PerformLayout()
         CType(Me.PictureBox10, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox9, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox8, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1048,7 +1048,7 @@ Partial Class FormQueryStructure
     Friend WithEvents SQLOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SAPOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnShowContent As System.Windows.Forms.Button
-    Friend WithEvents TagPageSAPOptions As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSAPOptions As System.Windows.Forms.TabPage
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents TextBoxRFCfunctionmodule As System.Windows.Forms.TextBox
     Friend WithEvents LabelRFCFunctionModule As System.Windows.Forms.Label

@@ -19,7 +19,7 @@ Public Class FormQueryStructure
     ''' Copied once when the form is created. Later changes to LocalSettings.ShowHelp do not reach
     ''' an open form.
     ''' </summary>
-    Private helpIsVsibleLocal As Boolean = LocalSettings.ShowHelp
+    Private helpIsVisibleLocal As Boolean = LocalSettings.ShowHelp
     ''' <summary>
     ''' Doubles single quotes so the value can sit inside a '...' SQL literal. For example, O'Neil
     ''' becomes O''Neil.
@@ -33,22 +33,22 @@ Public Class FormQueryStructure
     ''' </summary>
     Private Sub ShowHelpOn(Optional ByVal show As Boolean = False)
         If show Then
-            helpIsVsibleLocal = True
+            helpIsVisibleLocal = True
         End If
-        PictureBox2.Visible = helpIsVsibleLocal
-        PictureBox3.Visible = helpIsVsibleLocal
-        PictureBox4.Visible = helpIsVsibleLocal
-        PictureBox5.Visible = helpIsVsibleLocal
-        PictureBox6.Visible = helpIsVsibleLocal
-        PictureBox7.Visible = helpIsVsibleLocal
-        PictureBox8.Visible = helpIsVsibleLocal
-        PictureBox9.Visible = helpIsVsibleLocal
-        PictureBox10.Visible = helpIsVsibleLocal
-        PictureBox11.Visible = helpIsVsibleLocal
-        PictureBox12.Visible = helpIsVsibleLocal
-        PictureBox13.Visible = helpIsVsibleLocal
-        PictureBox14.Visible = helpIsVsibleLocal
-        PictureBox15.Visible = helpIsVsibleLocal
+        PictureBox2.Visible = helpIsVisibleLocal
+        PictureBox3.Visible = helpIsVisibleLocal
+        PictureBox4.Visible = helpIsVisibleLocal
+        PictureBox5.Visible = helpIsVisibleLocal
+        PictureBox6.Visible = helpIsVisibleLocal
+        PictureBox7.Visible = helpIsVisibleLocal
+        PictureBox8.Visible = helpIsVisibleLocal
+        PictureBox9.Visible = helpIsVisibleLocal
+        PictureBox10.Visible = helpIsVisibleLocal
+        PictureBox11.Visible = helpIsVisibleLocal
+        PictureBox12.Visible = helpIsVisibleLocal
+        PictureBox13.Visible = helpIsVisibleLocal
+        PictureBox14.Visible = helpIsVisibleLocal
+        PictureBox15.Visible = helpIsVisibleLocal
     End Sub
     ''' <summary>
     ''' queryName has to be set before MyBase.Show, because the Load handler reads it. Nothing makes
@@ -425,7 +425,7 @@ Public Class FormQueryStructure
         If BMsgBox(LanguageMsgBox(LocalSettings.CurrentLanguagePack)("FormStructureUnsavedData"), MsgBoxStyle.YesNoCancel, Nothing) = MsgBoxResult.Yes Then
             If FormStart.DefaultWizard.Visible Then
                 If FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.EditTableStructure Then
-                    If Not checkTableExist(FormStart.DefaultWizard.NameOfTable, FormStart.DefaultWizard.TableConStr) = Drawing.Color.LightSalmon Then
+                    If Not checkTableExist(FormStart.DefaultWizard.DestinationTable, FormStart.DefaultWizard.TableConStr) = Drawing.Color.LightSalmon Then
                         FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.Run
                         FormStart.DefaultWizard.ButtonMITATIXRun.Enabled = True
                         FormStart.DefaultWizard.ButtonCreateDestinationTable.Enabled = True

@@ -47,7 +47,7 @@ Public Class FormStart
             dbConnected = True
             LogEntry("Connected to Database successfully, Settings File Path: """ & LocalSettings.getSettingsFilePath() & """", LogTypes.LogTypInformation, True, "", "")
             DbVersionCheck()
-            Funktionen.initialze()
+            Funktionen.initialize()
             FullLog = mitatix_parameter("FULLLOG", "") = "X"
             LogDateFormat = mitatix_parameter("LOGDATEFORMAT", "")
             Language.InitiateLanguage()

@@ -73,7 +73,7 @@ Partial Class FormStructure
         Me.LabelSQLafter = New System.Windows.Forms.Label()
         Me.LabelSQLbefore = New System.Windows.Forms.Label()
         Me.CheckBoxTransactional = New System.Windows.Forms.CheckBox()
-        Me.TagPageSAPOptions = New System.Windows.Forms.TabPage()
+        Me.TabPageSAPOptions = New System.Windows.Forms.TabPage()
         Me.PictureBox17 = New System.Windows.Forms.PictureBox()
         Me.PictureBox16 = New System.Windows.Forms.PictureBox()
         Me.PictureBox15 = New System.Windows.Forms.PictureBox()
@@ -115,7 +115,7 @@ Partial Class FormStructure
         CType(Me.PictureBox8, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox13, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox7, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.TagPageSAPOptions.SuspendLayout()
+        Me.TabPageSAPOptions.SuspendLayout()
         CType(Me.PictureBox17, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox16, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox15, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -313,7 +313,7 @@ Partial Class FormStructure
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TabControlOverview.Controls.Add(Me.TabPageFieldList)
         Me.TabControlOverview.Controls.Add(Me.TabPageSQLOptions)
-        Me.TabControlOverview.Controls.Add(Me.TagPageSAPOptions)
+        Me.TabControlOverview.Controls.Add(Me.TabPageSAPOptions)
         Me.TabControlOverview.Location = New System.Drawing.Point(18, 86)
         Me.TabControlOverview.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.TabControlOverview.Name = "TabControlOverview"
@@ -643,30 +643,30 @@ Partial Class FormStructure
         Me.CheckBoxTransactional.Text = "Transactional (Commit/Rollback)"
         Me.CheckBoxTransactional.UseVisualStyleBackColor = True
         '
-        'TagPageSAPOptions
+        'TabPageSAPOptions
         '
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox17)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox16)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox15)
-        Me.TagPageSAPOptions.Controls.Add(Me.PictureBox14)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelMaxRecords0)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelMaxRecords)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxMaxRecords)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelSystem)
-        Me.TagPageSAPOptions.Controls.Add(Me.ComboBoxSystem)
-        Me.TagPageSAPOptions.Controls.Add(Me.Button4)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxSAPFilter)
-        Me.TagPageSAPOptions.Controls.Add(Me.TextBoxRFCfunctionmodule)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelFilter)
-        Me.TagPageSAPOptions.Controls.Add(Me.LabelRFCFunctionModule)
-        Me.TagPageSAPOptions.Location = New System.Drawing.Point(4, 29)
-        Me.TagPageSAPOptions.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TagPageSAPOptions.Name = "TagPageSAPOptions"
-        Me.TagPageSAPOptions.Padding = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TagPageSAPOptions.Size = New System.Drawing.Size(913, 472)
-        Me.TagPageSAPOptions.TabIndex = 2
-        Me.TagPageSAPOptions.Text = "SAP Options"
-        Me.TagPageSAPOptions.UseVisualStyleBackColor = True
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox17)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox16)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox15)
+        Me.TabPageSAPOptions.Controls.Add(Me.PictureBox14)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelMaxRecords0)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelMaxRecords)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxMaxRecords)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelSystem)
+        Me.TabPageSAPOptions.Controls.Add(Me.ComboBoxSystem)
+        Me.TabPageSAPOptions.Controls.Add(Me.Button4)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxSAPFilter)
+        Me.TabPageSAPOptions.Controls.Add(Me.TextBoxRFCfunctionmodule)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelFilter)
+        Me.TabPageSAPOptions.Controls.Add(Me.LabelRFCFunctionModule)
+        Me.TabPageSAPOptions.Location = New System.Drawing.Point(4, 29)
+        Me.TabPageSAPOptions.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.TabPageSAPOptions.Name = "TabPageSAPOptions"
+        Me.TabPageSAPOptions.Padding = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.TabPageSAPOptions.Size = New System.Drawing.Size(913, 472)
+        Me.TabPageSAPOptions.TabIndex = 2
+        Me.TabPageSAPOptions.Text = "SAP Options"
+        Me.TabPageSAPOptions.UseVisualStyleBackColor = True
         '
         'PictureBox17
         '
@@ -1024,8 +1024,8 @@ Partial Class FormStructure
         CType(Me.PictureBox8, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox13, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox7, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.TagPageSAPOptions.ResumeLayout(False)
-        Me.TagPageSAPOptions.PerformLayout()
+        Me.TabPageSAPOptions.ResumeLayout(False)
+        Me.TabPageSAPOptions.PerformLayout()
         CType(Me.PictureBox17, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox16, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox15, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1074,7 +1074,7 @@ Partial Class FormStructure
     Friend WithEvents ButtonQuit As System.Windows.Forms.Button
     Friend WithEvents ButtonRefresh As System.Windows.Forms.Button
     Friend WithEvents ColumnName As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents TagPageSAPOptions As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSAPOptions As System.Windows.Forms.TabPage
     Friend WithEvents TextBoxSAPFilter As System.Windows.Forms.TextBox
     Friend WithEvents TextBoxRFCfunctionmodule As System.Windows.Forms.TextBox
     Friend WithEvents LabelFilter As System.Windows.Forms.Label

@@ -38,7 +38,7 @@ Partial Public Class FormStructure
     ''' Read once when the form is constructed; later changes to LocalSettings.ShowHelp do not
     ''' affect an open form.
     ''' </summary>
-    Dim helpIsVsibleLocal As Boolean = LocalSettings.ShowHelp
+    Dim helpIsVisibleLocal As Boolean = LocalSettings.ShowHelp
 
     ''' <summary>
     ''' Passing True turns help on for the rest of the form's life. Passing False only reapplies the
@@ -47,24 +47,24 @@ Partial Public Class FormStructure
     ''' </summary>
     Private Sub ShowHelpOn(Optional show As Boolean = False)
         If show Then
-            helpIsVsibleLocal = True
+            helpIsVisibleLocal = True
         End If
-        PictureBox2.Visible = helpIsVsibleLocal
-        PictureBox3.Visible = helpIsVsibleLocal
-        PictureBox4.Visible = helpIsVsibleLocal
-        PictureBox5.Visible = helpIsVsibleLocal
-        PictureBox6.Visible = helpIsVsibleLocal
-        PictureBox7.Visible = helpIsVsibleLocal
-        PictureBox8.Visible = helpIsVsibleLocal
-        PictureBox9.Visible = helpIsVsibleLocal
-        PictureBox10.Visible = helpIsVsibleLocal
-        PictureBox11.Visible = helpIsVsibleLocal
-        PictureBox12.Visible = helpIsVsibleLocal
-        PictureBox13.Visible = helpIsVsibleLocal
-        PictureBox14.Visible = helpIsVsibleLocal
-        PictureBox15.Visible = helpIsVsibleLocal
-        PictureBox16.Visible = helpIsVsibleLocal
-        PictureBox17.Visible = helpIsVsibleLocal
+        PictureBox2.Visible = helpIsVisibleLocal
+        PictureBox3.Visible = helpIsVisibleLocal
+        PictureBox4.Visible = helpIsVisibleLocal
+        PictureBox5.Visible = helpIsVisibleLocal
+        PictureBox6.Visible = helpIsVisibleLocal
+        PictureBox7.Visible = helpIsVisibleLocal
+        PictureBox8.Visible = helpIsVisibleLocal
+        PictureBox9.Visible = helpIsVisibleLocal
+        PictureBox10.Visible = helpIsVisibleLocal
+        PictureBox11.Visible = helpIsVisibleLocal
+        PictureBox12.Visible = helpIsVisibleLocal
+        PictureBox13.Visible = helpIsVisibleLocal
+        PictureBox14.Visible = helpIsVisibleLocal
+        PictureBox15.Visible = helpIsVisibleLocal
+        PictureBox16.Visible = helpIsVisibleLocal
+        PictureBox17.Visible = helpIsVisibleLocal
     End Sub
 
     ''' <summary>
@@ -100,11 +100,11 @@ Partial Public Class FormStructure
         LoadLanguage(Me)
         ShowHelpOn()
         If (CurrentLanguagePack = 1) Then
-            TagPageSAPOptions.Text = "SAP Einstellungen"
+            TabPageSAPOptions.Text = "SAP Einstellungen"
             TabPageFieldList.Text = "Feldliste"
             TabPageSQLOptions.Text = "SQL Optionen"
         ElseIf (CurrentLanguagePack = 0) Then
-            TagPageSAPOptions.Text = "SAP Options"
+            TabPageSAPOptions.Text = "SAP Options"
             TabPageFieldList.Text = "Field List"
             TabPageSQLOptions.Text = "SQL Options"
         End If
@@ -290,10 +290,10 @@ Partial Public Class FormStructure
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonQuit.Click
         If MessageBoxYesNo.ShowDialog(LanguageMsgBox(CurrentLanguagePack).Item("FormStructureUnsavedData"), "mitatix", True) = DialogResult.Yes Then
             If FormStart.DefaultWizard.Visible = True Then
-                FormStart.DefaultWizard.NameOfTable = TextBoxDestinationTable.Text
+                FormStart.DefaultWizard.DestinationTable = TextBoxDestinationTable.Text
                 FormStart.DefaultWizard.TableConStr = TextBoxDestinationODBC.Text
                 If FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.EditTableStructure Then
-                    If Not checkTableExist(FormStart.DefaultWizard.NameOfTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
+                    If Not checkTableExist(FormStart.DefaultWizard.DestinationTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
                         FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.Run
                         FormStart.DefaultWizard.ButtonMITATIXRun.Enabled = True
                         FormStart.DefaultWizard.ButtonCreateDestinationTable.Enabled = True
@@ -431,10 +431,10 @@ Partial Public Class FormStructure
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSaveandQuit.Click
         Save()
         If FormStart.DefaultWizard.Visible = True Then
-            FormStart.DefaultWizard.NameOfTable = TextBoxDestinationTable.Text
+            FormStart.DefaultWizard.DestinationTable = TextBoxDestinationTable.Text
             FormStart.DefaultWizard.TableConStr = TextBoxDestinationODBC.Text
             If FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.EditTableStructure Then
-                If Not checkTableExist(FormStart.DefaultWizard.NameOfTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
+                If Not checkTableExist(FormStart.DefaultWizard.DestinationTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
                     FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.Run
                     FormStart.DefaultWizard.ButtonMITATIXRun.Enabled = True
                     FormStart.DefaultWizard.ButtonCreateDestinationTable.Enabled = True
@@ -456,7 +456,7 @@ Partial Public Class FormStructure
         Save()
         If FormStart.DefaultWizard.Visible = True Then
             If FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.EditTableStructure Then
-                If Not checkTableExist(FormStart.DefaultWizard.NameOfTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
+                If Not checkTableExist(FormStart.DefaultWizard.DestinationTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
                     FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.Run
                     FormStart.DefaultWizard.ButtonMITATIXRun.Enabled = True
                     FormStart.DefaultWizard.ButtonCreateDestinationTable.Enabled = True
@@ -669,7 +669,7 @@ Partial Public Class FormStructure
         If Antwort = MsgBoxResult.Yes Then
             If FormStart.DefaultWizard.Visible = True Then
                 If FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.EditTableStructure Then
-                    If Not checkTableExist(FormStart.DefaultWizard.NameOfTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
+                    If Not checkTableExist(FormStart.DefaultWizard.DestinationTable, FormStart.DefaultWizard.TableConStr) = Color.LightSalmon Then
                         FormStart.DefaultWizard.CurrentStep = FormWizard.Steps.Run
                         FormStart.DefaultWizard.ButtonMITATIXRun.Enabled = True
                         FormStart.DefaultWizard.ButtonCreateDestinationTable.Enabled = True

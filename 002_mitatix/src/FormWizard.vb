@@ -1,7 +1,7 @@
 Public Class FormWizard
 
-    Public Tablename As String = ""
-    Public NameOfTable As String = ""
+    Public LinkName As String = ""
+    Public DestinationTable As String = ""
     Public TableConStr As String = Nothing
     Private cstep As Steps = Steps.Logon
 
@@ -51,11 +51,11 @@ Public Class FormWizard
     End Sub
 
     Private Sub ButtonEditTableStructure_Click(sender As Object, e As EventArgs) Handles ButtonEditTableStructure.Click
-        ' Makes the grid row whose first column equals Tablename the current cell and deselects
+        ' Makes the grid row whose first column equals LinkName the current cell and deselects
         ' the rest, so FormStructure opens on that row. If no row matches, the current cell is
         ' left where it was.
         For i As Integer = 0 To FormStart.DataGridViewDarstellung.RowCount - 1
-            If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = Tablename Then
+            If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = LinkName Then
                 FormStart.DataGridViewDarstellung.CurrentCell = FormStart.DataGridViewDarstellung.Rows.Item(i).Cells.Item(0)
             Else
                 FormStart.DataGridViewDarstellung.Rows(i).Selected = False
@@ -83,7 +83,7 @@ Public Class FormWizard
     Private Sub ButtonCreateDestinationTable_Click(sender As Object, e As EventArgs) Handles ButtonCreateDestinationTable.Click
         ' checkTableExist reports by colour. LightSalmon means the table was not found, so only
         ' that case creates it; any other colour counts as already existing.
-        If Not checkTableExist(NameOfTable, TableConStr) = Color.LightSalmon Then
+        If Not checkTableExist(DestinationTable, TableConStr) = Color.LightSalmon Then
             Language.LMsgBox("Table already exists.")
             ' The step advances only from CreateDestinationTable, so clicking this again later
             ' does not move the wizard back or forward.
@@ -94,16 +94,16 @@ Public Class FormWizard
             End If
         Else
             For i As Integer = 0 To FormStart.DataGridViewDarstellung.RowCount - 1
-                If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = Tablename Then
+                If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = LinkName Then
                     FormStart.DataGridViewDarstellung.CurrentCell = FormStart.DataGridViewDarstellung.Rows.Item(i).Cells.Item(0)
-                    Dim tabellenName As String
-                    Dim sapName As String
-                    Dim TabellenGruppe As String
-                    ' Grid columns are table name, SAP name and table group, in that order.
-                    tabellenName = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(0).Value)
-                    sapName = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(1).Value)
-                    TabellenGruppe = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(2).Value)
-                    CreateTable(tabellenName, sapName, TabellenGruppe)
+                    Dim iName As String
+                    Dim iTabName As String
+                    Dim iODBC As String
+                    ' Grid columns are link name, destination table and destination ODBC, in that order.
+                    iName = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(0).Value)
+                    iTabName = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(1).Value)
+                    iODBC = CStr(FormStart.DataGridViewDarstellung.Rows(i).Cells(2).Value)
+                    CreateTable(iName, iTabName, iODBC)
                     ' Stops at the first match, so rows after it keep their selection state.
                     Exit For
                 Else
@@ -115,7 +115,7 @@ Public Class FormWizard
 
     Private Sub ButtonMITATIXRun_Click(sender As Object, e As EventArgs) Handles ButtonMITATIXRun.Click
         For i As Integer = 0 To FormStart.DataGridViewDarstellung.RowCount - 1
-            If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = Tablename Then
+            If FormStart.DataGridViewDarstellung.Item(0, i).Value.ToString = LinkName Then
                 FormStart.DataGridViewDarstellung.CurrentCell = FormStart.DataGridViewDarstellung.Rows.Item(i).Cells.Item(0)
             Else
                 FormStart.DataGridViewDarstellung.Rows(i).Selected = False

@@ -36,7 +36,7 @@ Module Funktionen
     Public Sub setLog(Optional valX As String = "X")
         If Not IsNothing(valX) Then DO_LOG = valX
     End Sub
-    Public Sub initialze()
+    Public Sub initialize()
         setDebug(mitatix_parameter("DEBUG_PRINT"))
         setMessBox(mitatix_parameter("DEBUG_MESSAGEBOX"))
         setLog(mitatix_parameter("DEBUG_LOG"))

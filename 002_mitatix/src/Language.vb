@@ -936,7 +936,7 @@ Module Language
             .Add("TabPageSQLOptions", "SQL Options")
             ' Keys must equal the control's Name character for character, so this spelling has to
             ' change together with the Name if either is edited.
-            .Add("TagPageSAPOptions", "SAP Options")
+            .Add("TabPageSAPOptions", "SAP Options")
         End With
         LanguageFormQueryStructure(1) = New Hashtable
         With LanguageFormQueryStructure(1)
@@ -967,7 +967,7 @@ Module Language
             .Add("LabelSQLafter", "SQL danach")
             .Add("TabPageFieldList", "Feld Liste")
             .Add("TabPageSQLOptions", "SQL Optionen")
-            .Add("TagPageSAPOptions", "SAP Optionen")
+            .Add("TabPageSAPOptions", "SAP Optionen")
         End With
 
         ' ##################################################################################
@@ -1408,7 +1408,7 @@ Module Language
             .Add("ButtonCreateSQL", "Create table")
             .Add("TabPageFieldList", "Field List")
             .Add("TabPageSQLOptions", "SQL Options")
-            .Add("TagPageSAPOptions", "SAP Options")
+            .Add("TabPageSAPOptions", "SAP Options")
             .Add("ButtonScheduleJob", "Schedule Task")
             .Add("LabelDestinationTable", "Destination Table")
             .Add("LabelSQLbefore", "SQL before")
@@ -1453,7 +1453,7 @@ Module Language
             .Add("ButtonCreateSQL", "Tabelle erstellen")
             .Add("TabPageFieldList", "Feld Liste")
             .Add("TabPageSQLOptions", "SQL Optionen")
-            .Add("TagPageSAPOptions", "SAP Optionen")
+            .Add("TabPageSAPOptions", "SAP Optionen")
             .Add("ButtonScheduleJob", "Task einplanen")
             .Add("LabelDestinationTable", "Zieltabelle")
             .Add("LabelSQLbefore", "SQL vorher")

@@ -51,7 +51,7 @@ Public Class LinkTests
     ''' <summary>The link's structure window and its filter assistant, opened from the SAP options tab.</summary>
     Private Shared Function FilterAssistant(name As String) As FormFilterAssistant
         Forms.FormStructure.Show(name)
-        Forms.FormStructure.TabControlOverview.SelectedTab = Forms.FormStructure.TagPageSAPOptions
+        Forms.FormStructure.TabControlOverview.SelectedTab = Forms.FormStructure.TabPageSAPOptions
         Forms.FormStructure.Button4.PerformClick()
         Return Forms.FormFilterAssistant
     End Function
@@ -118,8 +118,8 @@ Public Class LinkTests
 
         Dim wizard As FormWizard = Forms.FormStart.DefaultWizard
         Assert.Equal(FormWizard.Steps.EditTableStructure, wizard.CurrentStep)
-        Assert.Equal("CUSTOMERS", wizard.Tablename)
-        Assert.Equal("ZCUST", wizard.NameOfTable)
+        Assert.Equal("CUSTOMERS", wizard.LinkName)
+        Assert.Equal("ZCUST", wizard.DestinationTable)
         Assert.True(wizard.ButtonEditTableStructure.Enabled)
         Assert.Equal("CUSTOMERS", Forms.FormStart.DataGridViewDarstellung.Item(0, 0).Value)
     End Sub

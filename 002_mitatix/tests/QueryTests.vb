@@ -135,7 +135,7 @@ Public Class QueryTests
     Public Sub FilterSavedInTheAssistantSelectsTheRowsOfARun()
         GetStructure("ZCUSTLIST", "")
         Dim qs = EditStructure("ZCUSTLIST")
-        qs.TabControlOverview.SelectedTab = qs.TagPageSAPOptions
+        qs.TabControlOverview.SelectedTab = qs.TabPageSAPOptions
         qs.Button4.PerformClick()
         Dim fa = forms.FormQueryFilterAssistant
         Assert.Equal({"KUNNR", "ORT01", "ERDAT"}, fa.ColumnField.Items.Cast(Of String))
