@@ -102,20 +102,20 @@ Namespace ADODB
             Dim rs As New Recordset
             Select Case Schema
                 Case SchemaEnum.adSchemaTables
-                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE"}, {202, 202, 202, 202})
+                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE"}, {DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar})
                     For Each row In Link.Catalog("T", r(0), r(1), r(2)).Rows
                         If fits(row(2), r(2)) AndAlso fits(row(3), r(3)) Then rs.Rows.Add({row(0), row(1), row(2), row(3)})
                     Next
                 Case SchemaEnum.adSchemaColumns
-                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "COLUMN_NAME", "ORDINAL_POSITION", "DATA_TYPE", "CHARACTER_MAXIMUM_LENGTH"}, {202, 202, 202, 202, 19, 18, 19})
+                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "COLUMN_NAME", "ORDINAL_POSITION", "DATA_TYPE", "CHARACTER_MAXIMUM_LENGTH"}, {DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adUnsignedInt, DataTypeEnum.adUnsignedSmallInt, DataTypeEnum.adUnsignedInt})
                     For Each row In Link.Catalog("C", r(0), r(1), r(2)).Rows
-                        Dim type = CInt(AdoType(CInt(row(4)))), size = row(6) ' lengths only for text and binary; long ones large
-                        If {201, 203, 205}.Contains(type) AndAlso (IsDBNull(size) OrElse CLng(size) <= 0) Then size = Integer.MaxValue
-                        If Not {128, 129, 130, 200, 201, 202, 203, 204, 205}.Contains(type) Then size = DBNull.Value
-                        If fits(row(2), r(2)) AndAlso fits(row(3), r(3)) Then rs.Rows.Add({row(0), row(1), row(2), row(3), CLng(row(16)), type, size})
+                        Dim type = AdoType(CInt(row(4))), size = row(6) ' lengths only for text and binary; long ones large
+                        If {DataTypeEnum.adLongVarChar, DataTypeEnum.adLongVarWChar, DataTypeEnum.adLongVarBinary}.Contains(type) AndAlso (IsDBNull(size) OrElse CLng(size) <= 0) Then size = Integer.MaxValue
+                        If Not {DataTypeEnum.adBinary, DataTypeEnum.adChar, DataTypeEnum.adWChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adVarWChar, DataTypeEnum.adLongVarWChar, DataTypeEnum.adVarBinary, DataTypeEnum.adLongVarBinary}.Contains(type) Then size = DBNull.Value
+                        If fits(row(2), r(2)) AndAlso fits(row(3), r(3)) Then rs.Rows.Add({row(0), row(1), row(2), row(3), CLng(row(16)), CInt(type), size})
                     Next
                 Case SchemaEnum.adSchemaIndexes
-                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "INDEX_NAME", "UNIQUE", "ORDINAL_POSITION", "COLUMN_NAME"}, {202, 202, 202, 202, 11, 19, 202})
+                    rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "INDEX_NAME", "UNIQUE", "ORDINAL_POSITION", "COLUMN_NAME"}, {DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adBoolean, DataTypeEnum.adUnsignedInt, DataTypeEnum.adVarWChar})
                     For Each row In Link.Catalog("S", r(0), r(1), r(4)).Rows
                         If CInt(row(6)) = 0 OrElse IsDBNull(row(5)) Then Continue For ' SQL_TABLE_STAT row, no index
                         If fits(row(2), r(4)) AndAlso fits(row(5), r(2)) Then rs.Rows.Add({row(0), row(1), row(2), row(5), CInt(row(3)) = 0, CLng(row(7)), row(8)})
@@ -138,7 +138,7 @@ Namespace ADODB
             affected = CInt(res.RowsAffected)
             Dim rs As New Recordset
             If res.Columns Is Nothing Then Return rs
-            rs.Define(res.Columns.Select(Function(c) c.Name).ToArray, res.Columns.Select(Function(c) CInt(AdoType(c.SqlType))).ToArray, res.Columns.Select(Function(c) c.Size).ToArray)
+            rs.Define(res.Columns.Select(Function(c) c.Name).ToArray, res.Columns.Select(Function(c) AdoType(c.SqlType)).ToArray, res.Columns.Select(Function(c) c.Size).ToArray)
             rs.Rows.AddRange(res.Rows)
             Return rs.Opened(Me, sql, values, False)
         End Function
@@ -196,15 +196,15 @@ Namespace ADODB
         ''' <summary>A value as ADO stores it in a field (or parameter) of the given type.</summary>
         Friend Function Coerce(v As Object, type As DataTypeEnum) As Object
             If v Is Nothing OrElse IsDBNull(v) Then Return DBNull.Value
-            Select Case CInt(type)
-                Case 2, 3, 16, 17, 18, 19 : Return CInt(v)
-                Case 20, 21 : Return CLng(v)
-                Case 11 : Return CBool(v)
-                Case 4 : Return CSng(v)
-                Case 5 : Return CDbl(v)
-                Case 6, 14, 131, 139 : Return CDec(v)
-                Case 7, 133, 134, 135 : Return CDate(v)
-                Case 72, 129, 130, 200 To 203 : Return CStr(v)
+            Select Case type
+                Case DataTypeEnum.adSmallInt, DataTypeEnum.adInteger, DataTypeEnum.adTinyInt, DataTypeEnum.adUnsignedTinyInt, DataTypeEnum.adUnsignedSmallInt, DataTypeEnum.adUnsignedInt : Return CInt(v)
+                Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt : Return CLng(v)
+                Case DataTypeEnum.adBoolean : Return CBool(v)
+                Case DataTypeEnum.adSingle : Return CSng(v)
+                Case DataTypeEnum.adDouble : Return CDbl(v)
+                Case DataTypeEnum.adCurrency, DataTypeEnum.adDecimal, DataTypeEnum.adNumeric, DataTypeEnum.adVarNumeric : Return CDec(v)
+                Case DataTypeEnum.adDate, DataTypeEnum.adDBDate, DataTypeEnum.adDBTime, DataTypeEnum.adDBTimeStamp : Return CDate(v)
+                Case DataTypeEnum.adGUID, DataTypeEnum.adChar, DataTypeEnum.adWChar, DataTypeEnum.adVarChar To DataTypeEnum.adLongVarWChar : Return CStr(v)
                 Case Else : Return v
             End Select
         End Function

@@ -17,48 +17,48 @@ Namespace ADODB
 
     ''' <summary>One native ODBC connection (environment + connection handle).</summary>
     Friend Class OdbcLink
-        Private Const L = "libodbc.so.2"
-        <DllImport(L)> Private Shared Function SQLAllocHandle(t As Short, input As IntPtr, ByRef output As IntPtr) As Short
+        Private Const OdbcLibrary = "libodbc.so.2"
+        <DllImport(OdbcLibrary)> Private Shared Function SQLAllocHandle(t As Short, input As IntPtr, ByRef output As IntPtr) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLFreeHandle(t As Short, h As IntPtr) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLFreeHandle(t As Short, h As IntPtr) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLSetEnvAttr(env As IntPtr, attr As Integer, value As IntPtr, len As Integer) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLSetEnvAttr(env As IntPtr, attr As Integer, value As IntPtr, len As Integer) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLSetConnectAttrW(dbc As IntPtr, attr As Integer, value As IntPtr, len As Integer) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLSetConnectAttrW(dbc As IntPtr, attr As Integer, value As IntPtr, len As Integer) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLDriverConnectW(dbc As IntPtr, hwnd As IntPtr, inStr As String, inLen As Short, outStr As IntPtr, outMax As Short, ByRef outLen As Short, completion As UShort) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLDriverConnectW(dbc As IntPtr, hwnd As IntPtr, inStr As String, inLen As Short, outStr As IntPtr, outMax As Short, ByRef outLen As Short, completion As UShort) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLDisconnect(dbc As IntPtr) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLDisconnect(dbc As IntPtr) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLExecDirectW(stmt As IntPtr, sql As String, len As Integer) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLExecDirectW(stmt As IntPtr, sql As String, len As Integer) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLPrepareW(stmt As IntPtr, sql As String, len As Integer) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLPrepareW(stmt As IntPtr, sql As String, len As Integer) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLExecute(stmt As IntPtr) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLExecute(stmt As IntPtr) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLBindParameter(stmt As IntPtr, num As UShort, io As Short, ct As Short, sqlType As Short, colSize As Long, digits As Short, value As IntPtr, bufLen As Long, ind As IntPtr) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLBindParameter(stmt As IntPtr, num As UShort, io As Short, ct As Short, sqlType As Short, colSize As Long, digits As Short, value As IntPtr, bufLen As Long, ind As IntPtr) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLNumResultCols(stmt As IntPtr, ByRef n As Short) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLNumResultCols(stmt As IntPtr, ByRef n As Short) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLDescribeColW(stmt As IntPtr, col As UShort, name As Byte(), bufLen As Short, ByRef nameLen As Short, ByRef type As Short, ByRef size As Long, ByRef digits As Short, ByRef nullable As Short) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLDescribeColW(stmt As IntPtr, col As UShort, name As Byte(), bufLen As Short, ByRef nameLen As Short, ByRef type As Short, ByRef size As Long, ByRef digits As Short, ByRef nullable As Short) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLFetch(stmt As IntPtr) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLFetch(stmt As IntPtr) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLGetData(stmt As IntPtr, col As UShort, ct As Short, buf As Byte(), bufLen As Long, ByRef ind As Long) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLGetData(stmt As IntPtr, col As UShort, ct As Short, buf As Byte(), bufLen As Long, ByRef ind As Long) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLRowCount(stmt As IntPtr, ByRef n As Long) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLRowCount(stmt As IntPtr, ByRef n As Long) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLEndTran(t As Short, h As IntPtr, completion As Short) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLEndTran(t As Short, h As IntPtr, completion As Short) As Short
         End Function
-        <DllImport(L)> Private Shared Function SQLGetDiagRecW(t As Short, h As IntPtr, rec As Short, state As Byte(), ByRef native As Integer, msg As Byte(), msgMax As Short, ByRef msgLen As Short) As Short
+        <DllImport(OdbcLibrary)> Private Shared Function SQLGetDiagRecW(t As Short, h As IntPtr, rec As Short, state As Byte(), ByRef native As Integer, msg As Byte(), msgMax As Short, ByRef msgLen As Short) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLTablesW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, typ As String, l4 As Short) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLTablesW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, typ As String, l4 As Short) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLColumnsW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, col As String, l4 As Short) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLColumnsW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, col As String, l4 As Short) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLStatisticsW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, unique As UShort, reserved As UShort) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLStatisticsW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short, unique As UShort, reserved As UShort) As Short
         End Function
-        <DllImport(L, CharSet:=CharSet.Unicode)> Private Shared Function SQLPrimaryKeysW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short) As Short
+        <DllImport(OdbcLibrary, CharSet:=CharSet.Unicode)> Private Shared Function SQLPrimaryKeysW(stmt As IntPtr, cat As String, l1 As Short, sch As String, l2 As Short, tab As String, l3 As Short) As Short
         End Function
 
         Private Const ENV As Short = 1, DBC As Short = 2, STMT As Short = 3, NTS As Short = -3

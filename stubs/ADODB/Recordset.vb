@@ -51,13 +51,6 @@ Namespace ADODB
             End Get
         End Property
 
-        Public ReadOnly Property BOF As Boolean
-            Get
-                Check()
-                Return _pos < 0 OrElse Rows.Count = 0
-            End Get
-        End Property
-
         ''' <summary>Open(sql) on ActiveConnection, Open(sql, conn, cursor, adLockOptimistic) editable, Open() on appended
         ''' fields: an empty in-memory editable recordset (Open() of a closed recordset that had a source runs it again).</summary>
         Public Sub Open(Optional Source As Object = Nothing, Optional ActiveConnection As Object = Nothing, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenUnspecified, Optional LockType As LockTypeEnum = LockTypeEnum.adLockUnspecified, Optional Options As Integer = -1)
@@ -128,12 +121,12 @@ Namespace ADODB
             Save()
         End Sub
 
-        Friend Sub Define(names As String(), types As Integer(), Optional sizes As Long() = Nothing)
+        Friend Sub Define(names As String(), types As DataTypeEnum(), Optional sizes As Long() = Nothing)
             Fields.List.Clear()
             For i = 0 To names.Length - 1
                 Dim size = If(sizes Is Nothing, 0, sizes(i))
-                If types(i) = 201 OrElse types(i) = 203 OrElse types(i) = 205 OrElse size > Integer.MaxValue OrElse size < 0 Then size = Integer.MaxValue
-                Fields.List.Add(New Field(Me, i, names(i), CType(types(i), DataTypeEnum), CInt(size)))
+                If types(i) = DataTypeEnum.adLongVarChar OrElse types(i) = DataTypeEnum.adLongVarWChar OrElse types(i) = DataTypeEnum.adLongVarBinary OrElse size > Integer.MaxValue OrElse size < 0 Then size = Integer.MaxValue
+                Fields.List.Add(New Field(Me, i, names(i), types(i), CInt(size)))
             Next
         End Sub
 

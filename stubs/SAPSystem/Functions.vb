@@ -7,20 +7,16 @@ Namespace SAPSystem
 
     <ProgId("SAP.Functions")>
     Public Class Functions
-        Private ReadOnly added As New List(Of RfcFunctionObject)
-
         ''' <summary>The logon connection the functions are called over.</summary>
         Public Property Connection As Object = New Connection
 
         ''' <summary>A new function object of the named module (any case); throws for an unknown module.</summary>
         Public Function Add(name As String) As Object
             Dim f As New RfcFunctionObject(Me, New FunctionCall(name))
-            added.Add(f)
             Return f
         End Function
 
         Public Sub RemoveAll()
-            added.Clear()
         End Sub
     End Class
 

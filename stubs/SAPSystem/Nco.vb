@@ -75,11 +75,6 @@ Namespace SAP.Middleware.Connector
             Next
             Return destinations(name)
         End Function
-
-        Public Shared Function GetDestination(name As String) As RfcDestination
-            If Not destinations.ContainsKey(name) Then Throw New RfcInvalidParameterException("Destination " & name & " does not exist")
-            Return destinations(name)
-        End Function
     End Class
 
     Public Class RfcDestination
@@ -148,7 +143,6 @@ Namespace SAP.Middleware.Connector
 
     Public Interface IRfcStructure
         Default ReadOnly Property Item(index As Integer) As IRfcField
-        Default ReadOnly Property Item(name As String) As IRfcField
         Sub SetValue(index As Integer, value As Object)
         Sub SetValue(name As String, value As Object)
         Function GetValue(index As Integer) As Object
@@ -242,12 +236,6 @@ Namespace SAP.Middleware.Connector
         Default Public ReadOnly Property Item(index As Integer) As IRfcField Implements IRfcStructure.Item
             Get
                 Return New RfcField(row, d.Index(index))
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(name As String) As IRfcField Implements IRfcStructure.Item
-            Get
-                Return New RfcField(row, d.Index(name))
             End Get
         End Property
 

@@ -19,18 +19,12 @@ Namespace Microsoft.Win32.TaskScheduler
                 dir = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "TaskScheduler"), "Tasks")
             End If
             Directory.CreateDirectory(dir)
-            _root = New TaskFolder(Me, dir)
+            _root = New TaskFolder(dir)
         End Sub
 
         Public ReadOnly Property RootFolder As TaskFolder
             Get
                 Return _root
-            End Get
-        End Property
-
-        Public ReadOnly Property AllTasks As IEnumerable(Of Task)
-            Get
-                Return _root.Tasks
             End Get
         End Property
 
@@ -54,31 +48,11 @@ Namespace Microsoft.Win32.TaskScheduler
 
     ''' <summary>The root folder "\"; each task is the file &lt;escaped name&gt;.xml.</summary>
     Public Class TaskFolder
-        Private ReadOnly _service As TaskService
         Friend ReadOnly Dir As String
 
-        Friend Sub New(service As TaskService, dir As String)
-            _service = service
+        Friend Sub New(dir As String)
             Me.Dir = dir
         End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return "\"
-            End Get
-        End Property
-
-        Public ReadOnly Property Path As String
-            Get
-                Return "\"
-            End Get
-        End Property
-
-        Public ReadOnly Property TaskService As TaskService
-            Get
-                Return _service
-            End Get
-        End Property
 
         ''' <summary>The registered tasks, read from the folder, ordered by name.</summary>
         Public ReadOnly Property Tasks As TaskCollection
@@ -128,12 +102,6 @@ Namespace Microsoft.Win32.TaskScheduler
         Friend Sub New(list As IList(Of Task))
             MyBase.New(list)
         End Sub
-
-        Default Public Overloads ReadOnly Property Item(name As String) As Task
-            Get
-                Return Me.FirstOrDefault(Function(t) String.Equals(t.Name, name, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
     End Class
 
     ''' <summary>A registered task.</summary>
@@ -152,18 +120,6 @@ Namespace Microsoft.Win32.TaskScheduler
         Public ReadOnly Property Name As String
             Get
                 Return _name
-            End Get
-        End Property
-
-        Public ReadOnly Property Path As String
-            Get
-                Return "\" & _name
-            End Get
-        End Property
-
-        Public ReadOnly Property Folder As TaskFolder
-            Get
-                Return _folder
             End Get
         End Property
 

@@ -35,7 +35,6 @@ Namespace Microsoft.Win32.TaskScheduler
     Public Class RepetitionPattern
         Public Property Interval As TimeSpan = TimeSpan.Zero
         Public Property Duration As TimeSpan = TimeSpan.Zero
-        Public Property StopAtDurationEnd As Boolean
     End Class
 
     ''' <summary>
@@ -92,14 +91,6 @@ Namespace Microsoft.Win32.TaskScheduler
         Public Property DaysOfWeek As DaysOfTheWeek = DaysOfTheWeek.Sunday
         Public Property WeeksInterval As Short = 1
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(daysOfWeek As DaysOfTheWeek, Optional weeksInterval As Short = 1)
-            Me.DaysOfWeek = daysOfWeek
-            Me.WeeksInterval = weeksInterval
-        End Sub
-
         Protected Overrides Function Schedule() As String
             Return "every " & WeeksInterval & " week(s) on " & DaysOfWeek.ToString() & AtTime()
         End Function
@@ -111,14 +102,6 @@ Namespace Microsoft.Win32.TaskScheduler
         Public Property DaysOfMonth As Integer() = {1}
         Public Property MonthsOfYear As MonthsOfTheYear = MonthsOfTheYear.AllMonths
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(dayOfMonth As Integer, Optional monthsOfYear As MonthsOfTheYear = MonthsOfTheYear.AllMonths)
-            Me.DaysOfMonth = {dayOfMonth}
-            Me.MonthsOfYear = monthsOfYear
-        End Sub
-
         Protected Overrides Function Schedule() As String
             Return "on day(s) " & String.Join(", ", DaysOfMonth) & " of " & MonthsOfYear.ToString() & AtTime()
         End Function
@@ -127,13 +110,6 @@ Namespace Microsoft.Win32.TaskScheduler
     ''' <summary>Runs once at StartBoundary.</summary>
     Public Class TimeTrigger
         Inherits Trigger
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(startBoundary As DateTime)
-            Me.StartBoundary = startBoundary
-        End Sub
 
         Protected Overrides Function Schedule() As String
             Return "once" & AtTime()
