@@ -56,7 +56,7 @@ Partial Module MainModule
         End Using
     End Function
 
-    Public Function IsAnyCo31Installed() As Boolean
+    Public Function IsAnyNCo31Installed() As Boolean
         Return GetInstalledApps().Any(Function(app) app.ToLowerInvariant().StartsWith("SAP .Net Connector 3.1".ToLowerInvariant()))
     End Function
 
@@ -235,62 +235,62 @@ Partial Module MainModule
         Try
             If Not String.IsNullOrEmpty(parameter) Then
                 If InStr(Eingabe, parameter) Then
-                    Dim uts1 As String = Left(Eingabe, InStr(Eingabe, parameter) - 1)
-                    Dim uts2 As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
+                    Dim textBefore As String = Left(Eingabe, InStr(Eingabe, parameter) - 1)
+                    Dim textAfter As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
                     If idate > 0 Then      '' neue Variante 27.07.2005
-                        sDate = uts1 + GetDate(Today) + uts2
+                        sDate = textBefore + GetDate(Today) + textAfter
                     ElseIf idatem > 0 Then 'sDate Datum (dd.MM.yyyy)
                         sYear = GetSDate(Today)
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     ElseIf iyearm > 0 Then 'Jahr und Monat verwenden (201003)
                         sYear = CStr(Year(Today)) & Format(Month(Today), "00")
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     ElseIf iyear > 0 Then  'Nur Jahr verwenden (2010)
                         sYear = CStr(Year(Today))
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     ElseIf ipdate > 0 Then
                         Dim soffset As String = ""
-                        uts1 = Left(Eingabe, InStr(Eingabe, parameter) - 1)
-                        Dim uts0 As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
-                        soffset = Left(uts2, InStr(uts2, ")") - 1)
-                        uts2 = Right(uts0, uts0.Length - soffset.Length - 1)
+                        textBefore = Left(Eingabe, InStr(Eingabe, parameter) - 1)
+                        Dim restAfterTag As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
+                        soffset = Left(textAfter, InStr(textAfter, ")") - 1)
+                        textAfter = Right(restAfterTag, restAfterTag.Length - soffset.Length - 1)
 
                         dNewDate = Today.AddDays(soffset)
 
-                        sDate = uts1 + GetDate(dNewDate) + uts2
+                        sDate = textBefore + GetDate(dNewDate) + textAfter
                     ElseIf ipdatem > 0 Then
                         Dim soffset As String = ""
-                        uts1 = Left(Eingabe, InStr(Eingabe, parameter) - 1)
-                        Dim uts0 As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
-                        soffset = Left(uts2, InStr(uts2, ")") - 1)
-                        uts2 = Right(uts0, uts0.Length - soffset.Length - 1)
+                        textBefore = Left(Eingabe, InStr(Eingabe, parameter) - 1)
+                        Dim restAfterTag As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
+                        soffset = Left(textAfter, InStr(textAfter, ")") - 1)
+                        textAfter = Right(restAfterTag, restAfterTag.Length - soffset.Length - 1)
 
                         dNewDate = Today.AddDays(soffset)
 
                         sYear = GetSDate(dNewDate)
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     ElseIf ipyearm > 0 Then
                         Dim soffset As String = ""
-                        uts1 = Left(Eingabe, InStr(Eingabe, parameter) - 1)
-                        Dim uts0 As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
-                        soffset = Left(uts2, InStr(uts2, ")") - 1)
-                        uts2 = Right(uts0, uts0.Length - soffset.Length - 1)
+                        textBefore = Left(Eingabe, InStr(Eingabe, parameter) - 1)
+                        Dim restAfterTag As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
+                        soffset = Left(textAfter, InStr(textAfter, ")") - 1)
+                        textAfter = Right(restAfterTag, restAfterTag.Length - soffset.Length - 1)
 
                         dNewDate = Today.AddMonths(soffset)
 
                         sYear = CStr(dNewDate.Year) & Format(dNewDate.Month, "00")
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     ElseIf ipyear > 0 Then
                         Dim soffset As String = ""
-                        uts1 = Left(Eingabe, InStr(Eingabe, parameter) - 1)
-                        Dim uts0 As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
-                        soffset = Left(uts2, InStr(uts2, ")") - 1)
-                        uts2 = Right(uts0, uts0.Length - soffset.Length - 1)
+                        textBefore = Left(Eingabe, InStr(Eingabe, parameter) - 1)
+                        Dim restAfterTag As String = Mid(Eingabe, InStr(Eingabe, parameter) + Len(parameter))
+                        soffset = Left(textAfter, InStr(textAfter, ")") - 1)
+                        textAfter = Right(restAfterTag, restAfterTag.Length - soffset.Length - 1)
 
                         dNewDate = Today.AddYears(soffset)
 
                         sYear = CStr(dNewDate.Year)
-                        sDate = uts1 + sYear + uts2
+                        sDate = textBefore + sYear + textAfter
                     Else
                         Return Eingabe
                     End If
@@ -389,7 +389,7 @@ Partial Module MainModule
         ' - übernimmt Datensätze des Quellreferenzprogramms und aktualisiert
         '   die Zieldatenbank
         Dim tmp_fieldString As String
-        Dim tmp_keyString As String
+        Dim valuesString As String
         Dim select_all = DateTime.Now
         Dim fieldsReco As Recordset
 
@@ -403,7 +403,7 @@ Partial Module MainModule
         Dim absatz = 0, WhereAnteil As Integer = 0
         Dim dba As New ConnectionClass
         Dim exTable As Hashtable = New Hashtable
-        Dim tmp_Check_Text As String
+        Dim updateSql As String
         Dim transact As Boolean
 
         Dim updateKeyList As New HashSet(Of String)
@@ -417,13 +417,13 @@ Partial Module MainModule
                 dba.CursorLocation = 3
             End If
 
-            Dim DBA_tabl As String
+            Dim fieldsSql As String
 
             ' ---------------
             ' Ziel-Tabelle und Datenbank bestimmen.
             ' ---------------
-            DBA_tabl = "select destinationfield, length from fields where fieldname = '" & Replace(LinkName, "'", "''") & "' and not destinationfield = '' order by id1"
-            fieldsReco = DataBase.Execute(DBA_tabl)
+            fieldsSql = "select destinationfield, length from fields where fieldname = '" & Replace(LinkName, "'", "''") & "' and not destinationfield = '' order by id1"
+            fieldsReco = DataBase.Execute(fieldsSql)
 
             fieldsReco.MoveFirst()
 
@@ -630,10 +630,10 @@ Partial Module MainModule
 
             If updateModeAktive AndAlso Not indexexists Then
 
-                Dim Sortedlist As New List(Of KeyValuePair(Of String, Integer))
+                Dim keyFieldLengths As New List(Of KeyValuePair(Of String, Integer))
 
                 For i = 0 To updateKeyList.Count - 1
-                    Sortedlist.Add(New KeyValuePair(Of String, Integer)(updateKeyList(i), destschemaTable(updateKeyList(i))("CHARACTER_MAXIMUM_LENGTH")))
+                    keyFieldLengths.Add(New KeyValuePair(Of String, Integer)(updateKeyList(i), destschemaTable(updateKeyList(i))("CHARACTER_MAXIMUM_LENGTH")))
                 Next
                 Dim keyedChanges As New Dictionary(Of String, Dictionary(Of String, String))
                 Dim tmp_dicindex As String = ""
@@ -643,14 +643,14 @@ Partial Module MainModule
                         tmp_dicindex = ""
                         Dim rowEntry As New Dictionary(Of String, String)
                         'Create Dictionary row value
-                        Dim totalSring As Short = 0
+                        Dim totalString As Short = 0
 
                         'Add fields to Dictionary rowEntries
                         For Fld = 0 To dest_fields.Count - 1
                             Dim fieldo = Trim(dest_fields(Fld)("destinationfield"))
                             Dim feldtype As UShort = destschemaTable(fieldo)("DATA_TYPE")
 
-                            Dim resString As String = Replace(Trim(Mid(ChangesList(At)("WA"), totalSring + 1, dest_fields(Fld)("length"))), "'", "`")
+                            Dim resString As String = Replace(Trim(Mid(ChangesList(At)("WA"), totalString + 1, dest_fields(Fld)("length"))), "'", "`")
                             If IsNothing(resString) Then
                                 resString = String.Empty
                             End If
@@ -662,12 +662,12 @@ Partial Module MainModule
                             If Not ignore Then
                                 rowEntry.Add(fieldo, resString)
                             End If
-                            totalSring += dest_fields(Fld)("length")
+                            totalString += dest_fields(Fld)("length")
                         Next
                         'Create Dictionary index
                         tmp_dicindex = ""
-                        For f = 0 To Sortedlist.Count - 1
-                            tmp_dicindex &= ExpandString(rowEntry(Sortedlist(f).Key), Sortedlist(f).Value)
+                        For f = 0 To keyFieldLengths.Count - 1
+                            tmp_dicindex &= ExpandString(rowEntry(keyFieldLengths(f).Key), keyFieldLengths(f).Value)
                         Next
                         If Not keyedChanges.ContainsKey(tmp_dicindex) Then keyedChanges.Add(tmp_dicindex, rowEntry)
                     Catch ex As Exception
@@ -675,7 +675,7 @@ Partial Module MainModule
                         ExceptionTableEntry(exTable, ex, True)
                     End Try
                 Next
-                UpdateTableFromDictionary(Tablename, keyedChanges, dba, destschemaTable, Sortedlist)
+                UpdateTableFromDictionary(Tablename, keyedChanges, dba, destschemaTable, keyFieldLengths)
             Else
                 'Update record in Non-Update mode!
                 Dim records_read_updt As Integer = 0
@@ -692,12 +692,12 @@ Partial Module MainModule
                             'Iterate through table structure
                             If SquareBracket Then
                                 tmp_fieldString = "insert into [" & Tablename & "] ("
-                                tmp_keyString = "values("
-                                tmp_Check_Text = "Update [" & Tablename & "] SET "
+                                valuesString = "values("
+                                updateSql = "Update [" & Tablename & "] SET "
                             Else
                                 tmp_fieldString = "insert into " & Tablename & " ("
-                                tmp_keyString = "values("
-                                tmp_Check_Text = "Update " & Tablename & " SET "
+                                valuesString = "values("
+                                updateSql = "Update " & Tablename & " SET "
                             End If
 
                             Dim totalString As Short = 0
@@ -721,19 +721,19 @@ Partial Module MainModule
                                 If Not ignore Then
                                     If Absatz > 0 Then
                                         tmp_fieldString = (tmp_fieldString & ", ")
-                                        tmp_keyString = (tmp_keyString & ", ")
-                                        tmp_Check_Text &= ", "
+                                        valuesString = (valuesString & ", ")
+                                        updateSql &= ", "
                                     Else
                                         Absatz = 1
                                     End If
                                     If SquareBracket Then
                                         tmp_fieldString = (tmp_fieldString & "[" & fieldo & "]")
-                                        tmp_keyString = (tmp_keyString & "'" & resString & "'")
-                                        tmp_Check_Text &= "[" & fieldo + "] = '" & resString & "'"
+                                        valuesString = (valuesString & "'" & resString & "'")
+                                        updateSql &= "[" & fieldo + "] = '" & resString & "'"
                                     Else
                                         tmp_fieldString = (tmp_fieldString & fieldo)
-                                        tmp_keyString = tmp_keyString & "'" & resString & "'"
-                                        tmp_Check_Text &= fieldo & " = '" & resString & "'"
+                                        valuesString = valuesString & "'" & resString & "'"
+                                        updateSql &= fieldo & " = '" & resString & "'"
                                     End If
                                 End If
                                 If updateKeyList.Contains(fieldo) Then
@@ -756,23 +756,23 @@ Partial Module MainModule
 
                                 If reco_Check.RecordCount > 0 Then
                                     If ExpandExecuteList Then
-                                        ExecuteList.Add(tmp_Check_Text + WhereString)
+                                        ExecuteList.Add(updateSql + WhereString)
                                     Else
-                                        dba.Execute(tmp_Check_Text + WhereString)
+                                        dba.Execute(updateSql + WhereString)
                                     End If
                                 Else
                                     If ExpandExecuteList Then
-                                        ExecuteList.Add(tmp_fieldString & ") " & tmp_keyString & ")")
+                                        ExecuteList.Add(tmp_fieldString & ") " & valuesString & ")")
                                     Else
-                                        dba.Execute(tmp_fieldString & ") " & tmp_keyString & ")")
+                                        dba.Execute(tmp_fieldString & ") " & valuesString & ")")
                                     End If
                                 End If
 
                             ElseIf Absatz > 0 Then
                                 If ExpandExecuteList Then
-                                    ExecuteList.Add(tmp_fieldString & ") " & tmp_keyString & ")")
+                                    ExecuteList.Add(tmp_fieldString & ") " & valuesString & ")")
                                 Else
-                                    dba.Execute(tmp_fieldString & ") " & tmp_keyString & ")")
+                                    dba.Execute(tmp_fieldString & ") " & valuesString & ")")
                                 End If
                             End If
 
@@ -783,17 +783,17 @@ Partial Module MainModule
                             Else
                                 tmp_fieldString = "insert into " & Tablename & " ("
                             End If
-                            tmp_keyString = "values("
-                            Dim tmp_Int As Short
-                            Dim RowCount As Integer
+                            valuesString = "values("
+                            Dim offset As Short
+                            Dim fieldIndex As Integer
                             'Field list
-                            tmp_Int = 0
+                            offset = 0
                             Absatz = 0
-                            RowCount = 0
-                            Do While dest_fields.Count > RowCount
+                            fieldIndex = 0
+                            Do While dest_fields.Count > fieldIndex
                                 Dim ignore As Boolean = False
-                                Dim fieldo = dest_fields(RowCount)("destinationfield")
-                                Dim resString As String = Replace(Trim(Mid(ChangesList(Datensatz_entry)("WA"), tmp_Int + 1, dest_fields(RowCount)("length"))), "'", "`")
+                                Dim fieldo = dest_fields(fieldIndex)("destinationfield")
+                                Dim resString As String = Replace(Trim(Mid(ChangesList(Datensatz_entry)("WA"), offset + 1, dest_fields(fieldIndex)("length"))), "'", "`")
                                 If IsNothing(resString) Then
                                     resString = String.Empty
                                 End If
@@ -804,25 +804,25 @@ Partial Module MainModule
                                 If Not ignore Then
                                     If Absatz > 0 Then
                                         tmp_fieldString = (tmp_fieldString & ", ")
-                                        tmp_keyString = (tmp_keyString & ", ")
+                                        valuesString = (valuesString & ", ")
                                     Else
                                         Absatz = 1
                                     End If
 
-                                    tmp_fieldString = (tmp_fieldString & "[" & Trim(dest_fields(RowCount)("destinationfield")) & "]")
-                                    tmp_keyString = (tmp_keyString & "'" & resString & "'")
+                                    tmp_fieldString = (tmp_fieldString & "[" & Trim(dest_fields(fieldIndex)("destinationfield")) & "]")
+                                    valuesString = (valuesString & "'" & resString & "'")
                                 End If
-                                tmp_Int = tmp_Int + dest_fields(RowCount)("length")
-                                RowCount = RowCount + 1
+                                offset = offset + dest_fields(fieldIndex)("length")
+                                fieldIndex = fieldIndex + 1
                             Loop
-                            tmp_fieldString = (tmp_fieldString & ") " & tmp_keyString & ")")
-                            Dim isEmptyinsert As String
+                            tmp_fieldString = (tmp_fieldString & ") " & valuesString & ")")
+                            Dim emptyInsertSql As String
                             If SquareBracket Then
-                                isEmptyinsert = "insert into [" & Tablename & "] ()values()"
+                                emptyInsertSql = "insert into [" & Tablename & "] ()values()"
                             Else
-                                isEmptyinsert = "insert into " & Tablename & " ()values()"
+                                emptyInsertSql = "insert into " & Tablename & " ()values()"
                             End If
-                            If Not tmp_fieldString.Equals(isEmptyinsert) Then
+                            If Not tmp_fieldString.Equals(emptyInsertSql) Then
                                 If ExpandExecuteList Then
                                     ExecuteList.Add(tmp_fieldString)
                                 Else
@@ -956,8 +956,8 @@ Partial Module MainModule
     End Function
 
     Private Sub BuildFieldListStruct(LinkName As String, ByRef dt As DataTable, ByRef DbFieldInformationList As List(Of Dictionary(Of String, String)))
-        Dim execuateString = "select destinationfield, length from fields where fieldname = '" & Replace(LinkName, "'", "''") & "' and not destinationfield = '' order by id1"
-        Dim fieldsReco As ADODB.Recordset = DataBase.Execute(execuateString)
+        Dim fieldsSql = "select destinationfield, length from fields where fieldname = '" & Replace(LinkName, "'", "''") & "' and not destinationfield = '' order by id1"
+        Dim fieldsReco As ADODB.Recordset = DataBase.Execute(fieldsSql)
 
         fieldsReco.MoveFirst()
 
@@ -1067,7 +1067,7 @@ Partial Module MainModule
         End Try
     End Sub
 
-    Public Sub FillDataGridViewWithDictionarylist(ByRef gridview As DataGridView, SourceList As List(Of Dictionary(Of String, String)), Optional dotrim As Boolean = True, Optional noColumClear As Boolean = False)
+    Public Sub FillDataGridViewWithDictionarylist(ByRef gridview As DataGridView, SourceList As List(Of Dictionary(Of String, String)), Optional dotrim As Boolean = True, Optional noColumnClear As Boolean = False)
         Dim totcol As Integer = If(SourceList.Count > 0, SourceList(0).Count, 0)
 
         Dim maxLines As Integer = Math.Max(MaxDisplayedRecords, 1)
@@ -1075,7 +1075,7 @@ Partial Module MainModule
 
         gridview.Rows.Clear()
 
-        If Not noColumClear Then
+        If Not noColumnClear Then
             gridview.Columns.Clear()
             For i = 0 To totcol - 1
                 Dim column As New DataGridViewTextBoxColumn With {
@@ -1106,7 +1106,7 @@ Partial Module MainModule
         End If
     End Sub
 
-    Public Sub FillDataGridViewWithRecordset(ByRef gridview As DataGridView, Record As Recordset, Optional dotrim As Boolean = True, Optional noColumClear As Boolean = False)
+    Public Sub FillDataGridViewWithRecordset(ByRef gridview As DataGridView, Record As Recordset, Optional dotrim As Boolean = True, Optional noColumnClear As Boolean = False)
         Dim totcol = Record.Fields.Count
         Dim rows = Record.RecordCount
 
@@ -1115,7 +1115,7 @@ Partial Module MainModule
 
         gridview.Rows.Clear()
 
-        If Not noColumClear Then
+        If Not noColumnClear Then
             gridview.Columns.Clear()
             For i = 0 To totcol - 1
                 Dim column As New DataGridViewTextBoxColumn With {
@@ -1736,7 +1736,7 @@ Partial Module MainModule
     End Function
 
     Public Function CreateIndexSchemaTable(ByVal tableName As String, ByVal fields() As String, Optional ByVal conn As Connection = Nothing) As Hashtable
-        Dim createIndexHashtable As New Hashtable
+        Dim indexColumnInfo As New Hashtable
         Dim resulttable As New Hashtable, tempIndexname As String, fieldtable As Hashtable
         Try
             If IsNothing(conn) Then
@@ -1755,15 +1755,15 @@ Partial Module MainModule
                             fieldtable = New Hashtable
                             resulttable.Add(tempIndexname, fieldtable)
                         End If
-                        createIndexHashtable = New Hashtable
+                        indexColumnInfo = New Hashtable
                         For Each r As ADODB.Field In indexReco.Fields
                             Try
-                                createIndexHashtable.Add(r.Name, r.Value.ToString)
+                                indexColumnInfo.Add(r.Name, r.Value.ToString)
                             Catch ex As Exception
 
                             End Try
                         Next
-                        resulttable(tempIndexname).Add(createIndexHashtable("ORDINAL_POSITION"), createIndexHashtable)
+                        resulttable(tempIndexname).Add(indexColumnInfo("ORDINAL_POSITION"), indexColumnInfo)
                     Catch ex As Exception
 
                     End Try
@@ -1778,7 +1778,7 @@ Partial Module MainModule
 
     Public Function CreateSchemaTable(ByVal tableName As String, ByVal fields() As String, Optional ByVal conn As Connection = Nothing) As Hashtable
         CreateSchemaTable = New Hashtable
-        Dim createIndexHashtable As Hashtable
+        Dim columnInfo As Hashtable
         Try
             If IsNothing(conn) Then
                 conn = DataBase
@@ -1791,16 +1791,16 @@ Partial Module MainModule
                 schemaReco.MoveFirst()
                 While Not schemaReco.EOF
                     If schemaReco.Fields("TABLE_NAME").Value = tableName Then
-                        createIndexHashtable = New Hashtable
+                        columnInfo = New Hashtable
                         For Each r As ADODB.Field In schemaReco.Fields
                             Try
-                                createIndexHashtable.Add(r.Name, r.Value)
+                                columnInfo.Add(r.Name, r.Value)
                             Catch ex As Exception
 
                             End Try
                         Next
 
-                        CreateSchemaTable.Add(schemaReco.Fields("COLUMN_NAME").Value, createIndexHashtable)
+                        CreateSchemaTable.Add(schemaReco.Fields("COLUMN_NAME").Value, columnInfo)
                     End If
 
 
@@ -2036,9 +2036,9 @@ Partial Module MainModule
     End Sub
 
     Public Sub appShortcutToStartMenu(app As String, shortcutName As String)
-        Dim deskDir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.StartMenu)
+        Dim startMenuDir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.StartMenu)
 
-        Dim shortcutPath As String = IO.Path.Combine(deskDir, shortcutName & ".lnk")
+        Dim shortcutPath As String = IO.Path.Combine(startMenuDir, shortcutName & ".lnk")
         If Not IO.File.Exists(shortcutPath) Then
             createShortcut(app, shortcutPath, shortcutName, "", System.Windows.Forms.Application.StartupPath)
         End If
@@ -2144,14 +2144,14 @@ Partial Module MainModule
     End Function
     Public Function checkTableExist(txtTable As String, Optional ByRef db As Connection = Nothing) As Color
         Dim rs As Recordset = New ADODB.Recordset
-        Dim QuotedTablename As String = "Select * from " & txtTable
+        Dim selectSql As String = "Select * from " & txtTable
 
         If IsNothing(db) Then
             db = DataBase
         End If
 
         Try
-            rs = db.Execute(QuotedTablename)
+            rs = db.Execute(selectSql)
         Catch ex As Exception
             Return Color.LightSalmon
         End Try
