@@ -11,7 +11,7 @@ Public NotInheritable Class LocalSettings
     Public Shared ConnectionString As String = "DSN=mitatix;"
     Public Shared UseNco As Boolean = False
     ' 0 = EN, 1 = DE, the index into every Language table.
-    Public Shared CurrentLanguagePack As Integer = 0
+    Public Shared CurrentLanguagePack As Integer = LanguagePack.EN
     Public Shared Kunde As String = ""
     Public Shared KundeName As String = ""
     Public Shared Response As String = ""

@@ -414,7 +414,7 @@ Partial Module MainModule
         Dim SquareBracket = mitatix_parameter("SquareBracket", "") = "X"
         Try
             If mitatix_parameter("DestConn.CursorLocation", "X") = "X" Then
-                dba.CursorLocation = 3
+                dba.CursorLocation = CursorLocationEnum.adUseClient
             End If
 
             Dim fieldsSql As String
@@ -1043,7 +1043,7 @@ Partial Module MainModule
 
                             Dim datatype As DataTypeEnum = FI.Type
 
-                            If datatype = 20 OrElse datatype = 3 Then
+                            If datatype = DataTypeEnum.adBigInt OrElse datatype = DataTypeEnum.adInteger Then
                                 Dim ConvertType As Integer = CInt(ChangesRow(FI.Name).Trim)
                                 FI.Value = ConvertType
                             Else
@@ -1211,7 +1211,7 @@ Partial Module MainModule
 
     Public Sub ReportException(ex As ArgumentException, Optional silent As Boolean = False)
         Try
-            Dim strSQL As String = "INSERT INTO logtab (sdate,styp,stext) VALUES ('" & Now.ToString & "','" & sLogTypes(0) & "', '" & Replace(ex.Message, "'", "''") & "')"
+            Dim strSQL As String = "INSERT INTO logtab (sdate,styp,stext) VALUES ('" & Now.ToString & "','" & sLogTypes(LogTypes.LogTypeError) & "', '" & Replace(ex.Message, "'", "''") & "')"
             DataBase.Execute(strSQL)
         Catch ex2 As Exception
 
@@ -1812,7 +1812,7 @@ Partial Module MainModule
         End Try
     End Function
 
-    Public Sub BuildConditionString(ByRef conditionString As String, ByVal columnName As String, ByVal Value As String, Optional dType As UShort = 130, Optional ByVal SquareBracket As Boolean = False)
+    Public Sub BuildConditionString(ByRef conditionString As String, ByVal columnName As String, ByVal Value As String, Optional dType As UShort = DataTypeEnum.adWChar, Optional ByVal SquareBracket As Boolean = False)
         If IsNothing(conditionString) OrElse conditionString.Length < 8 Then
             conditionString = " WHERE "
         Else
