@@ -390,7 +390,6 @@ Partial Module MainModule
         '   die Zieldatenbank
         Dim tmp_fieldString As String
         Dim valuesString As String
-        Dim select_all = DateTime.Now
         Dim fieldsReco As Recordset
 
         '---------------
@@ -626,7 +625,6 @@ Partial Module MainModule
             ''----------------------------------------------------------
             'Check if Index exists on Key fields. If not: do none-key mode
             ''----------------------------------------------------------
-            Dim UpdateCheckPossible As Integer = 0
 
             If updateModeAktive AndAlso Not indexexists Then
 
@@ -686,8 +684,7 @@ Partial Module MainModule
                         'If update-mode is set to update, try to update, else try to insert. This may cause an abort.
                         If updateModeAktive Then
 
-                            Const gesperrt_Text As String = " WHERE "
-                            Dim WhereString = gesperrt_Text
+                            Dim WhereString = " WHERE "
 
                             'Iterate through table structure
                             If SquareBracket Then
@@ -864,8 +861,7 @@ Partial Module MainModule
             '-------------------
 
             If Sql2ToExecute.Length > 0 And Errorcode = 0 Then
-                Dim ssql = Parsen(Sql2ToExecute)
-                dba.Execute(ssql)
+                dba.Execute(Parsen(Sql2ToExecute))
             End If
             If transact = True And Errorcode = 0 Then dba.CommitTrans()
             If transact = True And Errorcode <> 0 Then dba.RollbackTrans()
@@ -1044,8 +1040,7 @@ Partial Module MainModule
                             Dim datatype As DataTypeEnum = FI.Type
 
                             If datatype = DataTypeEnum.adBigInt OrElse datatype = DataTypeEnum.adInteger Then
-                                Dim ConvertType As Integer = CInt(ChangesRow(FI.Name).Trim)
-                                FI.Value = ConvertType
+                                FI.Value = CInt(ChangesRow(FI.Name).Trim)
                             Else
                                 FI.Value = ChangesRow(FI.Name)
                             End If
@@ -1220,7 +1215,6 @@ Partial Module MainModule
 
     Public Sub ExceptionTableEntry(ByRef exTable As Hashtable, ex As Exception, Optional log As Boolean = True)
 
-        Dim st As StackTrace = New StackTrace(ex, True)
         Dim outt As String = "Exception report: " & ex.Message
         If exTable.ContainsKey(outt) Then
             exTable(outt)(1) += 1
@@ -1887,8 +1881,7 @@ Partial Module MainModule
                     If Not ReadDate Then
                         dt = CType(Value, DateTime)
                     End If
-                    Dim tdt = dt.ToString("yyyyMMdd")
-                    Return tdt
+                    Return dt.ToString("yyyyMMdd")
                 'ADODB.DataTypeEnum.adDBTime
                 Case DataTypeEnum.adDBTime
                     Dim dt As DateTime
@@ -1896,8 +1889,7 @@ Partial Module MainModule
                     If Not ReadDate Then
                         dt = CType(Value, DateTime)
                     End If
-                    Dim tdt = dt.ToString("HHmmss")
-                    Return tdt
+                    Return dt.ToString("HHmmss")
                 'ADODB.DataTypeEnum.adDBTimeStamp
                 Case DataTypeEnum.adDBTimeStamp
                     Try
