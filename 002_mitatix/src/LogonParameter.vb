@@ -7,7 +7,6 @@ Imports Microsoft.Win32
 Imports System.Security.Principal
 Imports System.Windows.Forms
 Imports System.Data.SqlClient
-Imports mitatix.RFCs_Sap_Multimandantes
 Imports System.Drawing.Printing
 
 
