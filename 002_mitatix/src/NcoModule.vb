@@ -159,17 +159,17 @@ Public Module NCoModule
                     Return False
                 End Try
             Else
-                Dim caswitch As Integer
+                Dim loginResult As Integer
                 Try
                     parameters("MAX_POOL_SIZE") = "5"
                     parameters("IDLE_TIMEOUT") = "600"
                     parameters("NAME") = NCoDestName
                     ' The dialog fills parameters. Only result 0 leads to a connection attempt.
-                    caswitch = FormSAPNcoLogin.ShowDialog(parameters)
+                    loginResult = FormSAPNcoLogin.ShowDialog(parameters)
                 Catch ex As Exception
                     Throw New Exception("Login Information Missing")
                 End Try
-                Select Case caswitch
+                Select Case loginResult
                     Case 0
                         'Try to connect to SAP
                         RfcDestinationManager.GetDestination(parameters).Ping()
@@ -254,18 +254,18 @@ Public Module NCoModule
                     Return False
                 End Try
             Else
-                Dim caswitch As Integer
+                Dim loginResult As Integer
                 Try
                     NCoDestParameter("MAX_POOL_SIZE") = "5"
                     NCoDestParameter("IDLE_TIMEOUT") = "600"
                     NCoDestParameter("NAME") = NCoDestName
                     ' Returns 0 to connect and 1 for failure. 3 returns False without a log entry
                     ' and leaves NCoDestConnected as it was.
-                    caswitch = FormSAPNcoLogin.ShowDialog(NCoDestParameter)
+                    loginResult = FormSAPNcoLogin.ShowDialog(NCoDestParameter)
                 Catch ex As Exception
                     Throw New Exception("Login Information Missing")
                 End Try
-                Select Case caswitch
+                Select Case loginResult
                     Case 0
                         'Try to connect to SAP
                         NCoDest = RfcDestinationManager.GetDestination(NCoDestParameter)
@@ -435,7 +435,6 @@ Public Module NCoModule
     Public Function TableToDictionary(ByVal table As IRfcTable) As List(Of Dictionary(Of String, String))
         Dim returnList As New List(Of Dictionary(Of String, String))
         Dim CreateFieldNames As Boolean = False
-        Dim newString As String
         Dim strValue As String
         Dim x As Integer
         Try
@@ -458,10 +457,9 @@ Public Module NCoModule
                     Do
                         x = InStr(x + 1, strValue, "'")
                         If x Then
-                            newString = Left(strValue, x - 1) _
-                                      & "´" _
-                                      & Right(strValue, Len(strValue) - x - Len("'") + 1)
-                            strValue = newString
+                            strValue = Left(strValue, x - 1) _
+                                     & "´" _
+                                     & Right(strValue, Len(strValue) - x - Len("'") + 1)
                         End If
                     Loop Until x = 0
                     ' An all-zero date value is turned into "00:00:00" before it is stored.
@@ -482,8 +480,8 @@ Public Module NCoModule
     ''' <summary>
     ''' Gibt eine SAP Tabelle als Recordset zurück
     ''' </summary>
-    ''' <returns>Ados Recordset</returns>
-    ''' <remarks>Übersetzt von SAP Table zu Ados Recordset</remarks>
+    ''' <returns>ADO Recordset</returns>
+    ''' <remarks>Übersetzt von SAP Table zu ADO Recordset</remarks>
     ''' <history>
     ''' [09.09.2014]    Created  
     ''' </history>
@@ -492,7 +490,6 @@ Public Module NCoModule
         ' recordset is returned as far as it was built, which may be unopened or partly filled.
         Dim rec As New ADODB.Recordset
         Dim CreateFieldNames As Boolean = False
-        Dim newString As String
         Dim strValue As String
         Dim x As Integer
 
@@ -535,10 +532,9 @@ Public Module NCoModule
                         Do
                             x = InStr(x + 1, strValue, "'")
                             If x Then
-                                newString = Left(strValue, x - 1) _
-                                          & "´" _
-                                          & Right(strValue, Len(strValue) - x - Len("'") + 1)
-                                strValue = newString
+                                strValue = Left(strValue, x - 1) _
+                                         & "´" _
+                                         & Right(strValue, Len(strValue) - x - Len("'") + 1)
                             End If
                         Loop Until x = 0
                         If strValue = "0000-00-00" Then
@@ -559,15 +555,15 @@ Public Module NCoModule
     Public Function NcoUsergroupCatalog(ByRef dest As RfcDestination, functionName As String, ByRef pUserGroupCatalog As List(Of String), pWORKSPACE As String) As Boolean
         Try
             Dim func As IRfcFunction = dest.Repository.CreateFunction(functionName)
-            Dim hanaQUERY As IRfcTable = func.GetTable("USERGROUPCATALOG")
+            Dim tUserGroupCatalog As IRfcTable = func.GetTable("USERGROUPCATALOG")
             func.SetValue("WORKSPACE", pWORKSPACE)
             func.SetValue("WITH_SYSTEM_OBJECTS", "X")
 
             func.Invoke(dest)
-            For i As Integer = 0 To hanaQUERY.RowCount - 1
+            For i As Integer = 0 To tUserGroupCatalog.RowCount - 1
                 ' Each entry is column 0 and column 1 joined by " - "; rows are appended to
                 ' pUserGroupCatalog.
-                pUserGroupCatalog.Add(hanaQUERY.Item(i).GetValue(0).ToString & " - " & hanaQUERY.Item(i).GetValue(1).ToString)
+                pUserGroupCatalog.Add(tUserGroupCatalog.Item(i).GetValue(0).ToString & " - " & tUserGroupCatalog.Item(i).GetValue(1).ToString)
             Next
 
             Return True
@@ -583,7 +579,7 @@ Public Module NCoModule
     ''' <param name="functionName">RFC Name</param>
     ''' <param name="strQUERY_TABLE">SAP Tablename</param>
     ''' <param name="strOptionsOrig">SAP Optionlines (where clause etc.) To be parsed and CRLF separted</param>
-    ''' <returns>True on success, data in returnRec (AdoDB Recordset)</returns>
+    ''' <returns>True on success, data in returnRec (ADODB.Recordset)</returns>
     ''' <remarks></remarks>
     ''' <history>
     ''' [16.11.2020]    Funktionen auf modul verschoben
@@ -616,9 +612,9 @@ Public Module NCoModule
                 ' one OPTIONS line. Example: "A = 1§CR§AND B = 2" gives two lines.
                 Dim aOptions As String() = strOptions.Split(New String() {"§CR§"}, StringSplitOptions.RemoveEmptyEntries)
                 Dim yc As Integer = 0
-                For Each tOptioStr As String In aOptions
+                For Each tOptionStr As String In aOptions
                     tOptions.Append()
-                    tOptions.Item(yc).SetValue(0, tOptioStr)      'Options: Bedingungen
+                    tOptions.Item(yc).SetValue(0, tOptionStr)      'Options: Bedingungen
                     yc += 1
                 Next
             End If
@@ -677,9 +673,9 @@ Public Module NCoModule
             If Not String.IsNullOrEmpty(strOptions) Then
                 Dim aOptions As String() = strOptions.Split(New String() {"§CR§"}, StringSplitOptions.RemoveEmptyEntries)
                 Dim yc As Integer = 0
-                For Each tOptioStr As String In aOptions
+                For Each tOptionStr As String In aOptions
                     tOptions.Append()
-                    tOptions.Item(yc).SetValue(0, tOptioStr)      'Options: Bedingungen
+                    tOptions.Item(yc).SetValue(0, tOptionStr)      'Options: Bedingungen
                     yc += 1
                 Next
             End If
@@ -719,12 +715,12 @@ Public Module NCoModule
             func.SetValue("USERGROUP", If(Not String.IsNullOrEmpty(pUserGroup), pUserGroup, "*"))
             func.Invoke(dest)
             For i As Integer = 0 To table.RowCount - 1
-                Dim qfields As New Field
+                Dim qfield As New Field
                 ' Reads fixed column positions: 4 is the name and 6 is the length. A non-numeric
                 ' length makes CInt throw, and the call returns False.
-                qfields.Name = table.Item(i).GetValue(4).ToString
-                qfields.Length = CInt(table.Item(i).GetValue(6).ToString)
-                pFields.Add(qfields)
+                qfield.Name = table.Item(i).GetValue(4).ToString
+                qfield.Length = CInt(table.Item(i).GetValue(6).ToString)
+                pFields.Add(qfield)
             Next
             For i As Integer = 0 To tabSel.RowCount - 1
                 ' Selection rows whose column 1 is "%LAYOUT" are left out.
@@ -814,8 +810,7 @@ Public Module NCoModule
             For i As Integer = 0 To table.RowCount - 1
                 ' Only column 2 of each catalog row is kept, and rows are appended to pVariants
                 ' without clearing it.
-                Dim NewValue As String = table.Item(i).GetValue(2).ToString
-                pVariants.Add(NewValue)
+                pVariants.Add(table.Item(i).GetValue(2).ToString)
             Next
             Return True
         Catch ex As Exception
