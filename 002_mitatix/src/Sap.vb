@@ -77,7 +77,7 @@ Public Class Sap
                     ' The stored password only decrypts with the key it was encrypted with. When
                     ' the row's pc flag is "1" the key is PCID; otherwise it is a fixed key.
                     Dim r As String = IIf(RecSet.Fields("pc").Value = "1", PCID, "test123")
-                    Dim generatedPassword As String = AES_Decrypt(RecSet.Fields("sappassword").Value.ToString, r)
+                    Dim decryptedPassword As String = AES_Decrypt(RecSet.Fields("sappassword").Value.ToString, r)
 
                     Dim snc As Boolean
                     Dim sncText As String = RecSet.Fields("snc").Value.ToString
@@ -88,7 +88,7 @@ Public Class Sap
                     ' back correctly. A value like "1" does not parse, so that row takes the
                     ' password path.
                     If Boolean.TryParse(sncText, snc) AndAlso snc = True Then
-                        If IsNothing(RecSet.Fields("suser")) Or IsNothing(generatedPassword) Or IsNothing(RecSet.Fields("client")) Or IsNothing(RecSet.Fields("sysnum")) Or IsNothing(RecSet.Fields("applicationserver")) Or IsNothing(RecSet.Fields("lang")) Then
+                        If IsNothing(RecSet.Fields("suser")) Or IsNothing(decryptedPassword) Or IsNothing(RecSet.Fields("client")) Or IsNothing(RecSet.Fields("sysnum")) Or IsNothing(RecSet.Fields("applicationserver")) Or IsNothing(RecSet.Fields("lang")) Then
                             Throw New Exception("Login Information Missing")
                         End If
                         _sapconnection.SNC = True
@@ -112,19 +112,19 @@ Public Class Sap
                         _sapconnection.SNC = False
                     End If
 
-                    If generatedPassword = "" Then
+                    If decryptedPassword = "" Then
                         mitatix.Language.LMsgBox("Password is not set for this connection. Login manually.", LogTypes.LogTypeError)
                         ' _connSAPID is left at 999 rather than the requested ID. The next call
                         ' with any other ID therefore logs off first.
                         _connSAPID = 999
                         Return False
                     End If
-                    If IsNothing(RecSet.Fields("suser")) Or IsNothing(generatedPassword) Or IsNothing(RecSet.Fields("client")) Or IsNothing(RecSet.Fields("sysnum")) Or IsNothing(RecSet.Fields("applicationserver")) Or IsNothing(RecSet.Fields("lang")) Then
+                    If IsNothing(RecSet.Fields("suser")) Or IsNothing(decryptedPassword) Or IsNothing(RecSet.Fields("client")) Or IsNothing(RecSet.Fields("sysnum")) Or IsNothing(RecSet.Fields("applicationserver")) Or IsNothing(RecSet.Fields("lang")) Then
                         Throw New Exception("Login Information Missing")
                     End If
                     Try
                         _sapconnection.user = RecSet.Fields("suser")
-                        _sapconnection.password = generatedPassword
+                        _sapconnection.password = decryptedPassword
                         _sapconnection.client = RecSet.Fields("client")
                         _sapconnection.systemnumber = RecSet.Fields("sysnum")
                         _sapconnection.applicationserver = RecSet.Fields("applicationserver")
@@ -375,7 +375,7 @@ VALUES
                 Dim rs As ADODB.Recordset = DataBase.Execute("SELECT * FROM connsap WHERE id = " & connID & ";")
                 If rs.RecordCount = 1 Then
                     rs.MoveFirst()
-                    Return CStr(CStr(CStr(CStr(rs.Fields("id").Value) + (" " & rs.Fields("destination").Value)) + (" " & rs.Fields("client").Value)) + (" " & rs.Fields("suser").Value))
+                    Return CStr(rs.Fields("id").Value) & " " & rs.Fields("destination").Value & " " & rs.Fields("client").Value & " " & rs.Fields("suser").Value
                 Else
                     Return "Undefined Connection"
                 End If

@@ -284,11 +284,11 @@ Public Class clsRFC
     ''' </summary>
     Public Sub MapAdoRs(ByVal StruTab As Object, ByVal recStruTab As ADODB.Recordset)
         Dim STCOL As Object
-        Dim strRow As Integer
+        Dim intRow As Integer
         Dim sCol As Integer
-        Dim strBefor As Integer
+        Dim intLastQuotePos As Integer
         Dim strString As String
-        Dim strLine As Integer
+        Dim intQuotePos As Integer
         Dim blnCancel As Boolean
 
         Try
@@ -303,20 +303,20 @@ Public Class clsRFC
             recStruTab.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             recStruTab.Open()
             'Daten einlesen
-            For strRow = 1 To StruTab.RowCount
+            For intRow = 1 To StruTab.RowCount
                 recStruTab.AddNew()
                 For sCol = 1 To StruTab.ColumnCount
-                    strString = StruTab.Rows(strRow).Value(sCol)
+                    strString = StruTab.Rows(intRow).Value(sCol)
                     ' ''Alle "'"-Zeichen in "´"-Zeichen umwandeln
-                    strBefor = 0
+                    intLastQuotePos = 0
                     Do
                         ' Every ' becomes ´. The string keeps its length, so the search resumes
                         ' after the replaced character: "a'b'c" finds 2, then 4, and gives
                         ' "a´b´c".
-                        strLine = InStr(strBefor + 1, strString, "'")
-                        If Not strLine = 0 Then
-                            strString = Left(strString, strLine - 1) & "´" & Right(strString, Len(strString) - strLine - Len("'") + 1)
-                            strBefor = strLine
+                        intQuotePos = InStr(intLastQuotePos + 1, strString, "'")
+                        If Not intQuotePos = 0 Then
+                            strString = Left(strString, intQuotePos - 1) & "´" & Right(strString, Len(strString) - intQuotePos - Len("'") + 1)
+                            intLastQuotePos = intQuotePos
                         Else
                             Exit Do
                         End If
@@ -328,7 +328,7 @@ Public Class clsRFC
 
 
                 ' Event fuer Fetchstatus ausloesen
-                RaiseEvent FetchInProgress(strRow, blnCancel)
+                RaiseEvent FetchInProgress(intRow, blnCancel)
                 If blnCancel Then Exit Sub
             Next
             STCOL = Nothing
@@ -344,11 +344,11 @@ Public Class clsRFC
     ''' </summary>
     Public Sub MapDictionary(ByVal StruTab As Object, ByRef ListStruTab As List(Of Dictionary(Of String, String)))
         Dim STCOL As Object
-        Dim strRow As Integer
+        Dim intRow As Integer
         Dim sCol As Integer
-        Dim strBefor As Integer
+        Dim intLastQuotePos As Integer
         Dim strString As String
-        Dim strLine As Integer
+        Dim intQuotePos As Integer
         Dim blnCancel As Boolean
 
         'Neue Dictionary für Felder anlegen
@@ -368,18 +368,18 @@ Public Class clsRFC
 
             Next
             'Daten einlesen
-            For strRow = 1 To StruTab.RowCount
+            For intRow = 1 To StruTab.RowCount
                 Dim datarow As Dictionary(Of String, String) = New Dictionary(Of String, String)    'new row to be added at the end of each for 1 loop
 
                 For sCol = 1 To StruTab.ColumnCount
-                    strString = StruTab.Rows(strRow).Value(sCol)
+                    strString = StruTab.Rows(intRow).Value(sCol)
                     ' ''Alle "'"-Zeichen in "´"-Zeichen umwandeln
-                    strBefor = 0
+                    intLastQuotePos = 0
                     Do
-                        strLine = InStr(strBefor + 1, strString, "'")
-                        If Not strLine = 0 Then
-                            strString = Left(strString, strLine - 1) & "´" & Right(strString, Len(strString) - strLine - Len("'") + 1)
-                            strBefor = strLine
+                        intQuotePos = InStr(intLastQuotePos + 1, strString, "'")
+                        If Not intQuotePos = 0 Then
+                            strString = Left(strString, intQuotePos - 1) & "´" & Right(strString, Len(strString) - intQuotePos - Len("'") + 1)
+                            intLastQuotePos = intQuotePos
                         Else
                             Exit Do
                         End If
@@ -390,7 +390,7 @@ Public Class clsRFC
                 ListStruTab.Add(datarow)
 
                 ' Event fuer Fetchstatus ausloesen
-                RaiseEvent FetchInProgress(strRow, blnCancel)
+                RaiseEvent FetchInProgress(intRow, blnCancel)
                 If blnCancel Then Exit Sub
             Next
             STCOL = Nothing
