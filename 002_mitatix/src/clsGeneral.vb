@@ -80,11 +80,11 @@ Public Class clsGetNumberOfEntries
         End If
       End If
 
-      Dim lTmp
-      lTmp = msapRFC.Tables("IT_TABLES")
-      lTmp.Rows.RemoveAll()
-      lTmp.Rows.add()
-      lTmp.Rows(1).Value(1) = TableName
+      Dim lItTables
+      lItTables = msapRFC.Tables("IT_TABLES")
+      lItTables.Rows.RemoveAll()
+      lItTables.Rows.add()
+      lItTables.Rows(1).Value(1) = TableName
       msapRFC.Call()
       ' After the call, column 2 of the same row holds the count.
       GetNumberOfEntries = msapRFC.Tables("IT_TABLES").Rows(1).Value(2)
@@ -155,8 +155,7 @@ Public Class clsQuery
       tl = CInt(pToDecode.Substring(Pos, 3))
       ' Pos + 4 skips the three length digits and the separator. For example, "003:abc," yields
       ' "abc" and moves Pos from 0 to 8.
-      Dim strTemp As String : strTemp = pToDecode.Substring(Pos + 4, tl)
-      result(ListPos).Add(strTemp)
+      result(ListPos).Add(pToDecode.Substring(Pos + 4, tl))
       ColumnPos += 1
       Pos = Pos + 4 + tl + 1
       ' A ";" after a value ends the current row. A "/" straight after it ends the whole data set.
@@ -201,7 +200,7 @@ Public Class clsQuery
     If Not Created Then
       Return False
     End If
-    Dim lA As Object, ListPos As Integer
+    Dim lListDesc As Object, ListPos As Integer
     Dim lWorkspace = msapRFC.Exports("WORKSPACE")
     Dim lQuery = msapRFC.Exports("QUERY")
     Dim lUsergroup = msapRFC.Exports("USERGROUP")
@@ -248,23 +247,23 @@ Public Class clsQuery
         LogEntry(strTmp, LogTypes.LogTypeError, False, "", "")
       End If
       Dim lListDataList As Object = msapRFC.Tables("LDATA")
-      Dim tmpStr As New System.Text.StringBuilder
+      Dim sbLData As New System.Text.StringBuilder
       ' All cells are joined in row order before decoding, so an entry split across table rows is
       ' rebuilt.
       For RowCounter As Integer = 1 To lListDataList.RowCount
         For ColumnCounter As Integer = 1 To lListDataList.ColumnCount
-          tmpStr.Append(lListDataList.Rows(RowCounter).Value(ColumnCounter).ToString)
+          sbLData.Append(lListDataList.Rows(RowCounter).Value(ColumnCounter).ToString)
         Next
       Next
-      pLDataList = DecodeString(tmpStr.ToString)
-      lA = msapRFC.Tables("LISTDESC")
-      For ListPos = 1 To lA.RowCount
-        Dim tmpObj As New FormData.DataField
+      pLDataList = DecodeString(sbLData.ToString)
+      lListDesc = msapRFC.Tables("LISTDESC")
+      For ListPos = 1 To lListDesc.RowCount
+        Dim dataField As New FormData.DataField
         ' Hyphens are removed from field names.
-        tmpObj.fieldName = lA.Rows(ListPos).Value("FNAME").ToString.Replace("-", "")
-        tmpObj.fieldLength = CInt(lA.Rows(ListPos).Value("FLEN").ToString)
+        dataField.fieldName = lListDesc.Rows(ListPos).Value("FNAME").ToString.Replace("-", "")
+        dataField.fieldLength = CInt(lListDesc.Rows(ListPos).Value("FLEN").ToString)
         ' Entries are appended to pDescriptionList, which must not be Nothing and is not cleared.
-        pDescriptionList.Add(tmpObj)
+        pDescriptionList.Add(dataField)
       Next
 
       Return True
