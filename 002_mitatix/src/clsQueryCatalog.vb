@@ -150,13 +150,13 @@ Public Class clsQueryCatalog
                 Dim qc As QueryCatalog = Nothing
                 For j = 1 To Catalog.ColumnCount
                     Select Case j
-                        Case 1 'Num
+                        Case 1 'Usergroup
                             qc.Num = Catalog.Rows(i).Value(j).ToString()
                         Case 2 'Query
                             qc.Query = Catalog.Rows(i).Value(j).ToString()
                         Case 3 'Query text
                             qc.qText = Catalog.Rows(i).Value(j).ToString()
-                        Case 4 'Usergroup
+                        Case 4 'Functional area
                             qc.Clas = Catalog.Rows(i).Value(j).ToString()
                     End Select
                 Next

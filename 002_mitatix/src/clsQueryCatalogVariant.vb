@@ -12,7 +12,7 @@ Public Class clsQueryCatalogVariant
         ' With NCo enabled nothing is created, so msapRFC stays Nothing and isOK reports False.
         If LocalSettings.UseNco Then Exit Sub
 
-        QueryCatalogCreate()
+        QueryCatalogVariantCreate()
 
         If Created Then
             Try
@@ -55,7 +55,7 @@ Public Class clsQueryCatalogVariant
         End Try
     End Function
 
-    Private Sub QueryCatalogCreate()
+    Private Sub QueryCatalogVariantCreate()
 
         ' open the function container and check if it works
         If Not Created Then
@@ -70,17 +70,17 @@ Public Class clsQueryCatalogVariant
     End Sub
 
     ''' <summary>
-    ''' Holt alle Variants fű¨r eine gegebene Query
+    ''' Holt alle Variants für eine gegebene Query
     ''' </summary>
-    ''' <param name="pQuery">Ausgewhlte Query</param>
-    ''' <param name="pUserGroup">Ausgewhlte User Group</param>
-    ''' <param name="pVariants">Variants der gewà¤hlten Query und User Group</param>
+    ''' <param name="pQuery">Ausgewählte Query</param>
+    ''' <param name="pUserGroup">Ausgewählte User Group</param>
+    ''' <param name="pVariants">Variants der gewählten Query und User Group</param>
     ''' <returns>true, wenn Funktionsbaustein laden geklappt hat</returns>
     ''' <remarks></remarks>
     Public Function GetVariants(pQuery As String, pUserGroup As String, ByRef pVariants As List(Of String), flagWORKSPACE As String) As Boolean
         ' Creation is retried on every call, because it can fail in the constructor and succeed
         ' later.
-        QueryCatalogCreate()
+        QueryCatalogVariantCreate()
         If Not Created Then
             GetVariants = False
             Exit Function
@@ -90,7 +90,7 @@ Public Class clsQueryCatalogVariant
             Dim expWorkspace
             Dim expQueryName
             Dim expUserGroup
-            Dim expSystemObj, ls
+            Dim expSystemObj, Catalog
 
             ' The function object is built here on first use if the constructor did not manage it.
             If Not FunctionCreated Then
@@ -107,14 +107,12 @@ Public Class clsQueryCatalogVariant
                 End If
             End If
 
-            Dim strWorkspace As String = flagWORKSPACE
-
             expWorkspace = msapRFC.Exports("WORKSPACE")
             expQueryName = msapRFC.Exports("GENERIC_QUERYNAME")
             expUserGroup = msapRFC.Exports("GENERIC_USERGROUP")
             expSystemObj = msapRFC.Exports("WITH_SYSTEM_OBJECTS")
 
-            expWorkspace.value = strWorkspace                   ' X = load from db table
+            expWorkspace.value = flagWORKSPACE                  ' X = load from db table
             ' An empty or missing query or user group becomes the wildcard, so all of them are
             ' matched.
             expQueryName.value = If(Not String.IsNullOrEmpty(pQuery), pQuery, "*")
@@ -127,20 +125,18 @@ Public Class clsQueryCatalogVariant
             ' returned.
             If msapRFC.Exception.ToString <> "" Then
                 Dim tmpStr As String
-                tmpStr = "RFC-Query-Exception [2]: " & msapRFC.Exception.ToString & Chr(13) & "see dev_rfc.trc"
+                tmpStr = "RFC-Query-Exception [2]: " & msapRFC.Exception.ToString & vbCr & "see dev_rfc.trc"
                 BMsgBox(tmpStr)
                 LogEntry(tmpStr, LogTypes.LogTypeError)
             End If
 
-            ls = msapRFC.Tables("QUERYCATALOG")
+            Catalog = msapRFC.Tables("QUERYCATALOG")
 
             ' Rows are numbered from 1, and each row's third value is appended.
-            For i As Integer = 1 To CInt(ls.RowCount)
-                Dim currentVariant As String = ls.Rows(i).Value(3).ToString
-
+            For i As Integer = 1 To CInt(Catalog.RowCount)
                 ' Entries are added to the caller's list without clearing it, so it must not be
                 ' Nothing and repeated calls accumulate.
-                pVariants.Add(currentVariant)
+                pVariants.Add(Catalog.Rows(i).Value(3).ToString)
             Next
             GetVariants = True
 
