@@ -21,7 +21,7 @@ Public Class FormAddSchedule
         ListView1.ResumeLayout()
     End Sub
 
-    Private Sub FormStart_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormAddSchedule_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)
         End If
@@ -101,18 +101,15 @@ Public Class FormAddSchedule
             End If
         End While
 
-        Dim name As String = "MITATIX" & i.ToString
-        Dim author As String = "MITATIX"
-
-        Me.TextBoxTaskname.Text = name
-        Me.TextBoxAuthor.Text = author
+        Me.TextBoxTaskname.Text = "MITATIX" & i.ToString
+        Me.TextBoxAuthor.Text = "MITATIX"
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ButtonCancel.Click
+    Private Sub ButtonCancel_Click(sender As Object, e As EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonAddTrigger.Click
+    Private Sub ButtonAddTrigger_Click(sender As Object, e As EventArgs) Handles ButtonAddTrigger.Click
         Dim i As Integer = 0
         Dim loopExit As Boolean = False
         While loopExit = False
@@ -127,14 +124,14 @@ Public Class FormAddSchedule
                 i = i + 1
             End If
         End While
-        Dim timer1 As DailyTrigger = New DailyTrigger(1)
-        timer1.Id = "Trigger" & i.ToString
-        triggers.Add(timer1)
+        Dim newTrigger As DailyTrigger = New DailyTrigger(1)
+        newTrigger.Id = "Trigger" & i.ToString
+        triggers.Add(newTrigger)
         UpdateTriggers()
-        Button4_Click(sender, e)
+        ButtonEditTrigger_Click(sender, e)
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles ButtonEditTrigger.Click
+    Private Sub ButtonEditTrigger_Click(sender As Object, e As EventArgs) Handles ButtonEditTrigger.Click
         If ListView1.SelectedIndices.Count > 0 Then
             FormEditTrigger.Tag = triggers.Item(ListView1.SelectedIndices.Item(0))
             FormEditTrigger.Show()
@@ -145,7 +142,7 @@ Public Class FormAddSchedule
         End If
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
+    Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
 
         Dim Definition As TaskDefinition = FormSchedulerOverview.ts.NewTask
 
@@ -171,12 +168,12 @@ Public Class FormAddSchedule
             End If
             ' Item 0 is the prompt, not a link, query or chain: its text is the message.
             If ComboBoxLinks.SelectedIndex = 0 Then Throw New InvalidOperationException(ComboBoxLinks.Text)
-            Definition.Actions.Add(New ExecAction(Application.ExecutablePath, param & ComboBoxLinks.Text.ToString.ToUpper & " -display true", Application.StartupPath))
+            Definition.Actions.Add(New ExecAction(Application.ExecutablePath, param & ComboBoxLinks.Text.ToUpper & " -display true", Application.StartupPath))
 
             ' The registered name comes from the upper-cased link text, not from the suggested
             ' task name. That name survives only inside the description. A task of that name is
             ' kept, not replaced.
-            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper
+            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToUpper
             If FormSchedulerOverview.ts.GetTask(taskName) IsNot Nothing Then Throw New InvalidOperationException("The task """ & taskName & """ exists already.")
             FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition(taskName, Definition)
 
@@ -188,7 +185,7 @@ Public Class FormAddSchedule
         Me.Close()
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles ButtonDeleteTrigger.Click
+    Private Sub ButtonDeleteTrigger_Click(sender As Object, e As EventArgs) Handles ButtonDeleteTrigger.Click
         If ListView1.SelectedIndices.Count > 0 Then
             ' The row index is used directly as a list index. This holds only because
             ' UpdateTriggers rebuilds the rows in list order.

@@ -38,7 +38,7 @@ Public Class FormEditSchedule
     End Sub
 
     'Hilfe mit Taste F1 öffnen
-    Private Sub FormStart_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormEditSchedule_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then OpenHelp(Me.Name)
     End Sub
 
@@ -93,7 +93,7 @@ Public Class FormEditSchedule
     End Sub
 
     'Formular wird geladen
-    Private Sub FormAddSchedule_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormEditSchedule_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadLanguage(Me)
 
         ' A row must be selected in the overview list. Sub-item 3 holds the type and sub-item 1
@@ -146,7 +146,7 @@ Public Class FormEditSchedule
     End Sub
 
     'Abbrechen - Formular beenden
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
+    Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub
 
@@ -186,7 +186,7 @@ Public Class FormEditSchedule
     End Sub
 
     'Speichern
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
+    Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         Dim taskDefinition As TaskDefinition = currenttask.Definition
         Dim command As String
         Try
@@ -215,13 +215,13 @@ Public Class FormEditSchedule
             End Select
             ' The target is upper-cased, for example query "sales" gives the arguments "-query
             ' SALES -display true".
-            taskDefinition.Actions.Add(New Microsoft.Win32.TaskScheduler.ExecAction(Application.ExecutablePath, command & ComboBoxLinks.Text.ToString.ToUpper & " -display true", Application.StartupPath))
+            taskDefinition.Actions.Add(New Microsoft.Win32.TaskScheduler.ExecAction(Application.ExecutablePath, command & ComboBoxLinks.Text.ToUpper & " -display true", Application.StartupPath))
             ' The chain prompt is not a chain: its text is the message.
             If ComboBox1.SelectedIndex = 2 AndAlso ComboBoxLinks.SelectedIndex = 0 Then Throw New InvalidOperationException(ComboBoxLinks.Text)
             ' The new name follows the chosen target. The new definition is registered first, so a
             ' failed registration keeps the old task, which is deleted afterwards only when the
             ' name changed; another task of the new name is kept, not replaced.
-            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToString.ToUpper
+            Dim taskName As String = "MITATIX UPDATE " & ComboBoxLinks.Text.ToUpper
             Dim renamed As Boolean = String.Compare(currenttask.Name, taskName, True) <> 0
             If renamed AndAlso FormSchedulerOverview.ts.GetTask(taskName) IsNot Nothing Then Throw New InvalidOperationException("The task """ & taskName & """ exists already.")
             FormSchedulerOverview.ts.RootFolder.RegisterTaskDefinition(taskName, taskDefinition)
