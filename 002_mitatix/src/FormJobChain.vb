@@ -3,7 +3,7 @@ Public Class FormJobChain
     ''' <summary>
     ''' One step dialog instance is shared by add and insert.
     ''' </summary>
-    Dim f As New formJobStepAdd
+    Dim stepDialog As New formJobStepAdd
     Dim i As Integer
     Dim jname As String
 
@@ -94,26 +94,26 @@ Public Class FormJobChain
     End Sub
 
     Private Sub StepAdd()
-        f.ShowDialog()
+        stepDialog.ShowDialog()
         ' Steps are numbered in tens after the highest step in the grid, e.g. steps 10 and 30 give
         ' 40, which leaves room for inserted steps.
         Dim i As Integer = 10
         For Each row As DataGridViewRow In DataGridView1.Rows
             If Not IsNothing(row.Cells(0).Value) Then i = Math.Max(i, CInt(Val(row.Cells(0).Value)) + 10)
         Next
-        If f.stepname <> "" Then DataGridView1.Rows.Add(i, f.steptype, False, f.stepname)
+        If stepDialog.stepname <> "" Then DataGridView1.Rows.Add(i, stepDialog.steptype, False, stepDialog.stepname)
     End Sub
 
     Private Sub btnInsertStep_Click(sender As Object, e As EventArgs) Handles btnInsertStep.Click
         If DataGridView1.SelectedRows.Count > 0 Then
-            f.ShowDialog()
+            stepDialog.ShowDialog()
             Dim i As Integer = DataGridView1.SelectedRows(0).Index
             ' The new row goes above the selected row and gets a step one lower, e.g. inserting
             ' before step 20 gives 19. A row whose step is not above the row before it then gets
             ' that step plus one, e.g. a second insert before 20 turns 19, 19, 20 into 19, 20, 21,
             ' so reloading in step order keeps the position.
-            If f.stepname <> "" Then
-                Dim ii = DataGridView1.SelectedRows(0).Cells(0).Value - 1 : DataGridView1.Rows.Insert(i, ii, f.steptype, False, f.stepname)
+            If stepDialog.stepname <> "" Then
+                Dim newStep = DataGridView1.SelectedRows(0).Cells(0).Value - 1 : DataGridView1.Rows.Insert(i, newStep, stepDialog.steptype, False, stepDialog.stepname)
                 For k As Integer = Math.Max(i, 1) To DataGridView1.Rows.Count - 1
                     If Not DataGridView1.Rows(k).IsNewRow AndAlso Val(DataGridView1.Rows(k).Cells(0).Value) <= Val(DataGridView1.Rows(k - 1).Cells(0).Value) Then DataGridView1.Rows(k).Cells(0).Value = CInt(Val(DataGridView1.Rows(k - 1).Cells(0).Value)) + 1
                 Next
@@ -182,13 +182,11 @@ Public Class FormJobChain
         End If
         SaveShortCut.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         SaveShortCut.Filter = "Link File (*.lnk)|*.lnk"
-        Dim r As DialogResult = SaveShortCut.ShowDialog
-        If r = DialogResult.OK Then
+        If SaveShortCut.ShowDialog = DialogResult.OK Then
             Dim fn As String = SaveShortCut.FileName
             If Not fn.ToLower.EndsWith(".lnk") Then
                 fn = fn & ".lnk"
             End If
-            Dim description As String = "mitatix -C " & jname
             Dim xtargetpath As String = System.Windows.Forms.Application.ExecutablePath
             ' "-C" followed by the chain name starts that chain from the command line.
             Dim xArguments As String = "-C " & jname

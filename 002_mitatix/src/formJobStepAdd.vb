@@ -22,7 +22,7 @@ Public Class formJobStepAdd
         ' Query, 2 Command.
         ComboBoxType.SelectedIndex = 0
         steptype = "T"
-        LoadCboSTepNames()
+        LoadCboStepNames()
     End Sub
 
     Private Sub ComboBoxType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxType.SelectedIndexChanged
@@ -35,10 +35,10 @@ Public Class formJobStepAdd
             steptype = "C"
         End If
 
-        LoadCboSTepNames()
+        LoadCboStepNames()
     End Sub
 
-    Private Sub ComboBoxSteName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxStepName.SelectedIndexChanged
+    Private Sub ComboBoxStepName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxStepName.SelectedIndexChanged
 
     End Sub
 
@@ -48,7 +48,7 @@ Public Class formJobStepAdd
         Close()
     End Sub
 
-    Private Sub LoadCboSTepNames()
+    Private Sub LoadCboStepNames()
         Dim r As New ADODB.Recordset
         Try
 
