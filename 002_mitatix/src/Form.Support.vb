@@ -213,7 +213,7 @@ Public Class frmSupport
         End Try
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmSupport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview is set on the form, so F11 and F12 reach this handler even while the
         ' read-only text box has focus.
         If e.KeyCode = Keys.F1 Then

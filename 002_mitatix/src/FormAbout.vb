@@ -1,6 +1,6 @@
 Public Class FormAbout
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelTELMEDOR.LinkClicked
+    Private Sub LinkLabelTELMEDOR_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelTELMEDOR.LinkClicked
 
         ' Setting 0 opens the site in the built-in help window, 1 in the default browser; any
         ' other value does nothing.
@@ -19,7 +19,7 @@ Public Class FormAbout
     ''' <summary>
     ''' Fires for F1 even when a child control has focus, because KeyPreview is set on the form.
     ''' </summary>
-    Private Sub FormStart_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormAbout_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then OpenHelp(Me.Name)
     End Sub
 
@@ -50,11 +50,11 @@ Public Class FormAbout
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonWizard.Click
+    Private Sub ButtonWizard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonWizard.Click
 
         ' A wizard that is not visible is replaced by a new instance rather than shown again; a
         ' visible one is only focused.

@@ -1,5 +1,5 @@
 Public Class FormChangeSAPCon
-    Private Sub FormJobChain_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormChangeSAPCon_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Name)
         End If

@@ -59,7 +59,7 @@ Public Class formConnections
         DataBase.Execute(sql)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonNewPassword.Click
+    Private Sub ButtonNewPassword_Click(sender As Object, e As EventArgs) Handles ButtonNewPassword.Click
         If DataGridViewConnections.SelectedRows.Count <> 1 Then
             LMsgBox("Mark one Connection")
             Exit Sub
@@ -71,7 +71,7 @@ Public Class formConnections
         reFillDataGridViewWithRecordset()
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub formConnections_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)
         End If

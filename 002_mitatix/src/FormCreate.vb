@@ -12,14 +12,14 @@ Public Class FormCreate
     End Function
 
     ' Cancel SQL
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonQuit.Click
+    Private Sub ButtonQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonQuit.Click
 
         Me.Close()
 
     End Sub
 
     ' RUN SQL
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRunSQL.Click
+    Private Sub ButtonRunSQL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRunSQL.Click
 
         Try
             ' ShowDialog shows the ODBC string behind the display prefix "ODBC: ".
@@ -28,7 +28,7 @@ Public Class FormCreate
                 DataBase.Execute(RichTextBoxSQLString.Text)
             Else
                 Dim OdbcConn As New ADODB.Connection
-                OdbcConn.CursorLocation = 3 'adUseClient
+                OdbcConn.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 If IsNothing(DestConn) Then
                     OdbcConn.Open(odbc)
@@ -75,7 +75,7 @@ Public Class FormCreate
     End Sub
 
     ' Shortcut-Key for HELP
-    Private Sub FormStart_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormCreate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Needs KeyPreview, set in the designer, so F1 works while the text box has focus.
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)

@@ -30,7 +30,7 @@ Public Class FormDisclaimer
         WebBrowser1.Focus()
     End Sub
 
-    Private Sub FormHelp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormDisclaimer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Language.LoadLanguage(Me)
         LoadDisclaimer()
     End Sub

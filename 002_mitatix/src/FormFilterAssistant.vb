@@ -15,7 +15,7 @@ Public Class FormFilterAssistant
 
     WithEvents comboboxwithevents As New ComboBox
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonAktualisieren.Click
+    Private Sub ButtonAktualisieren_Click(sender As Object, e As EventArgs) Handles ButtonAktualisieren.Click
 
         ' Text that is not a number gives 0, which SetControls turns down like any count below 1.
         Integer.TryParse(TextBoxAnzahl.Text, anzahlcontrolrows)
@@ -40,7 +40,7 @@ Public Class FormFilterAssistant
 
                     Dim dynamicComboBox As New ComboBox()
                     ' Rows are found by control name, not by list position. Save, the delete
-                    ' handler and ComboBox1_SelectedIndexChanged build or parse "ComboBox" plus
+                    ' handler and OperatorComboBox_SelectedIndexChanged build or parse "ComboBox" plus
                     ' the row number, so names must run from 0 to count - 1 without gaps.
                     dynamicComboBox.Name = "ComboBox" + (index + previouscontrolrows).ToString
                     ' Rows are 50 pixels apart starting at y = 50, so row 2 sits at 150 and its
@@ -52,7 +52,7 @@ Public Class FormFilterAssistant
                         dynamicComboBox.Items.Add(items(indexitems))
                     Next
                     dynamicComboBox.SelectedIndex = 0
-                    AddHandler dynamicComboBox.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
+                    AddHandler dynamicComboBox.SelectedIndexChanged, AddressOf OperatorComboBox_SelectedIndexChanged
                     Me.Controls.Add(dynamicComboBox)
                     comboboxes.Add(dynamicComboBox)
 
@@ -176,7 +176,7 @@ Public Class FormFilterAssistant
 
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub OperatorComboBox_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
 
         Dim auswahlbox As ComboBox = CType(sender, ComboBox)
         Dim nummerstr = Replace(auswahlbox.Name, "ComboBox", "")
@@ -198,7 +198,7 @@ Public Class FormFilterAssistant
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles ButtonSave.Click
+    Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
 
         ' Two rows, "A eq 1" followed by "or" with "startswith B x", give "A eq '1' §CR§or
         ' startswith(B,'x')".

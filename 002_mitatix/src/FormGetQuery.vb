@@ -35,7 +35,7 @@ Public Class FormGetQuery
 
     End Sub
 
-    Private Sub ComboBox1_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxQueryName.Enter
+    Private Sub ComboBoxQueryName_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxQueryName.Enter
         'Fill catalog
         ComboBoxQueryName.Items.Clear()
         ' The list is rebuilt on every focus so it follows the current user group and workspace.
@@ -83,7 +83,7 @@ Public Class FormGetQuery
 
     End Sub
 
-    Private Sub ComboBox2_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxUserGroup.Enter
+    Private Sub ComboBoxUserGroup_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxUserGroup.Enter
         'Fill catalog
         ComboBoxUserGroup.Items.Clear()
         userGroupCatalog.Clear()
@@ -106,7 +106,7 @@ Public Class FormGetQuery
 
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxQueryName.SelectedIndexChanged
+    Private Sub ComboBoxQueryName_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxQueryName.SelectedIndexChanged
         'Fill Usergroup
         doTrigger = False
         ' The index lines up with queryCatalog because the query items are added in the same order
@@ -120,7 +120,7 @@ Public Class FormGetQuery
         ToolTip1.Hide(Me)
     End Sub
 
-    Private Sub ComboBox3_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.Enter
+    Private Sub ComboBoxVariant_Enter(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.Enter
         ComboBoxVariant.Items.Clear()
         queryVariants.Clear()
         If LocalSettings.UseNco Then
@@ -139,11 +139,11 @@ Public Class FormGetQuery
 
     End Sub
 
-    Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.SelectedIndexChanged
+    Private Sub ComboBoxVariant_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.SelectedIndexChanged
 
     End Sub
 
-    Private Sub ComboBox3_TabStopChanged(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.TabStopChanged
+    Private Sub ComboBoxVariant_TabStopChanged(sender As Object, e As System.EventArgs) Handles ComboBoxVariant.TabStopChanged
 
     End Sub
 
@@ -158,7 +158,7 @@ Public Class FormGetQuery
         End If
     End Sub
 
-    Private Sub ComboBox2_TextChanged(sender As Object, e As System.EventArgs) Handles ComboBoxUserGroup.TextChanged
+    Private Sub ComboBoxUserGroup_TextChanged(sender As Object, e As System.EventArgs) Handles ComboBoxUserGroup.TextChanged
         ' The loaded query list belongs to the old group, so the query is cleared and must be
         ' picked again.
         If doTrigger Then
@@ -176,7 +176,7 @@ Public Class FormGetQuery
     End Sub
 
     'Weiter
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles ButtonNext.Click
+    Private Sub ButtonNext_Click(sender As Object, e As System.EventArgs) Handles ButtonNext.Click
         ' The detail form gets the bare query and group names, while the variant and workspace are
         ' passed as typed.
         FormGetQueryInformation.QueryName = ComboBoxQueryName.Text.Split(" "c)(0)
@@ -187,7 +187,7 @@ Public Class FormGetQuery
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles ButtonCancel.Click
+    Private Sub ButtonCancel_Click(sender As Object, e As System.EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub
 
@@ -197,7 +197,7 @@ Public Class FormGetQuery
         ComboBoxUserGroup.Focus()
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FormGetQuery_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)
         End If

@@ -46,7 +46,7 @@ Public Class FormODBCData
         Next
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormODBCData_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'F1 pressed ?
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)

@@ -6,7 +6,7 @@ Public Class FormOption
     ''' </summary>
     Private helpIsVisibleLocal As Boolean = LocalSettings.ShowHelp
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxSelectLanguage.SelectedIndexChanged
+    Private Sub ComboBoxSelectLanguage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxSelectLanguage.SelectedIndexChanged
 
     End Sub
 
@@ -75,7 +75,7 @@ Public Class FormOption
 
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormOption_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)
             ShowHelp(show:=True)
@@ -89,7 +89,7 @@ Public Class FormOption
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
+    Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
 
         ' Must be computed before LocalSettings.ConnectionString is overwritten below, or it would
         ' always be False and the database would never reconnect.

@@ -64,7 +64,7 @@ Public Class FormWizard
         FormStructure.Show(Nothing, False)
     End Sub
 
-    Private Sub FormStart_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormWizard_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Name)
         End If
