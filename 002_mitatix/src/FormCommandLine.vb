@@ -19,7 +19,7 @@ Public Class FormCommandLine
         CallInteractively = pCallInteractively
     End Sub
 
-    Private Sub FormStart_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormCommandLine_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Me.Name)
         End If

@@ -4,7 +4,7 @@ Partial Public Class FormData
     ''' Update Destination Table (wired in New). A link writes the page read on load, then reads and
     ''' writes its further pages; Update_Dest runs sql1 with the first page and sql2 with the last.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonUpdate_Click(sender As Object, e As EventArgs)
         If FormStart.isUnregistered Then
             LMsgBox("DataTransmissionBlocked", LogTypes.LogTypWarning)
             Return

@@ -32,7 +32,7 @@ Partial Public Class FormData
 
     Public Sub New()
         InitializeComponent()
-        AddHandler ButtonUpdate.Click, AddressOf Button1_Click
+        AddHandler ButtonUpdate.Click, AddressOf ButtonUpdate_Click
     End Sub
 
     Enum LinkStepTypeEnum
@@ -47,7 +47,7 @@ Partial Public Class FormData
         Dim fieldName As String
     End Structure
 
-    Private Sub FormStart_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FormData_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             OpenHelp(Name)
         End If
@@ -808,7 +808,7 @@ Partial Public Class FormData
     End Sub
 
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ButtonQuit.Click
+    Private Sub ButtonQuit_Click(sender As Object, e As EventArgs) Handles ButtonQuit.Click
 
         Me.Close()
 

@@ -363,7 +363,7 @@ Public Class FormQueryStructure
     Private Sub ButtonRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRefresh.Click
         RefreshData()
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowContent.Click
+    Private Sub btnShowContent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowContent.Click
         Try
             FormSQLTable.Show(TextBoxDestinationODBC.Text, TextBoxDestinationTable.Text, True)
         Catch ex As Exception
@@ -374,7 +374,7 @@ Public Class FormQueryStructure
     ''' The extension check ignores case, and ".lnk" is appended when missing. Arguments come from
     ''' the command-line box, see the rule at the Load handler.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateLink.Click
+    Private Sub btnCreateLink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateLink.Click
         SaveShortCut.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         SaveShortCut.Filter = "Link File (*.lnk)|*.lnk"
         If SaveShortCut.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -395,7 +395,7 @@ Public Class FormQueryStructure
     ''' A task is registered only for an administrator. The overview opens either way, and
     ''' registration errors are reported.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonScheduleJob.Click
+    Private Sub ButtonScheduleJob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonScheduleJob.Click
         Dim td As Microsoft.Win32.TaskScheduler.TaskDefinition = FormSchedulerOverview.ts.NewTask()
         If IsAdministrator Then
             Try

@@ -83,7 +83,7 @@ Partial Public Class FormStructure
         Return MyBase.ShowDialog()
     End Function
 
-    Private Sub FormStart_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub FormStructure_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If Keys.F1 = e.KeyCode Then
             OpenHelp(Me.Name)
             ShowHelpOn(True)
@@ -287,7 +287,7 @@ Partial Public Class FormStructure
     ''' receives the table and connection and moves to Run if the table exists, or otherwise to
     ''' CreateDestinationTable.
     ''' </summary>
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonQuit.Click
+    Private Sub ButtonQuit_Click(sender As System.Object, e As System.EventArgs) Handles ButtonQuit.Click
         If MessageBoxYesNo.ShowDialog(LanguageMsgBox(CurrentLanguagePack).Item("FormStructureUnsavedData"), "mitatix", True) = DialogResult.Yes Then
             If FormStart.DefaultWizard.Visible = True Then
                 FormStart.DefaultWizard.DestinationTable = TextBoxDestinationTable.Text
@@ -428,7 +428,7 @@ Partial Public Class FormStructure
     ''' <summary>
     ''' The form closes even if Save reported an error.
     ''' </summary>
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSaveandQuit.Click
+    Private Sub ButtonSaveandQuit_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSaveandQuit.Click
         Save()
         If FormStart.DefaultWizard.Visible = True Then
             FormStart.DefaultWizard.DestinationTable = TextBoxDestinationTable.Text
@@ -449,7 +449,7 @@ Partial Public Class FormStructure
 
     End Sub
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles ButtonApply.Click
+    Private Sub ButtonApply_Click(sender As System.Object, e As System.EventArgs) Handles ButtonApply.Click
         If querylength > 512 Then
             LMsgBox("Warning.  Max. standard length is 512. Length: " & querylength.ToString)
         End If
@@ -528,7 +528,7 @@ Partial Public Class FormStructure
         End If
     End Sub
 
-    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles ButtonShowTableContent.Click
+    Private Sub ButtonShowTableContent_Click(sender As System.Object, e As System.EventArgs) Handles ButtonShowTableContent.Click
 
 
         Try
@@ -554,7 +554,7 @@ Partial Public Class FormStructure
     ''' Only an administrator gets a task, and failures are reported. The scheduler overview
     ''' opens in every case.
     ''' </summary>
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles ButtonScheduleJob.Click
+    Private Sub ButtonScheduleJob_Click(sender As System.Object, e As System.EventArgs) Handles ButtonScheduleJob.Click
         Dim t = FormSchedulerOverview.ts.NewTask
         If IsAdministrator Then
             Try
@@ -585,7 +585,7 @@ Partial Public Class FormStructure
         FormSchedulerOverview.Show()
     End Sub
 
-    Private Sub Button3_Click_1(sender As System.Object, e As System.EventArgs) Handles btnCreateLink.Click
+    Private Sub btnCreateLink_Click(sender As System.Object, e As System.EventArgs) Handles btnCreateLink.Click
 
         SaveShortCut.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         SaveShortCut.Filter = "Link File (*.lnk)|*.lnk"
@@ -658,7 +658,7 @@ Partial Public Class FormStructure
 
     End Sub
 
-    Private Sub Button4_Click_1(sender As System.Object, e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         FormFilterAssistant.Show()
     End Sub
 
@@ -688,7 +688,7 @@ Partial Public Class FormStructure
     ''' <summary>
     ''' The table name is inserted unquoted, exactly as typed.
     ''' </summary>
-    Private Sub Button3_Click_2(sender As System.Object, e As System.EventArgs) Handles ButtonDeleteBefore.Click
+    Private Sub ButtonDeleteBefore_Click(sender As System.Object, e As System.EventArgs) Handles ButtonDeleteBefore.Click
         TextBoxSQLbefore.Text = "delete from " & TextBoxDestinationTable.Text
     End Sub
 
