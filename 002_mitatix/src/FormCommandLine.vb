@@ -127,7 +127,7 @@ Public Class FormCommandLine
                 Return True
             End If
             Try
-                Dim rsLink As ADODB.Recordset
+                Dim rsQuery As ADODB.Recordset
                 If LocalSettings.UseNco = True Then
                     If CreateNCoDest(NCoConnector, True) = False Then
                         AddText(translate("Error when establishing connection. Please check the server connection and try again."))
@@ -160,12 +160,12 @@ Public Class FormCommandLine
                 AddText(translate("Updating ") & queryname & "...")
                 ' The query row is read again here; the fields it passes come from this second
                 ' read.
-                rsLink = DataBase.Execute("SELECT * FROM query WHERE queryname = '" & SqlText(queryname) & "';")
+                rsQuery = DataBase.Execute("SELECT * FROM query WHERE queryname = '" & SqlText(queryname) & "';")
                 With FormData
-                    .CallQuery(rsLink("queryname").Value, rsLink("groupname").Value, rsLink("variant").Value, rsLink("dbacc").Value, DataGridView1, False)
+                    .CallQuery(rsQuery("queryname").Value, rsQuery("groupname").Value, rsQuery("variant").Value, rsQuery("dbacc").Value, DataGridView1, False)
                 End With
                 AddText(DataGridView1.RowCount & translate(" records received. Updating Database."), True)
-                SqlError = FormData.RedeemQuery(rsLink("queryname").Value, rsLink("odbc").Value, DataGridView1)
+                SqlError = FormData.RedeemQuery(rsQuery("queryname").Value, rsQuery("odbc").Value, DataGridView1)
             Catch ex As Exception
                 ReportException(ex, False)
                 Return False
@@ -209,7 +209,7 @@ Public Class FormCommandLine
 
         'initialize rfc parameter
         Dim isOK As Boolean
-        Dim RFCParams As List(Of Dictionary(Of String, String))
+        Dim tableRows As List(Of Dictionary(Of String, String))
         Dim filter As String
         Dim rfc_read As String = "rfc_read_table"
 
@@ -339,7 +339,7 @@ Public Class FormCommandLine
                         If LocalSettings.UseNco = True Then
                             ' With NCo, the paged read takes maxrecords rows from offset
                             ' maxrecords * NoOfStep, and GoTo skips the classic RFC setup below.
-                            If NcoRFCList(NCoDest, rfc_read, rs("sourcetable").Value, " ", rsFields, filter, RFCParams, maxrecords, maxrecords * NoOfStep) Then
+                            If NcoRFCList(NCoDest, rfc_read, rs("sourcetable").Value, " ", rsFields, filter, tableRows, maxrecords, maxrecords * NoOfStep) Then
                                 GoTo NextStep
                             Else
                                 AddText(translate("Error while trying to execute SAP function '") & rs("rfc_read_table").Value & "'. " & translate("Link ") & linkname & translate(" was cancelled."))
@@ -358,10 +358,10 @@ Public Class FormCommandLine
                             End If
 
 
-                            RFCParams = dataRFC.SetParamsList(rs("sourcetable").Value, " ", rsFields, filter, maxrecords, maxrecords * NoOfStep)
+                            tableRows = dataRFC.SetParamsList(rs("sourcetable").Value, " ", rsFields, filter, maxrecords, maxrecords * NoOfStep)
 
                             If DisplayForm = True Then
-                                FillDataGridViewWithDictionarylist(DataGridView1, RFCParams, True, False)
+                                FillDataGridViewWithDictionarylist(DataGridView1, tableRows, True, False)
                             End If
                         Else
                             AddText("isOK: False")
@@ -381,26 +381,25 @@ NextStep:
                     If DisplayForm Then Cursor.Current = Cursors.WaitCursor
 
                     AddText(translate("Data transmission ..."))
-                    Dim flag As Integer = 0
-                    ' Page position passed to Update_Dest: 0 = the only page, 1 = first of
-                    ' several, 2 = a middle page, 3 = last page. With 3 pages the steps send 1, 2,
-                    ' 3.
+                    Dim flag As FormData.LinkStepTypeEnum = FormData.LinkStepTypeEnum.Only
+                    ' Page position passed to Update_Dest. With 3 pages the steps send First,
+                    ' Middle, Last.
                     If NoOfPages = 1 Then
-                        flag = 0
+                        flag = FormData.LinkStepTypeEnum.Only
                     ElseIf NoOfStep = 0 Then
-                        flag = 1
+                        flag = FormData.LinkStepTypeEnum.First
                     ElseIf NoOfStep + 1 = NoOfPages Then
-                        flag = 3
+                        flag = FormData.LinkStepTypeEnum.Last
                     Else
-                        flag = 2
+                        flag = FormData.LinkStepTypeEnum.Middle
                     End If
 
-                    Dim bUpdate_Dest As String = Update_Dest(linkname, RFCParams, startodbc, flag)
+                    Dim updateResult As String = Update_Dest(linkname, tableRows, startodbc, flag)
 
                     If NoOfPages < 2 Then
-                        LogEntry("Commandline finished, link name: '" & linkname & "' " & bUpdate_Dest, LogTypes.LogTypInformation, False, "", "")
+                        LogEntry("Commandline finished, link name: '" & linkname & "' " & updateResult, LogTypes.LogTypInformation, False, "", "")
                     Else
-                        LogEntry("Commandline finished step " & NoOfStep & " of total: " & NoOfPages & ", link name: '" & linkname & "' " & bUpdate_Dest, LogTypes.LogTypInformation, False, "", "")
+                        LogEntry("Commandline finished step " & NoOfStep & " of total: " & NoOfPages & ", link name: '" & linkname & "' " & updateResult, LogTypes.LogTypInformation, False, "", "")
                     End If
 
                     'check if maxrecords > 0 then add with steps.
@@ -414,7 +413,7 @@ NextStep:
 
 
                     ' NoOfStep was already incremented, so from here it counts finished pages.
-                    If bUpdate_Dest.Equals(String.Empty) Then
+                    If updateResult.Equals(String.Empty) Then
                         If NoOfPages < 2 Then
                             AddText(translate("Link ") & "'" & linkname & "'" & translate(" finished successfully."), True)
                             Return True
@@ -424,14 +423,14 @@ NextStep:
                             AddText(translate("Link ") & "'" & linkname & "'" & translate(" finished successfully Step ") & NoOfStep & translate(" of total:") & NoOfPages, True)
                         End If
                     Else
-                        AddText(bUpdate_Dest)
+                        AddText(updateResult)
 
                         ' A single page ends the link after this first pass.
                         If NoOfPages < 2 Or NoOfStep > NoOfPages Then Return False
 
                         ' An error text starting with "ErrorCode" stops the remaining pages; any
                         ' other error text lets the next page run.
-                        If bUpdate_Dest.Substring(0, 9) = "ErrorCode" Then Return False
+                        If updateResult.Substring(0, 9) = "ErrorCode" Then Return False
                     End If
                 Loop While NoOfStep < NoOfPages
 
@@ -451,12 +450,12 @@ NextStep:
             Dim tcommand = Parsen(commandName)
 
             AddText(translate("Execute command: " & tcommand), True)
-            Dim test As String() = tcommand.Split(" ")
+            Dim commandParts As String() = tcommand.Split(" ")
 
-            If test.Count > 1 Then
+            If commandParts.Count > 1 Then
                 ' Splits at the first space: "app.exe -a -b" starts "app.exe" with arguments "-a
                 ' -b".
-                System.Diagnostics.Process.Start(test(0), tcommand.Substring(test(0).Length + 1))
+                System.Diagnostics.Process.Start(commandParts(0), tcommand.Substring(commandParts(0).Length + 1))
             Else
                 System.Diagnostics.Process.Start(tcommand)
             End If

@@ -53,7 +53,7 @@ Partial Public Class FormData
         End If
     End Sub
 
-    Private dataRFC2 As clsQuery = New clsQuery
+    Private dataQuery As clsQuery = New clsQuery
 
     ''' <summary>
     ''' Loads the query definition, filters and field mapping from the local database, runs the SAP
@@ -82,10 +82,10 @@ Partial Public Class FormData
             Else
                 If cmd.RecordCount > 0 Then
                     cmd.MoveFirst()
-                    dataRFC2.Add(cmd.Fields("functionmodule").Value)
+                    dataQuery.Add(cmd.Fields("functionmodule").Value)
                     sapQuery = cmd.Fields("query").Value
                 Else
-                    dataRFC2.Add("RSAQ_REMOTE_QUERY_CALL")
+                    dataQuery.Add("RSAQ_REMOTE_QUERY_CALL")
                 End If
             End If
 
@@ -150,11 +150,11 @@ Partial Public Class FormData
             ' empty cell.
             Dim nameListIndex As New List(Of Integer)()
             Dim nameListLength As New List(Of Double)
-            Dim shortened As Double
+            Dim sourceFieldFound As Double
             Dim isTooLong As Boolean = False
             ' AndAlso binds tighter than OrElse, so exactly one of the two paths runs, chosen by
             ' LocalSettings.UseNco.
-            If Not LocalSettings.UseNco AndAlso dataRFC2.SetParams(xworkspace, sapQuery, pUserGroup, pVariant, pDbAcc, Nothing, "", qf, out, fields) OrElse LocalSettings.UseNco AndAlso NcoQuery(functionName, NCoDest, xworkspace, sapQuery, pUserGroup, pVariant, pDbAcc, Nothing, "", qf, out, fields) Then
+            If Not LocalSettings.UseNco AndAlso dataQuery.SetParams(xworkspace, sapQuery, pUserGroup, pVariant, pDbAcc, Nothing, "", qf, out, fields) OrElse LocalSettings.UseNco AndAlso NcoQuery(functionName, NCoDest, xworkspace, sapQuery, pUserGroup, pVariant, pDbAcc, Nothing, "", qf, out, fields) Then
                 If out.Count > 0 Then
                     For index As Integer = 0 To locCmd3.RecordCount - 1
                         Dim destfield As String = locCmd3.Fields("destinationfield").Value
@@ -162,17 +162,17 @@ Partial Public Class FormData
                         ' nameListIndex. This keeps the column count equal to the list length,
                         ' provided the grid had no columns before.
                         If Not destfield.Trim.Equals(String.Empty) Then
-                            shortened = 0
+                            sourceFieldFound = 0
                             datagrid.Columns.Add(destfield, destfield)
                             For indexField As Integer = 0 To fields.Count - 1
                                 If locCmd3.Fields("sourcefield").Value = fields(indexField).fieldName Then
                                     nameListIndex.Add(indexField)
                                     nameListLength.Add(locCmd3.Fields("fieldlength").Value)
-                                    shortened = -1
+                                    sourceFieldFound = -1
                                     Exit For
                                 End If
                             Next
-                            If Not shortened Then
+                            If Not sourceFieldFound Then
                                 nameListIndex.Add(-1)
                                 nameListLength.Add(0)
                             End If
@@ -234,8 +234,8 @@ Partial Public Class FormData
         Dim inTransaction As Boolean = False
         Dim UpdateAvailable As Boolean = False
 
-        Dim deletekeyfield As New List(Of String)
-        Dim insertkeyfield As New List(Of String)
+        Dim keyFieldNames As New List(Of String)
+        Dim sendDefaultFields As New List(Of String)
 
         Dim exTable As New Hashtable
         Dim datafields_list As New List(Of Dictionary(Of String, String))
@@ -322,7 +322,7 @@ Partial Public Class FormData
                         If locCmd3.RecordCount > 0 Then
                             locCmd3.MoveFirst()
                             Do While Not locCmd3.EOF
-                                deletekeyfield.Add(locCmd3.Fields("destinationfield").Value.Trim)
+                                keyFieldNames.Add(locCmd3.Fields("destinationfield").Value.Trim)
                                 locCmd3.MoveNext()
                             Loop
                         Else
@@ -340,14 +340,14 @@ Partial Public Class FormData
                 If locCmd5.RecordCount > 0 Then
                     locCmd5.MoveFirst()
                     Do While Not locCmd5.EOF
-                        insertkeyfield.Add(locCmd5.Fields("destinationfield").Value.trim)
+                        sendDefaultFields.Add(locCmd5.Fields("destinationfield").Value.trim)
                         locCmd5.MoveNext()
                     Loop
                 End If
                 locCmd5.Close()
 
             Else '' No options in queryfields
-                insertkeyfield = locList
+                sendDefaultFields = locList
             End If
 
             ' The schema is keyed by column name. CHARACTER_MAXIMUM_LENGTH supplies the widths
@@ -390,10 +390,10 @@ Partial Public Class FormData
                     Dim keyfields As New List(Of KeyValuePair(Of String, Integer))
 
                     'kleine "Dictionary" aufbauen, um angepasstes insert/update für alle zu prüfenden sätze zu bauen
-                    For s As Integer = 0 To deletekeyfield.Count - 1
+                    For s As Integer = 0 To keyFieldNames.Count - 1
                         ' A key field missing from the destination schema throws here and ends the
                         ' transfer through the outer handler.
-                        keyfields.Add(New KeyValuePair(Of String, Integer)(deletekeyfield(s), CInt(destinationtable_schema(deletekeyfield(s))("CHARACTER_MAXIMUM_LENGTH"))))
+                        keyfields.Add(New KeyValuePair(Of String, Integer)(keyFieldNames(s), CInt(destinationtable_schema(keyFieldNames(s))("CHARACTER_MAXIMUM_LENGTH"))))
                     Next
 
                     Dim keyfields_values As New Dictionary(Of String, Dictionary(Of String, String))
@@ -452,22 +452,22 @@ Partial Public Class FormData
                 Else
 
                     ' One INSERT per row. Null, Nothing and SAP-default cells that are not listed
-                    ' in insertkeyfield are left out of both the column list and the value list.
+                    ' in sendDefaultFields are left out of both the column list and the value list.
                     ' For columns A,B,C with B left out: INSERT INTO T( A,C) VALUES ('x','z').
                     For row As Integer = 0 To datagrid.RowCount - 1
 
                         Dim firstpart As String = ") VALUES ("
-                        Dim firstpartSection As New List(Of Integer)
-                        Dim firstpartHalfSection As Boolean = True
+                        Dim skippedColumns As New List(Of Integer)
+                        Dim isFirstItem As Boolean = True
                         For column As Integer = 0 To locList.Count - 1
 
                             If Not IsDBNull(datagrid.Rows(row).Cells(column).Value) AndAlso
                                Not IsNothing(datagrid.Rows(row).Cells(column).Value) AndAlso
-                               Not (insertkeyfield.Contains(locList.Item(column)) = False And (SAPStringIsDefault(datagrid.Rows(row).Cells(column).Value, "T") Or SAPStringIsDefault(datagrid.Rows(row).Cells(column).Value, "D"))) Then
-                                If Not firstpartHalfSection Then
+                               Not (sendDefaultFields.Contains(locList.Item(column)) = False And (SAPStringIsDefault(datagrid.Rows(row).Cells(column).Value, "T") Or SAPStringIsDefault(datagrid.Rows(row).Cells(column).Value, "D"))) Then
+                                If Not isFirstItem Then
                                     firstpart = firstpart & ","
                                 Else
-                                    firstpartHalfSection = False
+                                    isFirstItem = False
                                 End If
                                 ' Every value is sent as a quoted string with single quotes
                                 ' doubled.
@@ -475,21 +475,21 @@ Partial Public Class FormData
                             Else
                                 ' These indexes are the columns the second loop must skip, so the
                                 ' names stay aligned with the values.
-                                firstpartSection.Add(column)
+                                skippedColumns.Add(column)
                             End If
                         Next
 
                         ' The flag is reused to drive comma placement in the column list.
-                        firstpartHalfSection = True
+                        isFirstItem = True
 
                         Dim secondpart As String = "INSERT INTO " & destinationtable & "( "
 
                         For column As Integer = 0 To locList.Count - 1
-                            If Not firstpartSection.Contains(column) Then
-                                If Not firstpartHalfSection Then
+                            If Not skippedColumns.Contains(column) Then
+                                If Not isFirstItem Then
                                     secondpart = secondpart & ","
                                 Else
-                                    firstpartHalfSection = False
+                                    isFirstItem = False
                                 End If
                                 secondpart = secondpart & locList.Item(column)
                             End If
@@ -650,7 +650,7 @@ Partial Public Class FormData
                         If IsNothing(length) Then length = 0
                         ' Example: 2500 entries with MaxRecords 1000 give 3 steps. The read
                         ' offsets are MaxRecords * StepNumber, that is 0, 1000 and 2000.
-                        TotalStepNumber = Math.Ceiling(CDbl(length) / CDbl(MaxRecords))
+                        TotalStepNumber = Math.Ceiling(length / MaxRecords)
 
                     Else
 

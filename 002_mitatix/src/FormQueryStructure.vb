@@ -2,8 +2,7 @@ Public Class FormQueryStructure
     Private queryName As String = Nothing
     ''' <summary>
     ''' Indices must match the column order of DataGridView1 in the designer: ColName,
-    ''' DestinationField, SourceField, IsKey, Length, SendDefault. RefreshData also hides columns 3
-    ''' and 5 by number.
+    ''' DestinationField, SourceField, IsKey, Length, SendDefault.
     ''' </summary>
     Private Enum RowValue
         Name = 0
@@ -116,8 +115,8 @@ Public Class FormQueryStructure
                 temp = DataBase.Execute("SELECT queryname, destinationfield, sourcefield, fieldlength  FROM queryfields WHERE queryname = '" & SqlText(queryName) & "';")
             End If
             If Not FieldOptionsEnabled Then 'standard option do not change destination field for all fields
-                DataGridView1.Columns(3).Visible = False
-                DataGridView1.Columns(5).Visible = False
+                DataGridView1.Columns(RowValue.IsKey).Visible = False
+                DataGridView1.Columns(RowValue.SendDefault).Visible = False
             End If
             ' RowCount takes RecordCount as is. If the recordset reports -1, the assignment
             ' raises, and the Catch below closes the form.
@@ -147,7 +146,7 @@ Public Class FormQueryStructure
             Dim TACT As Boolean
             Dim ACTI As Boolean
             Dim VARI As String
-            Dim NRF As String
+            Dim DBACC As String
             ' Null columns get defaults: the ODBC string falls back to ConnectionString, the
             ' function module to RSAQ_REMOTE_QUERY_CALL, active to True and dbacc to "0".
             If Not IsDBNull(temp.Fields("odbc").Value) Then
@@ -195,9 +194,9 @@ Public Class FormQueryStructure
                 VARI = ""
             End If
             If Not IsDBNull(temp.Fields("dbacc").Value) Then
-                NRF = temp.Fields("dbacc").Value
+                DBACC = temp.Fields("dbacc").Value
             Else
-                NRF = "0"
+                DBACC = "0"
             End If
             ' A null or empty connsap_id selects the system with id "1".
             If IsDBNull(temp.Fields("connsap_id").Value) Then
@@ -216,7 +215,7 @@ Public Class FormQueryStructure
             TextBoxLinkName.Text = temp.Fields("queryname").Value.ToString
             TextBoxSourceTable.Text = temp.Fields("query").Value.ToString
             TextBoxVariant.Text = VARI
-            TextBoxDBACC.Text = NRF
+            TextBoxDBACC.Text = DBACC
             TextBoxDestinationTable.Text = temp.Fields("destinationtable").Value.ToString
             ' Setting the ODBC text before the table text matters: each assignment fires its
             ' TextChanged handler, which reopens DestConn from the ODBC box and refreshes the
@@ -289,25 +288,25 @@ Public Class FormQueryStructure
     Private Sub Save()
         Dim count As Integer = DataGridView1.RowCount
         Try
-            Dim temp1 As String
+            Dim updateSql As String
             For i = 0 To count - 1
                 If FieldOptionsEnabled Then
-                    Dim temp2 As String = "0"
-                    Dim temp3 As String = "0"
+                    Dim keyFlag As String = "0"
+                    Dim sendDefaultFlag As String = "0"
                     If CBool(DataGridView1.Item(RowValue.IsKey, i).Value) Then
-                        temp2 = "1"
+                        keyFlag = "1"
                     End If
                     If CBool(DataGridView1.Item(RowValue.SendDefault, i).Value) Then
-                        temp3 = "1"
+                        sendDefaultFlag = "1"
                     End If
                     ' fieldlength goes in unquoted, so the Length cell has to hold a number for
                     ' the statement to parse.
-                    temp1 = "UPDATE queryfields SET destinationfield = '" & SqlText(Trim(DataGridView1.Item(RowValue.DestinationField, i).Value.ToString)) & "', iskey = '" & temp2 & "', senddefault = '" & temp3 & "', queryname = '" & SqlText(TextBoxLinkName.Text) & "' , fieldlength = " & DataGridView1.Item(RowValue.Length, i).Value.ToString & " WHERE queryname = '" & SqlText(DataGridView1.Item(RowValue.Name, i).Value.ToString) & "' and sourcefield = '" & SqlText(DataGridView1.Item(RowValue.SourceField, i).Value.ToString) & "' and queryname = '" & SqlText(queryName) & "';"
+                    updateSql = "UPDATE queryfields SET destinationfield = '" & SqlText(Trim(DataGridView1.Item(RowValue.DestinationField, i).Value.ToString)) & "', iskey = '" & keyFlag & "', senddefault = '" & sendDefaultFlag & "', queryname = '" & SqlText(TextBoxLinkName.Text) & "' , fieldlength = " & DataGridView1.Item(RowValue.Length, i).Value.ToString & " WHERE queryname = '" & SqlText(DataGridView1.Item(RowValue.Name, i).Value.ToString) & "' and sourcefield = '" & SqlText(DataGridView1.Item(RowValue.SourceField, i).Value.ToString) & "' and queryname = '" & SqlText(queryName) & "';"
                     'update senddefault
                 Else
-                    temp1 = "UPDATE queryfields SET destinationfield = '" & SqlText(Trim(DataGridView1.Item(RowValue.DestinationField, i).Value.ToString)) & "', queryname = '" & SqlText(TextBoxLinkName.Text) & "' , fieldlength = " & DataGridView1.Item(RowValue.Length, i).Value.ToString & " WHERE queryname = '" & SqlText(DataGridView1.Item(RowValue.Name, i).Value.ToString) & "' and sourcefield = '" & SqlText(DataGridView1.Item(RowValue.SourceField, i).Value.ToString) & "' and queryname = '" & SqlText(queryName) & "';"
+                    updateSql = "UPDATE queryfields SET destinationfield = '" & SqlText(Trim(DataGridView1.Item(RowValue.DestinationField, i).Value.ToString)) & "', queryname = '" & SqlText(TextBoxLinkName.Text) & "' , fieldlength = " & DataGridView1.Item(RowValue.Length, i).Value.ToString & " WHERE queryname = '" & SqlText(DataGridView1.Item(RowValue.Name, i).Value.ToString) & "' and sourcefield = '" & SqlText(DataGridView1.Item(RowValue.SourceField, i).Value.ToString) & "' and queryname = '" & SqlText(queryName) & "';"
                 End If
-                DataBase.Execute(temp1)
+                DataBase.Execute(updateSql)
             Next
             ' Combo items read "id destination client suser", so the first space-separated token
             ' is the id. For example, "2 PRD 100 RFCUSER" gives "2". With no selection connsap
@@ -382,9 +381,8 @@ Public Class FormQueryStructure
             If Not filepath.ToLower.EndsWith(".lnk") Then
                 filepath += ".lnk"
             End If
-            Dim temp1() As String = TextBoxCommandline.Text.Split(Chr(34))
-            Dim temp2 As String = temp1(2)
-            If createShortcut(Application.ExecutablePath, filepath, "MITATIX", temp2, Application.StartupPath) Then
+            Dim strCommandLine = TextBoxCommandline.Text.Split(Chr(34))(2)
+            If createShortcut(Application.ExecutablePath, filepath, "MITATIX", strCommandLine, Application.StartupPath) Then
                 LMsgBox("Link created!")
             Else
                 LMsgBox("Creating Links failed")
@@ -512,10 +510,10 @@ Public Class FormQueryStructure
             If Connsap.RecordCount > 0 Then
                 Connsap.MoveFirst()
                 While Connsap.EOF = False
-                    Dim conn As String = Connsap.Fields("id").Value & " " & Connsap.Fields("destination").Value & " " & Connsap.Fields("client").Value & " " & Connsap.Fields("suser").Value
-                    ComboBoxSystem.Items.Add(conn)
+                    Dim systemEntry As String = Connsap.Fields("id").Value & " " & Connsap.Fields("destination").Value & " " & Connsap.Fields("client").Value & " " & Connsap.Fields("suser").Value
+                    ComboBoxSystem.Items.Add(systemEntry)
                     If ID = Connsap.Fields("id").Value Then
-                        ComboBoxSystem.SelectedItem = conn
+                        ComboBoxSystem.SelectedItem = systemEntry
                     End If
                     Connsap.MoveNext()
                 End While

@@ -12,7 +12,7 @@ Partial Public Class FormStructure
     Dim maxRecordsValue As Integer = 0
 
     ''' <summary>
-    ''' Member values are the grid column indexes 0 to 6 in designer order. QueryLen indexes cells
+    ''' Member values are the grid column indexes 0 to 6 in designer order. The grid's cells are indexed
     ''' through them, so reordering the designer columns requires reordering this enum.
     ''' </summary>
     Private Enum RowValue
@@ -125,25 +125,25 @@ Partial Public Class FormStructure
                                         "WHERE fieldname = '" & Replace(strName, "'", "''") & "' order by id1")
             End If
             If Not FieldOptionsEnabled Then
-                DataGridView1.Columns(3).Visible = False
-                DataGridView1.Columns(6).Visible = False
+                DataGridView1.Columns(RowValue.IsKey).Visible = False
+                DataGridView1.Columns(RowValue.SendDefault).Visible = False
             End If
             ' The grid size and the loop both rely on RecordCount giving the real row count of
             ' this recordset.
             DataGridView1.RowCount = reco1.RecordCount 'length from the gridview is the same as the length of the specific recordset
 
             For i = 0 To reco1.RecordCount - 1
-                DataGridView1.Item(0, i).Value = reco1.Fields("fieldname").Value.ToString
-                DataGridView1.Item(1, i).Value = reco1.Fields("destinationfield").Value.ToString
-                DataGridView1.Item(2, i).Value = reco1.Fields("sourcefield").Value.ToString
+                DataGridView1.Item(RowValue.Name, i).Value = reco1.Fields("fieldname").Value.ToString
+                DataGridView1.Item(RowValue.DestinationField, i).Value = reco1.Fields("destinationfield").Value.ToString
+                DataGridView1.Item(RowValue.SourceField, i).Value = reco1.Fields("sourcefield").Value.ToString
                 If FieldOptionsEnabled Then
                     ' The flags are compared with the string "1", so they must come back from the
                     ' database as text. A numeric 1 would read as unchecked.
-                    DataGridView1.Item(3, i).Value = reco1.Fields("iskey").Value.Equals("1")
-                    DataGridView1.Item(6, i).Value = reco1.Fields("senddefault").Value.Equals("1")
+                    DataGridView1.Item(RowValue.IsKey, i).Value = reco1.Fields("iskey").Value.Equals("1")
+                    DataGridView1.Item(RowValue.SendDefault, i).Value = reco1.Fields("senddefault").Value.Equals("1")
                 End If
-                DataGridView1.Item(4, i).Value = reco1.Fields("length").Value.ToString
-                DataGridView1.Item(5, i).Value = reco1.Fields("description").Value.ToString
+                DataGridView1.Item(RowValue.Length, i).Value = reco1.Fields("length").Value.ToString
+                DataGridView1.Item(RowValue.Type, i).Value = reco1.Fields("description").Value.ToString
                 reco1.MoveNext()
             Next
             QueryLen()
@@ -226,7 +226,7 @@ Partial Public Class FormStructure
                 If Not IsDBNull(reco2.Fields("maxrecords").Value) Then
                     TextBoxMaxRecords.Text = CStr(reco2.Fields("maxrecords").Value)
                 Else
-                    TextBoxMaxRecords.Text = CStr(0)
+                    TextBoxMaxRecords.Text = "0"
                 End If
             Else
                 LabelMaxRecords.Visible = False
@@ -344,14 +344,14 @@ Partial Public Class FormStructure
             For i = 0 To countrow
 
                 If FieldOptionsEnabled Then
-                    Dim s As String = "0"
-                    Dim d As String = "0"
-                    If DataGridView1.Item(3, i).Value Then s = "1"
-                    If DataGridView1.Item(6, i).Value Then d = "1"
-                    strsql = "UPDATE fields SET destinationfield = '" & Replace(Trim$(CStr(DataGridView1.Item(1, i).Value)), "'", "''") & "', senddefault = '" & d & "', iskey = '" & s & "', length = " & Int32.Parse(DataGridView1.Item(4, i).Value.ToString).ToString & " WHERE fieldname = '" & Replace(DataGridView1.Item(0, i).Value.ToString, "'", "''") & "' AND sourcefield = '" & Replace(DataGridView1.Item(2, i).Value.ToString, "'", "''") & "'"
+                    Dim keyFlag As String = "0"
+                    Dim sendDefaultFlag As String = "0"
+                    If DataGridView1.Item(RowValue.IsKey, i).Value Then keyFlag = "1"
+                    If DataGridView1.Item(RowValue.SendDefault, i).Value Then sendDefaultFlag = "1"
+                    strsql = "UPDATE fields SET destinationfield = '" & Replace(Trim$(CStr(DataGridView1.Item(RowValue.DestinationField, i).Value)), "'", "''") & "', senddefault = '" & sendDefaultFlag & "', iskey = '" & keyFlag & "', length = " & Int32.Parse(DataGridView1.Item(RowValue.Length, i).Value.ToString).ToString & " WHERE fieldname = '" & Replace(DataGridView1.Item(RowValue.Name, i).Value.ToString, "'", "''") & "' AND sourcefield = '" & Replace(DataGridView1.Item(RowValue.SourceField, i).Value.ToString, "'", "''") & "'"
                     DataBase.Execute(strsql)
                 Else
-                    strsql = "UPDATE fields SET destinationfield = '" & Replace(Trim$(CStr(DataGridView1.Item(1, i).Value)), "'", "''") & "', length = " & Int32.Parse(DataGridView1.Item(4, i).Value.ToString).ToString & " WHERE fieldname = '" & Replace(DataGridView1.Item(0, i).Value.ToString, "'", "''") & "' AND sourcefield = '" & Replace(DataGridView1.Item(2, i).Value.ToString, "'", "''") & "'"
+                    strsql = "UPDATE fields SET destinationfield = '" & Replace(Trim$(CStr(DataGridView1.Item(RowValue.DestinationField, i).Value)), "'", "''") & "', length = " & Int32.Parse(DataGridView1.Item(RowValue.Length, i).Value.ToString).ToString & " WHERE fieldname = '" & Replace(DataGridView1.Item(RowValue.Name, i).Value.ToString, "'", "''") & "' AND sourcefield = '" & Replace(DataGridView1.Item(RowValue.SourceField, i).Value.ToString, "'", "''") & "'"
                     DataBase.Execute(strsql)
                 End If
 
@@ -485,10 +485,10 @@ Partial Public Class FormStructure
     ''' filled one is cleared. In VB, Nothing = "" is True, so never-filled cells count as empty.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        If DataGridView1.Item(1, DataGridView1.CurrentRow.Index).Value = "" Then
-            DataGridView1.Item(1, DataGridView1.CurrentRow.Index).Value = DataGridView1.Item(2, DataGridView1.CurrentRow.Index).Value
+        If DataGridView1.Item(RowValue.DestinationField, DataGridView1.CurrentRow.Index).Value = "" Then
+            DataGridView1.Item(RowValue.DestinationField, DataGridView1.CurrentRow.Index).Value = DataGridView1.Item(RowValue.SourceField, DataGridView1.CurrentRow.Index).Value
         Else
-            DataGridView1.Item(1, DataGridView1.CurrentRow.Index).Value = ""
+            DataGridView1.Item(RowValue.DestinationField, DataGridView1.CurrentRow.Index).Value = ""
         End If
         QueryLen()
     End Sub
@@ -545,7 +545,7 @@ Partial Public Class FormStructure
         Dim countrow = DataGridView1.RowCount - 1
         For i = 0 To countrow
 
-            DataGridView1.Item(1, i).Value = ""
+            DataGridView1.Item(RowValue.DestinationField, i).Value = ""
         Next
         QueryLen()
     End Sub
@@ -638,7 +638,7 @@ Partial Public Class FormStructure
 
 
             For i = 0 To DataGridView1.RowCount - 1
-                DataGridView1.Rows(i).Cells(1).Value = DataGridView1.Rows(i).Cells(2).Value
+                DataGridView1.Rows(i).Cells(RowValue.DestinationField).Value = DataGridView1.Rows(i).Cells(RowValue.SourceField).Value
             Next
         End If
         QueryLen()
@@ -742,10 +742,10 @@ Partial Public Class FormStructure
                 If reco.RecordCount > 0 Then
                     .MoveFirst()
                     While Not .EOF
-                        Dim i As String = .Fields("id").Value & " " & .Fields("destination").Value & " " & .Fields("client").Value & " " & .Fields("suser").Value
-                        ComboBoxSystem.Items.Add(i)
+                        Dim systemEntry As String = .Fields("id").Value & " " & .Fields("destination").Value & " " & .Fields("client").Value & " " & .Fields("suser").Value
+                        ComboBoxSystem.Items.Add(systemEntry)
                         If ID = .Fields("id").Value Then
-                            ComboBoxSystem.SelectedItem = i
+                            ComboBoxSystem.SelectedItem = systemEntry
                         End If
                         .MoveNext()
                     End While
