@@ -24,7 +24,7 @@ Public Class FormStart
     Public CommandlineCHAINname As String = ""
     Public CommandlineODBC As String = ""
     Public Commandlinedisplay As Boolean = False
-    Public helpmaindir As String = "http://www.telmedor.de/mitatix/help.html"
+    Public helpUrl As String = "http://www.telmedor.de/mitatix/help.html"
     Private started As Boolean = False
 
     Private Sub FormStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load

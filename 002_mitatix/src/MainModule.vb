@@ -428,11 +428,11 @@ Partial Module MainModule
 
             'Feldinformationen aus der Tabelle fields in die Liste schreiben.
             While fieldsReco.EOF = False
-                Dim temp2 As New Dictionary(Of String, String)
+                Dim fieldRow As New Dictionary(Of String, String)
                 For Each fi In fieldsReco.Fields
-                    temp2.Add(fi.Name, fi.Value)
+                    fieldRow.Add(fi.Name, fi.Value)
                 Next
-                dest_fields.Add(temp2)
+                dest_fields.Add(fieldRow)
                 fieldsReco.MoveNext()
             End While
 
@@ -2004,7 +2004,7 @@ Partial Module MainModule
     End Function
 
     Public Sub OpenHelp(FormString As String)
-        Dim mHelp = FormStart.helpmaindir & "#" & FormString.ToLower()
+        Dim mHelp = FormStart.helpUrl & "#" & FormString.ToLower()
 
         If LocalSettings.helpoption_open = 0 Then
             FormHelp.Show()
