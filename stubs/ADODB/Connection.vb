@@ -110,7 +110,7 @@ Namespace ADODB
                     rs.Define({"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "COLUMN_NAME", "ORDINAL_POSITION", "DATA_TYPE", "CHARACTER_MAXIMUM_LENGTH"}, {DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adVarWChar, DataTypeEnum.adUnsignedInt, DataTypeEnum.adUnsignedSmallInt, DataTypeEnum.adUnsignedInt})
                     For Each row In Link.Catalog("C", r(0), r(1), r(2)).Rows
                         Dim type = AdoType(CInt(row(4))), size = row(6) ' lengths only for text and binary; long ones large
-                        If {DataTypeEnum.adLongVarChar, DataTypeEnum.adLongVarWChar, DataTypeEnum.adLongVarBinary}.Contains(type) AndAlso (IsDBNull(size) OrElse CLng(size) <= 0) Then size = Integer.MaxValue
+                        If IsLongType(type) AndAlso (IsDBNull(size) OrElse CLng(size) <= 0) Then size = Integer.MaxValue
                         If Not {DataTypeEnum.adBinary, DataTypeEnum.adChar, DataTypeEnum.adWChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adVarWChar, DataTypeEnum.adLongVarWChar, DataTypeEnum.adVarBinary, DataTypeEnum.adLongVarBinary}.Contains(type) Then size = DBNull.Value
                         If fits(row(2), r(2)) AndAlso fits(row(3), r(3)) Then rs.Rows.Add({row(0), row(1), row(2), row(3), CLng(row(16)), CInt(type), size})
                     Next
@@ -191,6 +191,11 @@ Namespace ADODB
                 Case -11 : Return DataTypeEnum.adGUID
                 Case Else : Return DataTypeEnum.adVarWChar
             End Select
+        End Function
+
+        ''' <summary>Long text or binary: such a column's size is large.</summary>
+        Friend Function IsLongType(type As DataTypeEnum) As Boolean
+            Return type = DataTypeEnum.adLongVarChar OrElse type = DataTypeEnum.adLongVarWChar OrElse type = DataTypeEnum.adLongVarBinary
         End Function
 
         ''' <summary>A value as ADO stores it in a field (or parameter) of the given type.</summary>

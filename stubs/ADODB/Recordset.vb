@@ -125,7 +125,7 @@ Namespace ADODB
             Fields.List.Clear()
             For i = 0 To names.Length - 1
                 Dim size = If(sizes Is Nothing, 0, sizes(i))
-                If types(i) = DataTypeEnum.adLongVarChar OrElse types(i) = DataTypeEnum.adLongVarWChar OrElse types(i) = DataTypeEnum.adLongVarBinary OrElse size > Integer.MaxValue OrElse size < 0 Then size = Integer.MaxValue
+                If IsLongType(types(i)) OrElse size > Integer.MaxValue OrElse size < 0 Then size = Integer.MaxValue
                 Fields.List.Add(New Field(Me, i, names(i), types(i), CInt(size)))
             Next
         End Sub
